@@ -1,0 +1,23 @@
+  #pragma warning disable 1591
+  
+  namespace O.SS.My {
+      
+      [global::System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "9.0.0.0")]
+      [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Advanced)]
+      internal sealed class MySettings : global::System.Configuration.ApplicationSettingsBase {
+          
+          private static MySettings defaultInstance = ((MySettings)(global::System.Configuration.ApplicationSettingsBase.Synchronized(new MySettings())));
+          
+          [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+          public MySettings() {
+          }
+          
+          public static MySettings Default {
+              get {
+                  return defaultInstance;
+              }
+          }
+      }
+  }
+  
+  #pragma warning restore 1591

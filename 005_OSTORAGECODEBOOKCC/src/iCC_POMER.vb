@@ -1,0 +1,33 @@
+Imports  O.VAR.cJLIB
+
+Public Class iCC_POMER : Inherits CC_POMER
+
+    '------------------------------------------------------------------------------------------------------------------
+    Public Sub New()
+        MyBase.New()
+
+    End Sub
+    '------------------------------------------------------------------------------------------------------------------
+
+    Public Function LoadTable() As ArrayList
+        ' Returns the NAZOV column as strings, sorted by the default comparer. Duplicates are
+        ' kept, and a null becomes an empty string.
+        strSQL = "SELECT * FROM C_MENA"
+        prikaz.CommandText = strSQL
+        myDao.SelectCommand = prikaz
+        Dim klientTable As New System.Data.DataTable
+
+        myDao.Fill(klientTable)
+        O.SS.html.ConvertTableHTML_back(klientTable, True)
+
+
+        Dim arr As New ArrayList
+        For i As Integer = 0 To klientTable.Rows.Count - 1
+            arr.Add(klientTable.Rows(i).Item("NAZOV").ToString)
+
+        Next
+        arr.Sort()
+        Return arr
+    End Function
+
+End Class
