@@ -4,7 +4,7 @@
   using System;
   using System.Data;
   
-  public class HtmlConverter {
+  public class html {
   
       public static string ConvertToHTML_(string text) {
           if (text == null) return null;

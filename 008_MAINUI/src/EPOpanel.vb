@@ -1,0 +1,3 @@
+Public Class EPOpanel
+    Inherits System.Windows.Forms.Panel
+End Class
