@@ -251,7 +251,7 @@ Public Class LORVATROBrowser
             ' here and again by the recursive call below, and only Exists keeps them from being
             ' added twice.
             If array.IndexOf(subFolderSpec) = -1 Then
-                dir = New MAIN.VAR.myDir
+                dir = New myDir
                 dir.DirPath = IO.Path.GetFullPath(folderSpec)
                 dir.FileName = subFolderSpec
                 dir.FullPath = IO.Path.GetFullPath(subFolderSpec)
@@ -270,7 +270,7 @@ Public Class LORVATROBrowser
                 mySubFolders = System.IO.Directory.GetFiles(myStr)
                 For Each subFolderSpec In mySubFolders
                     If array.IndexOf(subFolderSpec) = -1 Then
-                        dir = New MAIN.VAR.myDir
+                        dir = New myDir
                         dir.DirPath = IO.Path.GetFullPath(myStr)
                         dir.FileName = subFolderSpec
                         dir.FullPath = IO.Path.GetFullPath(subFolderSpec)
@@ -289,9 +289,9 @@ Public Class LORVATROBrowser
     ''' </summary>
     Private Function Exists(ByVal str As String, ByVal a As ArrayList) As Boolean
         Dim i As Integer
-        Dim d As MAIN.VAR.myDir
+        Dim d As myDir
         For i = 0 To a.Count - 1
-            d = New MAIN.VAR.myDir
+            d = New myDir
             d = a.Item(i)
             If d.FullPath = str Then Return True
         Next
@@ -790,7 +790,7 @@ Public Class LORVATROBrowser
     Private Sub Delete()
 
         Dim aFolderOrFiles As New ArrayList
-        Dim aDir As MAIN.VAR.myDir
+        Dim aDir As myDir
         If MODE = eMODE.local Then
             Try
                 ' With no files selected or checked, the whole current directory is deleted
@@ -805,7 +805,7 @@ Public Class LORVATROBrowser
                     aFolderOrFiles = SelectedFiles
                     Dim ii As Integer
                     For ii = 0 To aFolderOrFiles.Count - 1
-                        aDir = New MAIN.VAR.myDir
+                        aDir = New myDir
                         aDir = aFolderOrFiles.Item(ii)
                         If IO.File.Exists(aDir.FullPath) Then
                             Try

@@ -37,11 +37,11 @@ Public Class frmFind
             ooption = ooption Or RichTextBoxFinds.WholeWord
         End If
         ' Only Down, Case and Whole are kept for the next Load. Up is not kept.
-        VAR.ClassSharedVariables.findDown = chDown.checkState
-        VAR.ClassSharedVariables.findMatch = chCase.checkState
-        VAR.ClassSharedVariables.findWhole = chWhole.checkState
+        ClassSharedVariables.findDown = chDown.checkState
+        ClassSharedVariables.findMatch = chCase.checkState
+        ClassSharedVariables.findWhole = chWhole.checkState
         ' Every search is added to the list, including repeats.
-        VAR.ClassSharedVariables.comFind.Items.Add(comFind1.Text)
+        ClassSharedVariables.comFind.Items.Add(comFind1.Text)
         RaiseEvent myFind(comFind1.Text, pRtxtName, ooption)
     End Sub
 
@@ -54,9 +54,9 @@ Public Class frmFind
     End Sub
 
     Private Sub frmFind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.chDown.Checked = VAR.ClassSharedVariables.findDown
-        Me.chCase.Checked = VAR.ClassSharedVariables.findMatch
-        Me.chWhole.Checked = VAR.ClassSharedVariables.findWhole
+        Me.chDown.Checked = ClassSharedVariables.findDown
+        Me.chCase.Checked = ClassSharedVariables.findMatch
+        Me.chWhole.Checked = ClassSharedVariables.findWhole
         comFind1.Focus()
         comFind1.Select()
     End Sub

@@ -311,8 +311,8 @@ Public Class frmUI
     ''' Multiplies the current size, so each call scales again. Always returns True.
     ''' </summary>
     Public Function Rozlisenie() As Boolean
-        Me.Width = SharedVariables.sP1 * Me.Width
-        Me.Height = SharedVariables.sP2 * Me.Height
+        Me.Width = MAIN.VAR.SharedVariables.sP1 * Me.Width
+        Me.Height = MAIN.VAR.SharedVariables.sP2 * Me.Height
         Return True
     End Function
     Private Sub btnClose2_myClick(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -49,7 +49,7 @@ Partial Public Class msgboxLORVATRO
                 ElseIf pdlg = dlg.exclamation Then
                     Me.picExclamation.Visible = True
                     Me.Caption = rm.GetString("msgboxLORVATROExclamation", MAIN.VAR.SharedVariables.Culture)
-                ElseIf pdlg = dlg.question Then
+                ElseIf pdlg = dlg.question Or pdlg = dlg.OKCancel Then
                     Me.picQuestion.Visible = True
                     Me.Caption = rm.GetString("msgboxLORVATROQuestion", MAIN.VAR.SharedVariables.Culture)
                 ElseIf pdlg = dlg.err Then
@@ -64,7 +64,7 @@ Partial Public Class msgboxLORVATRO
                 ElseIf pdlg = dlg.exclamation Then
                     Me.picExclamationC.Visible = True
                     Me.Caption = rm.GetString("msgboxLORVATROExclamation", MAIN.VAR.SharedVariables.Culture)
-                ElseIf pdlg = dlg.question Then
+                ElseIf pdlg = dlg.question Or pdlg = dlg.OKCancel Then
                     Me.picQuestionC.Visible = True
                     Me.Caption = rm.GetString("msgboxLORVATROQuestion", MAIN.VAR.SharedVariables.Culture)
                 ElseIf pdlg = dlg.err Then
@@ -77,6 +77,9 @@ Partial Public Class msgboxLORVATRO
             If pdlg = dlg.question Then
                 Me.btnOK.Caption = rm.GetString("btnYes", MAIN.VAR.SharedVariables.Culture)
                 Me.btnCancel.Caption = rm.GetString("btnNo", MAIN.VAR.SharedVariables.Culture)
+            ElseIf pdlg = dlg.OKCancel Then
+                Me.btnOK.Caption = rm.GetString("btnOK", MAIN.VAR.SharedVariables.Culture)
+                Me.btnCancel.Caption = rm.GetString("btnCancel", MAIN.VAR.SharedVariables.Culture)
             ElseIf pdlg = dlg.information Or pdlg = dlg.exclamation Or pdlg = dlg.err Then
                 Me.btnOK.Caption = "OK"
                 Me.btnCancel.Visible = False
@@ -103,6 +106,27 @@ Partial Public Class msgboxLORVATRO
         question
         exclamation
         err
+        ''' <summary>OK and Cancel buttons, for confirmations whose callers test for Cancel.</summary>
+        OKCancel
+        ' The spellings the other parts use.
+        OK = information
+        Info = information
+        imInformation = information
+        OkOnly = information
+        Informace = information
+        None = information
+        YesNo = question
+        imWarning = exclamation
+        warning = exclamation
+        errors = err
+        imError = err
+        bad = err
+        ErrInfo = err
+        msgboxLORVATRO_Error = err
+        Chyba = err
+        [Error] = err
+        YesNoCancel = OKCancel
+        OKCancelDelete = OKCancel
     End Enum
 
     Private rm As Resources.ResourceManager
@@ -111,7 +135,7 @@ Partial Public Class msgboxLORVATRO
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.myClick
         If pdlg = dlg.question Then
             bResult = MsgBoxResult.Yes
-        ElseIf pdlg = dlg.information Or pdlg = dlg.exclamation Or pdlg = dlg.err Then
+        ElseIf pdlg = dlg.information Or pdlg = dlg.exclamation Or pdlg = dlg.err Or pdlg = dlg.OKCancel Then
             bResult = MsgBoxResult.Ok
         End If
         Me.Close()
@@ -144,7 +168,7 @@ Partial Public Class msgboxLORVATRO
     Private Sub CancelDialog()
         If pdlg = dlg.question Then
             bResult = MsgBoxResult.No
-        ElseIf pdlg = dlg.information Or pdlg = dlg.exclamation Or pdlg = dlg.err Then
+        ElseIf pdlg = dlg.information Or pdlg = dlg.exclamation Or pdlg = dlg.err Or pdlg = dlg.OKCancel Then
             bResult = MsgBoxResult.Cancel
         End If
         Me.Close()
