@@ -19,14 +19,14 @@ Public Class CC_MENA
         MENO = x_MENO
         ' Both constructors point the command at the local codebook connection and at the server
         ' connection.
-        Me.prikaz.ConnectionLocal = Connect.ConnectionCiselnik
+        Me.prikaz.ConnectionLocal = VAR.Connect.ConnectionCiselnik
         Me.prikaz.IsCodebook = True
-        Me.prikaz.ConnectionServer = Connect.ConnectionServer
+        Me.prikaz.ConnectionServer = VAR.Connect.ConnectionServer
     End Sub
     Sub New()
-        Me.prikaz.ConnectionLocal = Connect.ConnectionCiselnik
+        Me.prikaz.ConnectionLocal = VAR.Connect.ConnectionCiselnik
         Me.prikaz.IsCodebook = True
-        Me.prikaz.ConnectionServer = Connect.ConnectionServer
+        Me.prikaz.ConnectionServer = VAR.Connect.ConnectionServer
     End Sub
     Private Function MenoParameter(ByVal value As Object) As System.Data.OleDb.OleDbParameter
         Dim P_MENO As New System.Data.OleDb.OleDbParameter

@@ -21,14 +21,14 @@ Partial Public Class CC_RUCENIE
     Private sPOZN4
     Public Sub New(ByVal x_ID_RUCENIE As String)
         ID_RUCENIE = x_ID_RUCENIE
-        prikaz.ConnectionLocal = Connect.ConnectionCiselnik
+        prikaz.ConnectionLocal = VAR.Connect.ConnectionCiselnik
         prikaz.IsCodebook = True
-        prikaz.ConnectionServer = Connect.ConnectionServer
+        prikaz.ConnectionServer = VAR.Connect.ConnectionServer
     End Sub
     Public Sub New()
-        prikaz.ConnectionLocal = Connect.ConnectionCiselnik
+        prikaz.ConnectionLocal = VAR.Connect.ConnectionCiselnik
         prikaz.IsCodebook = True
-        prikaz.ConnectionServer = Connect.ConnectionServer
+        prikaz.ConnectionServer = VAR.Connect.ConnectionServer
     End Sub
     Public Property NAZOV As String
         Get
@@ -296,7 +296,7 @@ Partial Public Class CC_RUCENIE
             strSQL += " FROM C_RUCENIE"
             prikaz.CommandText = strSQL
             Try
-                If SharedVariables.Mode = eMode.DeviceNew Then
+                If O.VAR.SharedVariables.Mode = eMode.DeviceNew Then
                     strSQL = " SELECT min(ID_RUCENIE)"
                     strSQL += " FROM C_RUCENIE"
                     prikaz.CommandText = strSQL

@@ -14,16 +14,16 @@ Public Class TCC_POMER
     Public Shared tTable As DataTable = New DataTable
 
     Public Sub New()
-        prikaz.ConnectionLocal = Connect.ConnectionLocal
-        prikaz.ConnectionServer = Connect.ConnectionServer
+        prikaz.ConnectionLocal = VAR.Connect.ConnectionLocal
+        prikaz.ConnectionServer = VAR.Connect.ConnectionServer
     End Sub
 
 
     Public Sub New(ByVal x_ID_POMER As String)
         ID_POMER = x_ID_POMER
 
-        prikaz.ConnectionLocal = Connect.ConnectionLocal
-        prikaz.ConnectionServer = Connect.ConnectionServer
+        prikaz.ConnectionLocal = VAR.Connect.ConnectionLocal
+        prikaz.ConnectionServer = VAR.Connect.ConnectionServer
     End Sub
 
     Public Sub [TADD]()

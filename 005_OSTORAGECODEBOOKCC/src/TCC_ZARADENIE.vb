@@ -9,13 +9,13 @@ Public Class TCC_ZARADENIE
     Public Shared arr_N_ALL As New ArrayList
     Sub New(ByVal x_ID_ZARADENIE As String)
         ID_ZARADENIE = x_ID_ZARADENIE
-        ' Each new instance points the shared command at the current local and server connections.
-        CC_ZARADENIE.prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
-        CC_ZARADENIE.prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
+        ' Each new instance points its command at the current local and server connections.
+        MyBase.prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
+        MyBase.prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
     End Sub
     Sub New()
-        CC_ZARADENIE.prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
-        CC_ZARADENIE.prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
+        MyBase.prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
+        MyBase.prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
     End Sub
 
 #Region "CC_ZARADENIE COMMANOSTREAM"

@@ -179,9 +179,9 @@ Public Class CC_TITUL
         prikaz.connectionServer = O.VAR.Connect.connectionServer
     End Sub
     Public Sub New()
-        prikaz.ConnectionLocal = Connect.ConnectionCiselnik
+        prikaz.ConnectionLocal = VAR.Connect.ConnectionCiselnik
         prikaz.IsCodebook = True
-        prikaz.connectionServer = Connect.ConnectionServer
+        prikaz.connectionServer = VAR.Connect.ConnectionServer
     End Sub
 
     ''' <summary>
@@ -195,7 +195,7 @@ Public Class CC_TITUL
             strSQL &= " FROM C_TITUL"
             prikaz.CommandText = strSQL
             Try
-                If Mode = VAR.eMode.slave Then
+                If O.VAR.SharedVariables.Mode = VAR.eMode.slave Then
                     strSQL = " SELECT min(ID_TITUL)"
                     strSQL &= " FROM C_TITUL"
                     prikaz.CommandText = strSQL
@@ -553,12 +553,12 @@ Public Class TCC_TITUL
     ''' </summary>
     Public Sub New(ByVal x_ID_TITUL As String)
         Me.ID_TITUL = x_ID_TITUL
-        prikaz.ConnectionLocal = Connect.ConnectionLocal
-        prikaz.connectionServer = Connect.connectionServer
+        prikaz.ConnectionLocal = VAR.Connect.ConnectionLocal
+        prikaz.connectionServer = VAR.Connect.connectionServer
     End Sub
     Public Sub New()
-        prikaz.ConnectionLocal = Connect.ConnectionLocal
-        prikaz.connectionServer = Connect.connectionServer
+        prikaz.ConnectionLocal = VAR.Connect.ConnectionLocal
+        prikaz.connectionServer = VAR.Connect.connectionServer
     End Sub
 
     ''' <summary>

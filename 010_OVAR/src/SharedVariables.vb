@@ -92,6 +92,15 @@ Public Class SharedVariables
             pUser = Value
         End Set
     End Property
+    ''' <summary>The same store as User, under the name 013 reads.</summary>
+    Public Shared Property UserName() As String
+        Get
+            Return (pUser)
+        End Get
+        Set(ByVal Value As String)
+            pUser = Value
+        End Set
+    End Property
     '-----------------------------------------------------------------
     Private Shared pUserID As Int32
     Public Shared Property UserID() As Int32

@@ -24,7 +24,15 @@ Public Class Utils
         PRINT
         OA
         CM
+        ''' <summary>Report exports (014); no connection of its own, so SaveTable uses the local one.</summary>
+        RTF
+        Barcode
     End Enum
+
+    ''' <summary>Today's date for file names, for example 20240131.</summary>
+    Public Shared Function AktualnyDatum() As String
+        Return Date.Now.ToString("yyyyMMdd")
+    End Function
 
     ''' <summary>
     ''' Picks the connection for prikaz from the action. An OA instance in KOPIA mode leaves it
@@ -499,7 +507,7 @@ Public Class Utils
             Me.SaveTableMDB(returnTable, TableSourceServer + "_connect", "", TableIndexServer, True, True, True)
 
 
-            prikaz.CommandText = "DELETE FROM " + TableSourceServer + " WHERE " + TableIndexServer + "  NOT IN (SELECT " + TableIndexServer + " FROM " + TableSourceServer + ")"
+            prikaz.CommandText = "DELETE FROM " + TableSourceServer + " WHERE " + TableIndexServer + "  NOT IN (SELECT " + TableIndexServer + " FROM " + TableSourceServer + "_connect)"
             prikaz.ExecuteNonQuery()
             ' Clear out local rows whose STAMP_TICKS is older than the server stamp just copied
             ' into the _CONNECT table. This must run before the missing-id query below, so that

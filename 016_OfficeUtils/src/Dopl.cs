@@ -16,7 +16,7 @@ namespace Office.Utils
             int len = count - input.Length;
             ret = input;
             if (len > 0)
-                for (int i = 0; i <= len; i++)
+                for (int i = 0; i < len; i++)
                 {
                     if (left)
                         ret = ret + " ";

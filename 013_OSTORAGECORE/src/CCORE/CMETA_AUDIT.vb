@@ -1307,7 +1307,7 @@ Partial Public Class CMETA_AUDIT
             prikaz.CommandText = strSQL
             Try
 
-                If SharedVariables.Mode = Draft Then
+                If O.VAR.SharedVariables.Mode = Draft Then
                     strSQL = " SELECT min(ID_AUDIT)"
                     strSQL = strSQL & " FROM " & "META_AUDIT"
                     prikaz.CommandText = strSQL

@@ -36,16 +36,16 @@ Namespace CCORE
         ''' </summary>
         Public Sub New(ByVal x_ID_META As String)
             ID_META = x_ID_META
-            prikaz.ConnectionLocal = Connect.ConnectionLocal
-            prikaz.ConnectionServer = Connect.ConnectionServer
+            prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
+            prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
         End Sub
         ''' <summary>
         ''' Leaves ID_META unset, so it must be assigned before any call that uses WHERE ID_META =
         ''' ?.
         ''' </summary>
         Public Sub New()
-            prikaz.ConnectionLocal = Connect.ConnectionLocal
-            prikaz.ConnectionServer = Connect.ConnectionServer
+            prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
+            prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
         End Sub
 
         ''' <summary>
@@ -1244,7 +1244,7 @@ Namespace CCORE
                     ' LOCAL mode takes the lowest id minus 2, capped at -2. For example, a lowest
                     ' id of 7 gives 5, which becomes -2; a lowest id of -4 gives -6. Ids made this
                     ' way stay negative, so SELECTDATA's ID_META>-1 filter leaves those rows out.
-                    If SharedVariables.Mode = eMode.LOCAL Then
+                    If O.VAR.SharedVariables.Mode = eMode.LOCAL Then
                         strSQL = " SELECT min(ID_META)"
                         strSQL += " FROM META_OBJECT"
                         prikaz.CommandText = strSQL

@@ -1,3 +1,5 @@
+Imports O.SS.html
+Imports O.VAR.SharedVariables
 Imports O.VAR
 Imports System.Data.OleDb
 Imports System.Data.OleDb.OleDbConnection
@@ -37,18 +39,18 @@ Namespace CCORE
         ''' </summary>
         Sub New(ByVal x_ID_SQL As String)
             Me.ID_SQL = x_ID_SQL
-            Me.prikaz.ConnectionLocal = Connect.ConnectionLocal
+            Me.prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
 
-            Me.prikaz.ConnectionServer = Connect.ConnectionServer
+            Me.prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
 
         End Sub
 
         Sub New()
 
 
-            Me.prikaz.ConnectionLocal = Connect.ConnectionLocal
+            Me.prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
 
-            Me.prikaz.ConnectionServer = Connect.ConnectionServer
+            Me.prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
 
         End Sub
 

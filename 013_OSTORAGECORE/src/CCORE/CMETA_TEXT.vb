@@ -16,14 +16,14 @@ Partial Public Class CMETA_TEXT
     Public ID_TEXT
     Sub New(ByVal x_ID_TEXT As String)
         ID_TEXT = x_ID_TEXT
-        prikaz.ConnectionLocal = Connect.ConnectionLocal
-        prikaz.ConnectionServer = Connect.ConnectionServer
+        prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
+        prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
 
 
     End Sub
     Sub New()
-        prikaz.ConnectionLocal = Connect.ConnectionLocal
-        prikaz.ConnectionServer = Connect.ConnectionServer
+        prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
+        prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
     End Sub
     ''' <summary>
     ''' The parameter is unnamed, so its position among the added parameters decides which ? it
@@ -239,7 +239,7 @@ Partial Public Class CMETA_TEXT
             strSQL = strSQL + " FROM META_TEXT"
             prikaz.CommandText = strSQL
             Try
-                If SharedVariables.Mode = eMode.Dictionary Then
+                If O.VAR.SharedVariables.Mode = eMode.Dictionary Then
                     strSQL = " SELECT min(ID_TEXT)"
                     strSQL = strSQL + " FROM META_TEXT"
                     prikaz.CommandText = strSQL

@@ -26,14 +26,14 @@ Public Class TCMETA_AUDIT
         MyBase.New()
         Me.ID_AUDIT = x_ID_AUDIT
 
-        prikaz.ConnectionLocal = Connect.ConnectionLocal
-        prikaz.ConnectionServer = Connect.ConnectionServer
+        prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
+        prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
     End Sub
 
     Public Sub New()
         MyBase.New()
-        prikaz.ConnectionLocal = Connect.ConnectionLocal
-        prikaz.ConnectionServer = Connect.ConnectionServer
+        prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
+        prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
     End Sub
 
 #Region "TCMETA_AUDIT"

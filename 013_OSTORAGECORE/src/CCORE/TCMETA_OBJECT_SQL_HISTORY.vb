@@ -12,12 +12,12 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
 
     Sub New(ByVal x_ID_SQL As String)
         Me.ID_SQL = x_ID_SQL
-        Me.prikaz.ConnectionLocal = Connect.ConnectionLocal
-        Me.prikaz.ConnectionServer = Connect.ConnectionServer
+        Me.prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
+        Me.prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
     End Sub
     Sub New()
-        Me.prikaz.ConnectionLocal = Connect.ConnectionLocal
-        Me.prikaz.ConnectionServer = Connect.ConnectionServer
+        Me.prikaz.ConnectionLocal = O.VAR.Connect.ConnectionLocal
+        Me.prikaz.ConnectionServer = O.VAR.Connect.ConnectionServer
     End Sub
 
 

@@ -15,7 +15,7 @@ Public Class iCMETA_AUDIT
     ''' metavalue is compared as given. Rows come in ID_AUDIT order.
     ''' </summary>
     Public Function LoadMetaAudit(ByVal metaobject As String, ByVal metaidentifikator As String, ByVal metavalue As Integer) As DataTable
-        If SharedVariables.Mode = VAR.eMode.Online_MUT_Sync_Encrypted Then
+        If O.VAR.SharedVariables.Mode = VAR.eMode.Online_MUT_Sync_Encrypted Then
             metaidentifikator = ConvertToEncrypted(metaidentifikator)
             metaobject = ConvertToEncrypted(metaobject)
         End If

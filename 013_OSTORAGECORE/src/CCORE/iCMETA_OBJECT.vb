@@ -16,7 +16,7 @@ Namespace CCORE
 ''' </summary>
 Public Class iCMETA_OBJECT
     Inherits CMETA_OBJECT
-    Private eFileAnswer As VAR.Enumerators.enmFileAnswer
+    Private eFileAnswer As enmFileAnswer
     Private LocalTableData As New DataTable
     Private SRVprikaz As New Odbc.OdbcCommand
     Private SRVO As New Odbc.OdbcConnection
@@ -30,7 +30,7 @@ Public Class iCMETA_OBJECT
         MyBase.New()
         If Load Then
             SRVprikaz.CommandText = strSQL
-            SRVO.ConnectionString = Connect.ConnectionStringServer
+            SRVO.ConnectionString = O.VAR.Connect.ConnectionStringServer
             SRVO.Open()
             SRVprikaz.Connection = SRVO
             LocalTableData = SELECTDATA1()
@@ -42,7 +42,7 @@ Public Class iCMETA_OBJECT
     ''' table.
     ''' </summary>
     Public Function SELECTDATA1() As DataTable
-        If SharedVariables.Mode = VAR.eMode.Offline_MUT_Sync Then
+        If O.VAR.SharedVariables.Mode = VAR.eMode.Offline_MUT_Sync Then
             MsgBox("Aktualizacia nie je možná v off-line režime.")
             Return Nothing
         End If
@@ -53,7 +53,7 @@ Public Class iCMETA_OBJECT
         ' An instance built with Load False has no connection on its command, so the shared server
         ' connection is attached here.
         If SRVprikaz.Connection Is Nothing Then
-            SRVprikaz.Connection = Connect.ConnectionServer
+            SRVprikaz.Connection = O.VAR.Connect.ConnectionServer
         End If
         SRVDao.SelectCommand = SRVprikaz
         Dim myTable As New DataTable
@@ -66,7 +66,7 @@ Public Class iCMETA_OBJECT
     ''' encrypted column form. Quotes are doubled to keep the SQL literal intact.
     ''' </summary>
     Public Function LoadData(ByVal myObject As String) As DataTable
-        If SharedVariables.Mode = VAR.eMode.Online_MUT_Sync_Encrypted Then
+        If O.VAR.SharedVariables.Mode = VAR.eMode.Online_MUT_Sync_Encrypted Then
             myObject = ConvertToEncrypted(myObject)
 
         End If
@@ -484,7 +484,7 @@ Public Class iCMETA_OBJECT
         spBlobData = New Odbc.OdbcParameter("@DATA", Odbc.OdbcType.Binary, FileData.Length - 1)
 
         UpdateCommand = New Odbc.OdbcCommand
-        UpdateCommand.Connection = Connect.ConnectionServer
+        UpdateCommand.Connection = O.VAR.Connect.ConnectionServer
         UpdateCommand.Parameters.Clear()
         strSQL = " UPDATE META_OBJECT"
         strSQL = strSQL & " SET  METABLOB=?"

@@ -14,7 +14,7 @@ Namespace CCORE
 
         Public Function LoadData(ByVal myObject As String) As System.Data.DataTable
             ' In encrypted mode the filter value is compared in its encrypted form.
-            If SharedVariables.Mode = eMode.DB_ENCRYPTED Then
+            If O.VAR.SharedVariables.Mode = eMode.DB_ENCRYPTED Then
                 myObject = O.SS.EncryptEngine.ConvertToEncrypted(myObject)
             End If
             strSQL = "SELECT METACREATEDATE, METACREATOR, METADATETIME, METADELETE," & _
@@ -186,7 +186,7 @@ Namespace CCORE
         End Function
         Public Function GetIdByFileNameOnly(ByVal FileName As String) As Integer
             Try
-                If SharedVariables.Mode = eMode.DB_ENCRYPTED Then
+                If O.VAR.SharedVariables.Mode = eMode.DB_ENCRYPTED Then
                     FileName = O.SS.EncryptEngine.ConvertToEncrypted(FileName)
                 End If
 
@@ -369,7 +369,7 @@ Namespace CCORE
             strSQL = strSQL & " SET  METABLOB=?"
             strSQL = strSQL + " WHERE  ID_META =" & idMeta.ToString
             Dim o As New System.Data.Odbc.OdbcCommand
-            o.Connection = Connect.ConnectionServer
+            o.Connection = VAR.Connect.ConnectionServer
             o.CommandText = strSQL
             If UseZip = True Then pFile = filezip
             Try
