@@ -679,7 +679,7 @@ Public Class EPOfolder
     Private Sub Delete()
         If MODE = eMODE.local Then
             Try
-                Dim c As New msgboxLORVATRO(msgboxLORVATRO.dlg.question, "Do You want really delete " & Me.CurrentDirectory, "Browser")
+                Dim c As New msgboxLORVATRO(msgboxLORVATRO.dlg.question, "Do You want really delete " & Me.CurrentDirectory, "Browser") : c.ShowDialog()
                 If c.DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
                 ' Directory.Delete with True removes every file and subfolder under the path.
                 Directory.Delete(Me.CurrentDirectory, True)
@@ -690,7 +690,7 @@ Public Class EPOfolder
 
         ElseIf Me.MODE = eMODE.FTP Then
             Try
-                Dim c As New msgboxLORVATRO(msgboxLORVATRO.dlg.question, "Do you want really delete " & Me.CurrentDirectory, "Browser")
+                Dim c As New msgboxLORVATRO(msgboxLORVATRO.dlg.question, "Do you want really delete " & Me.CurrentDirectory, "Browser") : c.ShowDialog()
                 If c.DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
                 RaiseEvent LORVATROBrowserDeleteFolder(Me.CurrentDirectory)
             Catch

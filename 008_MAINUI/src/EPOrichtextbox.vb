@@ -137,7 +137,7 @@ Public Class EPOrichtextBox
                 Me.Select()
                 i = intStartPos + 1
             Else
-                Dim msb As New msgboxLORVATRO(msgboxLORVATRO.dlg.information, "Not found", "")
+                Dim msb As New msgboxLORVATRO(msgboxLORVATRO.dlg.information, "Not found", "") : msb.ShowDialog()
                 i = 0
             End If
             rtx.Focus()

@@ -796,11 +796,11 @@ Public Class LORVATROBrowser
                 ' With no files selected or checked, the whole current directory is deleted
                 ' recursively after the question.
                 If SelectedFiles.Count = 0 Then
-                    Dim d As New msgboxLORVATRO(msgboxLORVATRO.dlg.question, "Do You want really delete " + CurrentDirectory, "Browser")
+                    Dim d As New msgboxLORVATRO(msgboxLORVATRO.dlg.question, "Do You want really delete " + CurrentDirectory, "Browser") : d.ShowDialog()
                     If d.DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
                     System.IO.Directory.Delete(CurrentDirectory, True)
                 Else
-                    Dim d As New msgboxLORVATRO(msgboxLORVATRO.dlg.question, "Do you want really delete selected files?", "Browser")
+                    Dim d As New msgboxLORVATRO(msgboxLORVATRO.dlg.question, "Do you want really delete selected files?", "Browser") : d.ShowDialog()
                     If d.DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
                     aFolderOrFiles = SelectedFiles
                     Dim ii As Integer
@@ -824,7 +824,7 @@ Public Class LORVATROBrowser
         ElseIf MODE = eMODE.FTP Then
             aFolderOrFiles = SelectedFiles
             If aFolderOrFiles.Count = 0 Then
-                Dim d As New msgboxLORVATRO(msgboxLORVATRO.dlg.question, "Do you want really delete " + CurrentDirectory, "Browser")
+                Dim d As New msgboxLORVATRO(msgboxLORVATRO.dlg.question, "Do you want really delete " + CurrentDirectory, "Browser") : d.ShowDialog()
                 If d.DialogResult = Windows.Forms.DialogResult.No Then Exit Sub
                 RaiseEvent LORVATROBrowserDeleteFolder(CurrentDirectory)
             Else
@@ -1073,7 +1073,7 @@ Public Class LORVATROBrowser
         wsdl = UCase(wsdl)
         ' Any extension containing WSDL, in any case, is accepted.
         If wsdl.IndexOf("WSDL") = -1 Then
-            Dim ms As New msgboxLORVATRO(msgboxLORVATRO.dlg.exclamation, "Select wsdl file.", "")
+            Dim ms As New msgboxLORVATRO(msgboxLORVATRO.dlg.exclamation, "Select wsdl file.", "") : ms.ShowDialog()
             Exit Sub
         Else
             RaiseEvent ImportWSDL(Me.CurrentFile, True)

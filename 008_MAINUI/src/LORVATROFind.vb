@@ -166,7 +166,7 @@ Public Class LORVATROFind
         ' If the chosen path no longer exists, an error box is shown and the previous value is
         ' kept.
         If Not System.IO.File.Exists(OpenFileDialog.FileName) Then
-            Dim m As New msgboxLORVATRO(msgboxLORVATRO.dlg.err, "File doesn´t exists.", "File is missing")
+            Dim m As New msgboxLORVATRO(msgboxLORVATRO.dlg.err, "File doesn´t exists.", "File is missing") : m.ShowDialog()
         Else
             Me.FileName = OpenFileDialog.FileName
             Me.txtFind.Text = Me.FileName
