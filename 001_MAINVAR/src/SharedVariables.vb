@@ -127,8 +127,8 @@ Public Class SharedVariables
             Dim dr As DataRow
             Dim ds As New DataSet
             ' Only the first row of the first table in the file is used.
-            If System.IO.File.Exists(pApplicationDir & "config\registration.xml") = True Then
-                ds.ReadXml(pApplicationDir & "config\registration.xml")
+            If System.IO.File.Exists(ApplicationDir & "config\registration.xml") = True Then
+                ds.ReadXml(ApplicationDir & "config\registration.xml")
                 Dim dt As DataTable = ds.Tables.Item(0)
                 dr = ds.Tables.Item(0).Rows(0)
                 Try
@@ -273,8 +273,8 @@ Public Class SharedVariables
         Get
             Dim dr As DataRow
             Dim ds As New DataSet
-            If System.IO.File.Exists(pApplicationDir & "config\registration.xml") = True Then
-                ds.ReadXml(pApplicationDir & "config\registration.xml")
+            If System.IO.File.Exists(ApplicationDir & "config\registration.xml") = True Then
+                ds.ReadXml(ApplicationDir & "config\registration.xml")
                 Dim dt As DataTable = ds.Tables.Item(0)
                 dr = ds.Tables.Item(0).Rows(0)
                 Try
