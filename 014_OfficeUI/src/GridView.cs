@@ -14,8 +14,8 @@ namespace Office.UI
     using System.Text;
     using MAIN.UI;
     using MAIN.VAR;
+    using SharedVariables = MAIN.VAR.SharedVariables;
 
-    using O.STORAGE.CODEBOOK.CODEBOOK;
     #endregion
 
 
@@ -268,7 +268,7 @@ namespace Office.UI
 
                 this.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.DisplayedCells;
                 this.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.DisplayedCells;
-                if (EPOcolors.ColorSchema != EPOcolors.eColorSchema.NEW_YORK)
+                if (EPOcolors.ColorSchema != EPOcolors.eColorSchema.EPOBLACK)
                 {
                     this.BackgroundColor = System.Drawing.Color.Gainsboro;
                 }
@@ -376,7 +376,7 @@ namespace Office.UI
             }
             catch (Exception ex)
             {
-                MAIN.UI.MessageBox.Show(ex.Message, msgboxLORVATRO.dlg.Exclamation);
+                MAIN.UI.MessageBox.Show(ex.Message, msgboxLORVATRO.dlg.exclamation);
                 return false;
             }
 
@@ -411,7 +411,7 @@ namespace Office.UI
             }
             catch (Exception ex)
             {
-                MAIN.UI.MessageBox.Show(ex.Message, msgboxLORVATRO.dlg.Exclamation);
+                MAIN.UI.MessageBox.Show(ex.Message, msgboxLORVATRO.dlg.exclamation);
             }
         } // OpenExcel
 
@@ -620,6 +620,7 @@ namespace Office.UI
                     {
                         OnPlus(sender, e);
                     }
+                    if (OnIns != null) OnIns(sender, e);
                 }
                 //DELETE - zmaza zaznam
                 else if (e.KeyCode == Keys.Delete)
@@ -628,6 +629,7 @@ namespace Office.UI
                     {
                         OnMinus(sender, e);
                     }
+                    if (OnDel != null) OnDel(sender, e);
                 }
 
                 else if (e.Modifiers == Keys.Control && e.KeyCode == Keys.V)

@@ -284,7 +284,7 @@ namespace Office.UI
                                 // from its template path without an audit entry.
                                 if (Name_Osoba.Length > 0 && ID_Osoba > 0)
                                 {
-                                    string newDestination = Directory + "\\" + Name_Osoba + "_" + System.IO.Path.GetFileNameWithoutExtension(ReportName) + "_" + Utils.AktualnyDatum() + "_" + System.IO.Path.GetExtension(ReportName);
+                                    string newDestination = Directory + "\\" + Name_Osoba + "_" + System.IO.Path.GetFileNameWithoutExtension(ReportName) + "_" + O.PRINT.Utils.AktualnyDatum() + "_" + System.IO.Path.GetExtension(ReportName);
                                     // The copy name is built as person_template_date_ext;
                                     // GetExtension already starts with a dot, so the name ends in
                                     // "_.rtf" style, and the same person, template and date
@@ -335,7 +335,7 @@ namespace Office.UI
                                 if (Name_Osoba.Length > 0 && ID_Osoba > 0)
                                 {
                                     // Same naming and overwrite rule as in the branch above.
-                                    string newDestination = Directory + "\\" + Name_Osoba + "_" + System.IO.Path.GetFileNameWithoutExtension(ReportName) + "_" + Utils.AktualnyDatum() + "_" + System.IO.Path.GetExtension(ReportName);
+                                    string newDestination = Directory + "\\" + Name_Osoba + "_" + System.IO.Path.GetFileNameWithoutExtension(ReportName) + "_" + O.PRINT.Utils.AktualnyDatum() + "_" + System.IO.Path.GetExtension(ReportName);
                                     System.IO.File.Copy(ReportName, newDestination, true);
                                     ReportName = newDestination;
                                     O.STORAGE.CORE.CCORE.CMETA_AUDIT ea = new O.STORAGE.CORE.CCORE.CMETA_AUDIT();

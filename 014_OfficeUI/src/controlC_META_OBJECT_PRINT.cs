@@ -8,7 +8,6 @@ using MAIN.VAR;
 using O.STORAGE.CORE;
 using O.SS;
 using O.STORAGE.CODEBOOK;
-using O.STORAGE.CORE.CAPP;
 using System.IO;
 using System.Diagnostics;
 using MessageBox = MAIN.UI.MessageBox;

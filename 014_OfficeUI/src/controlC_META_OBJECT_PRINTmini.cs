@@ -335,7 +335,7 @@ namespace Office.UI
                     }
                     catch (Exception ex)
                     {
-                        MAIN.UI.MessageBox.Show(ex.Message, MAIN.UI.msgboxLORVATRO.dlg.Ok);
+                        MAIN.UI.MessageBox.Show(ex.Message, MAIN.UI.msgboxLORVATRO.dlg.OK);
                     }
 
                 }
@@ -413,7 +413,7 @@ namespace Office.UI
                 {
                     // An IOException on one file shows a message and the loop goes on to the next
                     // file. Any other exception type propagates out of the handler.
-                    MAIN.UI.MessageBox.Show("Failed to perform the specified operation:\n\n", MAIN.UI.msgboxLORVATRO.dlg.Ok);
+                    MAIN.UI.MessageBox.Show("Failed to perform the specified operation:\n\n", MAIN.UI.msgboxLORVATRO.dlg.OK);
                 }
             }
             LoadData();
@@ -490,7 +490,7 @@ namespace Office.UI
             }
             catch (Exception)
             {
-                MAIN.UI.MessageBox.Show("Nič nenájdené", MAIN.UI.msgboxLORVATRO.dlg.Ok);
+                MAIN.UI.MessageBox.Show("Nič nenájdené", MAIN.UI.msgboxLORVATRO.dlg.OK);
             }
         }
     }

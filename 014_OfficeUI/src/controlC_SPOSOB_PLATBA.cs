@@ -139,7 +139,7 @@ namespace Office.UI
       // Calling this refreshes pID from the current row before the prompt, so the delete targets
       // the row on screen.
       epOgrid1_CurrentCellChanged(null, null);
-      DialogResult result = MAIN.UI.MessageBox.Show("Chcete zmazať záznam?", msgboxLORVATRO.dlg.Question);
+      DialogResult result = MAIN.UI.MessageBox.Show("Chcete zmazať záznam?", msgboxLORVATRO.dlg.question);
       if (result == DialogResult.Cancel)
       { }
       else

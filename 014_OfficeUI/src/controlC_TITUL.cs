@@ -172,7 +172,7 @@ namespace Office.UI
             this.POZN2 = new DataGridViewTextBoxColumn();
             this.POZN3 = new DataGridViewTextBoxColumn();
             this.POZN4 = new DataGridViewTextBoxColumn();
-            this.epOgrid1.BeginInit();
+            ((System.ComponentModel.ISupportInitialize)(this.epOgrid1)).BeginInit();
             base.SuspendLayout();
             this.controlDatabase1.BackColor = Color.FromArgb(0xd7, 0xd7, 0xd7);
             this.controlDatabase1.Location = new Point(3, 3);
@@ -298,7 +298,7 @@ namespace Office.UI
             base.Name = "controlC_TITUL";
             base.Size = new Size(0x347, 366);
             base.Load += new EventHandler(this.controlC_TITUL_Load);
-            this.epOgrid1.EndInit();
+            ((System.ComponentModel.ISupportInitialize)(this.epOgrid1)).EndInit();
             base.ResumeLayout(false);
         }
 

@@ -342,14 +342,12 @@ namespace Office.UI
             this.epOgrid1.SelectionMode = DataGridViewSelectionMode.FullRowSelect;
             this.epOgrid1.Size = new Size(820, 277);
             this.epOgrid1.TabIndex = 40;
-            this.epOgrid1.OnPlus += new Plus(this.controlDatabase1_OnPlus);
             this.epOgrid1.CellBeginEdit += new DataGridViewCellCancelEventHandler(this.epOgrid1_CellBeginEdit);
             this.epOgrid1.KeyDown += new KeyEventHandler(this.epOgrid1_KeyDown);
             this.epOgrid1.OnRefresh += new Refresh(this.controlDatabase1_OnRefresh);
             this.epOgrid1.OnIns += new OnIns(this.epOgrid1_onIns);
             this.epOgrid1.PreviewKeyDown += new PreviewKeyDownEventHandler(this.epOgrid1_PreviewKeyDown);
             this.epOgrid1.CellEndEdit += new DataGridViewCellEventHandler(this.epOgrid1_CellEndEdit);
-            this.epOgrid1.OnMinus += new Minus(this.controlDatabase1_OnMinus);
             this.epOgrid1.CellValueChanged += new DataGridViewCellEventHandler(this.epOgrid1_CellValueChanged);
             this.epOgrid1.OnDel += new OnDel(this.epOgrid1_onDel);
             this.epOgrid1.CurrentCellChanged += new EventHandler(this.epOgrid1_CurrentCellChanged);

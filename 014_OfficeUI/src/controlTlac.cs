@@ -204,7 +204,7 @@ namespace Office.UI
             DataGridViewCellStyle style3 = new DataGridViewCellStyle();
             DataGridViewCellStyle style4 = new DataGridViewCellStyle();
             this.epOgrid1 = new GridView();
-            this.epOgrid1.BeginInit();
+            ((System.ComponentModel.ISupportInitialize)(this.epOgrid1)).BeginInit();
             base.SuspendLayout();
             this.epOgrid1.AllowUserToAddRows = false;
             this.epOgrid1.AllowUserToDeleteRows = false;
@@ -269,7 +269,7 @@ namespace Office.UI
             base.Name = "controlTlac";
             base.Size = new Size(0x1b6, 0xce);
             base.Load += new EventHandler(this.controlC_TITUL_Load);
-            this.epOgrid1.EndInit();
+            ((System.ComponentModel.ISupportInitialize)(this.epOgrid1)).EndInit();
             base.ResumeLayout(false);
         }
     }

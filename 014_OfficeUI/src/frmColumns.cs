@@ -7,6 +7,8 @@ namespace Office.UI
   using MAIN.UI;
   using System.Collections;
   using O.STORAGE.CORE;
+  using SharedVariables = O.STORAGE.CORE.SharedVariables;
+  using CCORE = O.STORAGE.CORE.CCORE;
 
   public class frmColumns : frmUI
   {

@@ -7,8 +7,6 @@ using O.PRINT;
 using O.SS;
 using O.STORAGE;
 using O.STORAGE.CORE.CCORE;
-using O.STORAGE.CORE.META_CLASS;
-using O.STORAGE.CODEBOOK_CLASS;
 using O.STORAGE.CODEBOOK;
 using Office.UI;
 
@@ -632,7 +630,7 @@ namespace Office.UI
 
         private void btnVykonaj_myClick(object sender, EventArgs e)
         {
-            DialogResult dr = MAIN.UI.MessageBox.Show("Pozor nebezpečná operácia, len po dohodnutí zo správcom systému!", MAIN.UI.msgboxLORVATRO.dlg.Exclamation);
+            DialogResult dr = MAIN.UI.MessageBox.Show("Pozor nebezpečná operácia, len po dohodnutí zo správcom systému!", MAIN.UI.msgboxLORVATRO.dlg.question);
             // Decryption only runs on a Yes answer. It works on the table last loaded by
             // btnDo_myClick, using the table and index names typed in the group box.
             if (dr == DialogResult.Yes)
@@ -650,15 +648,15 @@ namespace Office.UI
             // Both the table name and the primary index name are required before saving.
             if (txtTabulka.Text == "")
             {
-                MAIN.UI.MessageBox.Show("Nie je názov tabuľky!", MAIN.UI.msgboxLORVATRO.dlg.Exclamation);
+                MAIN.UI.MessageBox.Show("Nie je názov tabuľky!", MAIN.UI.msgboxLORVATRO.dlg.exclamation);
                 return;
             }
             if (txtIndex.Text == "")
             {
-                MAIN.UI.MessageBox.Show("Nie je názov indexu primárneho!", MAIN.UI.msgboxLORVATRO.dlg.Exclamation);
+                MAIN.UI.MessageBox.Show("Nie je názov indexu primárneho!", MAIN.UI.msgboxLORVATRO.dlg.exclamation);
                 return;
             }
-            Utils u = new Utils(Utils.eAction.Barcode);
+            O.PRINT.Utils u = new O.PRINT.Utils(O.PRINT.Utils.eAction.Barcode);
             u.SaveTableMDB(myTable, txtTabulka.Text, "", txtIndex.Text, true, true, true);                        
         }
 

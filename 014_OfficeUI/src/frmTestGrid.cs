@@ -2,6 +2,7 @@ namespace Office.UI
 {
     using MAIN.UI;
     using MAIN.VAR;
+    using SharedVariables = MAIN.VAR.SharedVariables;
     using System;
     using System.ComponentModel;
     using System.Data;
@@ -139,7 +140,7 @@ namespace Office.UI
             this.btnCancel = new MAIN.UI.EPObutton();
             this.linkSave = new LinkLabel();
             this.gridView1 = new GridView();
-            this.gridView1.BeginInit();
+            ((System.ComponentModel.ISupportInitialize)(this.gridView1)).BeginInit();
             base.SuspendLayout();
             this.btnSave.Anchor = AnchorStyles.Right | AnchorStyles.Bottom;
             this.btnSave.BackColor = Color.FromArgb(0xd7, 0xd7, 0xd7);
@@ -257,7 +258,7 @@ namespace Office.UI
             base.Controls.SetChildIndex(this.btnSave, 0);
             base.Controls.SetChildIndex(this.btnCancel, 0);
             base.Controls.SetChildIndex(this.linkSave, 0);
-            this.gridView1.EndInit();
+            ((System.ComponentModel.ISupportInitialize)(this.gridView1)).EndInit();
             base.ResumeLayout(false);
             base.PerformLayout();
         }
