@@ -13,6 +13,7 @@ Public Class frmMain
         Me.Controls.Add(Menu)
         Me.MainMenuStrip = Menu
         AddUIEntries()
+        AddOfficeEntries()
         ' area entries
     End Sub
 
