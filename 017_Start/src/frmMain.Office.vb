@@ -9,17 +9,22 @@ Partial Class frmMain
     ''' </summary>
     Private Sub AddOfficeEntries()
         AddMenu("Office",
-            "Pomery", Sub() Host(New controlC_POMER, "Pomery").Show(),
-            "Spôsoby platby", Sub() Host(New controlC_SPOSOB_PLATBA, "Spôsoby platby").Show(),
-            "Tituly", Sub() Host(New controlC_TITUL, "Tituly").Show(),
-            "Krajiny", Sub() Host(New controlCountryZoznam, "Krajiny").Show(),
-            "Konštantné symboly", Sub() Host(New controlKS, "Konštantné symboly").Show(),
-            "Tlač konštantného symbolu", Sub() PrintKS(),
-            "Tlačové šablóny", Sub() Host(New controlC_META_OBJECT_PRINT, "Tlačové šablóny").Show(),
-            "Tlačové šablóny (mini)", Sub() Host(New controlC_META_OBJECT_PRINTmini, "Tlačové šablóny").Show(),
-            "SQL konzola", Sub() Call New frmDBMSTable().Show(),
-            "Poznámky", Sub() ShowNotes())
+            "Pomery", Act(Sub() Host(New controlC_POMER, "Pomery").Show()),
+            "Spôsoby platby", Act(Sub() Host(New controlC_SPOSOB_PLATBA, "Spôsoby platby").Show()),
+            "Tituly", Act(Sub() Host(New controlC_TITUL, "Tituly").Show()),
+            "Krajiny", Act(Sub() Host(New controlCountryZoznam, "Krajiny").Show()),
+            "Konštantné symboly", Act(Sub() Host(New controlKS, "Konštantné symboly").Show()),
+            "Tlač konštantného symbolu", Act(Sub() PrintKS()),
+            "Tlačové šablóny", Act(Sub() Host(New controlC_META_OBJECT_PRINT, "Tlačové šablóny").Show()),
+            "Tlačové šablóny (mini)", Act(Sub() Host(New controlC_META_OBJECT_PRINTmini, "Tlačové šablóny").Show()),
+            "SQL konzola", Act(Sub() Call New frmDBMSTable().Show()),
+            "Poznámky", Act(Sub() ShowNotes()))
     End Sub
+
+    ''' <summary>Types a lambda as Action for AddMenu.</summary>
+    Private Shared Function Act(ByVal a As Action) As Action
+        Return a
+    End Function
 
     ''' <summary>Prints the last constant symbol through the templates of object "controlKS".</summary>
     Private Sub PrintKS()
