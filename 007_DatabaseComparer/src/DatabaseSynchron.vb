@@ -202,7 +202,7 @@ Public Class DatabaseSynchron
                     If Not Loccol Is Nothing Then
                         If Remcol.ColumnName = Loccol.ColumnName Then    'must do it
                             ' The comparison looks at the type name only, not at ColumnLen.
-                            If Remcol.ColumnType <> Loccol.ColumnType Then varchartype = True  'do it
+                            varchartype = (Remcol.ColumnType <> Loccol.ColumnType)  'do it
                             If varchartype Then
                                 If Remcol.ColumnLen > -1 Then
                                     ' For example, VARCHAR with length 50 gives "ALTER TABLE T

@@ -1,3 +1,4 @@
+Namespace Global.O.VAR
 ''' <summary>
 ''' CompareIndexes makes a unique index only for Primary. Every other value gets a plain index.
 ''' </summary>
@@ -7,3 +8,4 @@ Public Enum eIndexType
     Fulltext = 2
     Unique = 3
 End Enum
+End Namespace

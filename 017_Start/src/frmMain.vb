@@ -14,6 +14,7 @@ Public Class frmMain
         Me.MainMenuStrip = Menu
         AddUIEntries()
         AddOfficeEntries()
+        AddComparerEntries()
         ' area entries
     End Sub
 
