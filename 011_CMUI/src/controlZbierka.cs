@@ -422,20 +422,20 @@ namespace CM.UI
                 // resource set raises an exception, which the catch shows in a message box,
                 // leaving the Slovak designer texts in place.
                 rm = new ResourceManager("CM.UI.cmUI", typeof(controlZbierka).Assembly);
-                lblKv.Text = rm.GetString("lblKv", SharedVariables.Culture);
-                lblValid.Text = rm.GetString("lblValid", SharedVariables.Culture);
-                lblPocet.Text = rm.GetString("lblPocet", SharedVariables.Culture);
-                lblAktualPrice.Text = rm.GetString("lblAktualPrice", SharedVariables.Culture);
-                lblPrice.Text = rm.GetString("lblPrice", SharedVariables.Culture);
-                lblDate.Text = rm.GetString("lblDate", SharedVariables.Culture);
-                lblPreviousOwner.Text = rm.GetString("lblPreviousOwner", SharedVariables.Culture);
-                lblCountr.Text = rm.GetString("lblCountr", SharedVariables.Culture);
-                lblPozn.Text = rm.GetString("lblPozn", SharedVariables.Culture);
-                lblInfo.Text = rm.GetString("lblInfo", SharedVariables.Culture);
+                lblKv.Text = rm.GetString("lblKv", MAIN.VAR.SharedVariables.Culture);
+                lblValid.Text = rm.GetString("lblValid", MAIN.VAR.SharedVariables.Culture);
+                lblPocet.Text = rm.GetString("lblPocet", MAIN.VAR.SharedVariables.Culture);
+                lblAktualPrice.Text = rm.GetString("lblAktualPrice", MAIN.VAR.SharedVariables.Culture);
+                lblPrice.Text = rm.GetString("lblPrice", MAIN.VAR.SharedVariables.Culture);
+                lblDate.Text = rm.GetString("lblDate", MAIN.VAR.SharedVariables.Culture);
+                lblPreviousOwner.Text = rm.GetString("lblPreviousOwner", MAIN.VAR.SharedVariables.Culture);
+                lblCountr.Text = rm.GetString("lblCountr", MAIN.VAR.SharedVariables.Culture);
+                lblPozn.Text = rm.GetString("lblPozn", MAIN.VAR.SharedVariables.Culture);
+                lblInfo.Text = rm.GetString("lblInfo", MAIN.VAR.SharedVariables.Culture);
             }
             catch (System.Exception ex)
             {
-                MAIN.UI.MessageBox.Show(ex.Message, msgboxLORVATRO.dlg.Ok);
+                MAIN.UI.MessageBox.Show(ex.Message, msgboxLORVATRO.dlg.information);
             }
         }
         /// <summary>
@@ -810,7 +810,7 @@ namespace CM.UI
             }
             catch (System.Exception ex)
             {
-                MAIN.UI.MessageBox.Show(ex.Message, msgboxLORVATRO.dlg.Ok);
+                MAIN.UI.MessageBox.Show(ex.Message, msgboxLORVATRO.dlg.information);
             }
         }
         /// <summary>
@@ -855,7 +855,7 @@ namespace CM.UI
             }
             catch (System.Exception ex)
             {
-                MAIN.UI.MessageBox.Show(ex.Message, msgboxLORVATRO.dlg.Ok);
+                MAIN.UI.MessageBox.Show(ex.Message, msgboxLORVATRO.dlg.information);
             }
         }
 

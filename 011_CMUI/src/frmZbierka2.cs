@@ -32,8 +32,8 @@ namespace CM.UI
 			rm = new System.Resources.ResourceManager("CM.UI.cmUI", typeof(frmZbierka2).Assembly);
 	
 			// adjust culture
-			this.Text = rm.GetString("frmZbierka2", SharedVariables.Culture);
-			this.btnCancel.Caption  = rm.GetString("btnCancel", SharedVariables.Culture);
+			this.Text = rm.GetString("frmZbierka2", MAIN.VAR.SharedVariables.Culture);
+			this.btnCancel.Caption  = rm.GetString("btnCancel", MAIN.VAR.SharedVariables.Culture);
 		}
 	
 		private void btnClose_myClick(object sender, System.EventArgs e)

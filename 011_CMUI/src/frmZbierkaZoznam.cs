@@ -24,9 +24,9 @@ namespace CM.UI
 
 			rm = new System.Resources.ResourceManager("CM.UI.cmUI", typeof(frmZbierkaZoznam).Assembly);
 	
-			btnOK.Caption = rm.GetString("btnOK", SharedVariables.Culture);
-			btnCancel.Caption  = rm.GetString("btnCancel", SharedVariables.Culture);
-			this.Text = rm.GetString("frmZbierkaZoznam", SharedVariables.Culture);
+			btnOK.Caption = rm.GetString("btnOK", MAIN.VAR.SharedVariables.Culture);
+			btnCancel.Caption  = rm.GetString("btnCancel", MAIN.VAR.SharedVariables.Culture);
+			this.Text = rm.GetString("frmZbierkaZoznam", MAIN.VAR.SharedVariables.Culture);
 		}
 		
 		public  int IdMoney 
