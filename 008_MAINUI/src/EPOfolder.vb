@@ -129,7 +129,7 @@ Public Class EPOfolder
             AfterLoad()
         End If
     End Sub
-    Private Sub DrivesList_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DrivesList_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DriveList1.SelectedIndexChanged
 
         If pMode = eMODE.local Then
             Try
@@ -202,9 +202,9 @@ Public Class EPOfolder
 
         If pMode = eMODE.local Then
             ShowAllDrives()
-            driv = System.Environment.SystemDirectory.Substring(0, 2)
-            ' IndexOf gives -1 when no item equals driv exactly, and setting -1 clears the
-            ' selection.
+            ' The root of the current directory, shaped like the items ("C:\", "/"); the system
+            ' directory is empty under Mono. Selecting it fills the tree.
+            driv = Path.GetPathRoot(System.Environment.CurrentDirectory)
             DriveList1.SelectedIndex = DriveList1.Items.IndexOf(driv)
         ElseIf pMode = eMODE.FTP Then
             DriveList1.Items.Clear()
@@ -629,7 +629,7 @@ Public Class EPOfolder
             Debug.WriteLine(Err.Description)
         End Try
     End Sub
-    Private Sub btnCreateFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCreateFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EpObutton2.myClick
         CreateFolder()
     End Sub
     ''' <summary>
@@ -668,7 +668,7 @@ Public Class EPOfolder
         Delete()
     End Sub
 
-    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EpObutton1.myClick
         Delete()
     End Sub
     ''' <summary>

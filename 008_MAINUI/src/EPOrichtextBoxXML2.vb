@@ -894,7 +894,8 @@ Public Class EPOrichtextBoxXML2
             Else
                 rtx2.Text = rtx.Text
                 rtx.Text = ""
-                If pFileName1 IsNot Nothing Then pFileName2 = pFileName1 ' pfileName1 the file to send becomes the input file
+                ' pfileName1 the file to send becomes the input file; the output is named after it.
+                If pFileName1 IsNot Nothing Then pFileName2 = pFileName1 : pFileName2_orig = pFileName1
                 ' Without a stylesheet path rtx stays empty until one is chosen.
                 If txtXSLT.TextLength > 0 Then ApplyTransformation(pFileName2, txtXSLT.Text, CreateTransformedName)
 

@@ -36,6 +36,8 @@ Public Class LORVATROBrowser
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        ' The context menu of the folder actions, as EPOfolder has it.
+        Me.ContextMenu = New ContextMenu({New MenuItem("Create directory", AddressOf MenuItem1_Click), New MenuItem("Delete", AddressOf MenuItem2_Click), New MenuItem("-"), New MenuItem("Refresh", AddressOf MenuItem4_Click)})
     End Sub
 
     Public Property Drive() As String
@@ -197,10 +199,10 @@ Public Class LORVATROBrowser
 
         If pMode = eMODE.local Then
             ShowAllDrives()
-            ' The first three characters of the system directory form its drive root. For example,
-            ' "C:\Windows\system32" gives "C:\". Setting SelectedIndex raises
-            ' SelectedIndexChanged, which fills the tree and the file list.
-            Dim currdrive As String = Environment.SystemDirectory.Substring(0, 3)
+            ' The root of the current directory, e.g. "C:\" or "/" (the system directory is empty
+            ' under Mono). Setting SelectedIndex raises SelectedIndexChanged, which fills the tree
+            ' and the file list.
+            Dim currdrive As String = IO.Path.GetPathRoot(Environment.CurrentDirectory)
             DrivesList1.SelectedIndex = DrivesList1.Items.IndexOf(currdrive)
         ElseIf pMode = eMODE.FTP Then
             DrivesList1.Items.Clear()

@@ -107,7 +107,7 @@ Public Class LORVATROMaskedTextBoxRC
         Me.DrawElipse(pColor, pRatio, 0)
     End Sub
 
-    Private Sub TextBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox.Enter
         Me.Active = True
     End Sub
 
@@ -127,7 +127,7 @@ Public Class LORVATROMaskedTextBoxRC
         End Set
     End Property
 
-    Private Sub TextBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox.Leave
         Me.UnActive()
     End Sub
     ''' <summary>

@@ -105,7 +105,7 @@ Public Class LORVATROMaskedTextBoxTel
         Me.DrawElipse(pColor, pRatio, 0)
     End Sub
 
-    Private Sub TextBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox.Enter
         Me.Active = True
     End Sub
 
@@ -125,7 +125,7 @@ Public Class LORVATROMaskedTextBoxTel
         End Set
     End Property
 
-    Private Sub TextBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox.Leave
         Me.UnActive()
     End Sub
     ''' <summary>

@@ -99,7 +99,7 @@ Public Class LORVATROMaskedTime
     'Métodos exclusivos de LORVATROControls
     'Estados
 
-    Private Sub TextBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox.Enter
         Active = True
     End Sub
     Public Property Active() As Boolean
@@ -117,7 +117,7 @@ Public Class LORVATROMaskedTime
         End Set
     End Property
 
-    Private Sub TextBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox.Leave
         UnActive()
     End Sub
     Private Sub UnActive()

@@ -1,7 +1,54 @@
+Imports MAIN.UI
+
 Partial Class frmMain
 
     ''' <summary>The jobs of MAIN.UI (008).</summary>
     Private Sub AddUIEntries()
+        Dim appDir As String = Global.MAIN.VAR.SharedVariables.ApplicationDir
+        ' The folder controls keep their tree state in <AppPath>config\<Name>.xml.
+        IO.Directory.CreateDirectory(appDir & "config")
+        AddMenu("Tools",
+            "XML editor", New Action(Sub() XmlEditorWindow().Show()),
+            "Folder browser", New Action(Sub() Host(New LORVATROBrowser With {.Name = "LORVATROBrowser1", .AppPath = appDir}, "Folder browser").Show()),
+            "Folder tree", New Action(Sub() Host(New EPOfolder With {.Name = "EPOfolder1", .AppPath = appDir}, "Folder tree", 340, 380).Show()),
+            "Find in XML editor", New Action(Sub() Call New frmFind("rtxtXMLEditor").Show()),
+            "Status", New Action(Sub()
+                          Dim s As New frmStatus With {.LORVATRO1 = "Status", .LORVATRO2 = Now.ToString(), .TimeOut = 3000, .TimeOutText = "closed"}
+                          s.Show()
+                          s.Start()
+                      End Sub),
+            "Info", New Action(Sub()
+                        Dim i As New frmInfo With {.myPosition = New Point(Me.Left + 40, Me.Top + 60)}
+                        i.Show()
+                        i.Info = "MAIN.UI " & Application.ProductVersion
+                    End Sub),
+            "Input controls", New Action(Sub() InputWindow().Show()))
     End Sub
+
+    ''' <summary>The XML editor hosted in a window, with Open; Save, Save As, XSLT and Find sit in its own menu.</summary>
+    Private Function XmlEditorWindow() As Form
+        Dim ed As New EPOrichtextBoxXML2 With {.Name = "rtxtXMLEditor"}
+        Dim f As Form = Host(ed, "XML editor")
+        Dim m As New MenuStrip
+        m.Items.Add("Open XML...", Nothing, Sub(s, e) ed.Loads())
+        f.Controls.Add(m)
+        Return f
+    End Function
+
+    ''' <summary>The numeric box and the masked boxes on one form.</summary>
+    Private Function InputWindow() As Form
+        Dim f As New Form With {.Text = "Input controls", .Size = New Size(360, 260)}
+        Dim boxes() As Control = {New EPOnumbox, New LORVATROMaskedTextBoxRC, New LORVATROMaskedTextBoxTel,
+                                  New LORVATROMaskedTextBoxSuma, New LORVATROMaskedTime}
+        Dim captions() As String = {"Number", "ID number", "Phone", "Amount", "Time"}
+        For i As Integer = 0 To boxes.Length - 1
+            f.Controls.Add(New Label With {.Text = captions(i), .Location = New Point(16, 20 + i * 36), .AutoSize = True})
+            boxes(i).Location = New Point(120, 16 + i * 36)
+            boxes(i).Size = New Size(160, 20)
+            boxes(i).Name = "box" & i
+            f.Controls.Add(boxes(i))
+        Next
+        Return f
+    End Function
 
 End Class
