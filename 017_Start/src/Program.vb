@@ -17,6 +17,11 @@ Public Class Program
         Global.MAIN.VAR.SharedVariables.Argument = String.Join(" ", args)
         Global.MAIN.UI.EPOcolors.ColorSchema = Global.MAIN.UI.EPOcolors.eColorSchema.EPOBLUE
         ' data layer
+        Global.O.VAR.SharedVariables.DesignMode = False
+        Global.O.VAR.SharedVariables.Mode = Global.O.VAR.eMode.Mixed
+        Global.O.VAR.Connect.ConnectionStringServer = New Global.LoginDBMS.cLoadConnString().LoadConnectionString(frmMain.SettingsFile)
+        Dim online As Boolean
+        Global.O.VAR.Connect.OpenConnectionServer(online)
         ' licence gate
         Application.Run(New frmMain)
     End Sub

@@ -15,6 +15,7 @@ Public Class frmMain
         AddUIEntries()
         AddOfficeEntries()
         AddComparerEntries()
+        AddDataEntries()
         ' area entries
     End Sub
 
