@@ -29,6 +29,9 @@ Public Class LORVATROFind
         OpenFolder
         OpenFile
         SaveFile
+        ' The spellings the option forms use.
+        File = OpenFile
+        Folder = OpenFolder
     End Enum
 
     Public Sub New()

@@ -55,6 +55,7 @@ Public Class frmGenerateCode
         Data.Key2 = comModule.SelectedIndex Mod 23
 
         d = New msgboxLORVATRO(msgboxLORVATRO.dlg.Informace, "Decripted licence code:" + vbNewLine + Data.Decrypt, "")
+        d.ShowDialog()
 
     End Sub
 
@@ -130,6 +131,7 @@ Public Class frmGenerateCode
         HDD.DecryptStr()
 
         b = New msgboxLORVATRO(msgboxLORVATRO.dlg.Informace, "Decompile product code:" + vbNewLine + HDD.DecryptedStr, "")
+        b.ShowDialog()
 
     End Sub
 
@@ -273,6 +275,7 @@ Public Class frmGenerateCode
 
         If Not IO.File.Exists(dlg.FileName) Then
             Dim b As New msgboxLORVATRO(msgboxLORVATRO.dlg.Chyba, "Wrong load file name.", "")
+            b.ShowDialog()
             Return Nothing
         End If
 

@@ -38,7 +38,7 @@ Public Class frmGridRegistration
 
         objArrayList = New ArrayList
         Try
-            oDBCon.ConnectionString = "Provider=SQLOLEDB;Data Source=203.0.113.10;Initial Catalog=LORVATRO;User Id=LORVATRO;Password=<password>;"
+            oDBCon.ConnectionString = "Provider=SQLOLEDB;Data Source=" & My.Settings.RegistrationServer & ";Initial Catalog=LORVATRO;User Id=LORVATRO;Password=<password>;"
 
             oDBCon.Open()
             oCmd.Connection = oDBCon
@@ -119,7 +119,7 @@ Public Class frmGridRegistration
         Dim oCmd As OleDbCommand = New OleDbCommand ' command object
 
         Try
-            oDBCon.ConnectionString = "Provider=SQLOLEDB;Data Source=203.0.113.10;Initial Catalog=LORVATRO;User Id=LORVATRO;Password=<password>;"
+            oDBCon.ConnectionString = "Provider=SQLOLEDB;Data Source=" & My.Settings.RegistrationServer & ";Initial Catalog=LORVATRO;User Id=LORVATRO;Password=<password>;"
 
             oDBCon.Open()
             oCmd.Connection = oDBCon

@@ -5,7 +5,16 @@ Public Class myCode
     Public Enum enm
         Encrypt
         Dekrypt
+        ' The spellings the option and licence forms use.
+        CodeIt = Encrypt
+        DeCodeIt = Dekrypt
+        load = Dekrypt
     End Enum
+
+    ''' <summary>Encodes text; the registration values are decoded again with Dekrypt.</summary>
+    Public Shared Function makeCode(ByVal text As String) As String
+        Return makeCode(text, enm.Encrypt)
+    End Function
 
 
     Public Shared Function makeCode(ByVal text As String, ByVal e As enm) As String

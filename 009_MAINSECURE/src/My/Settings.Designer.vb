@@ -12,6 +12,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        ''' <summary>Server of the registrations tables (frmGridRegistration); the program's config file may name another.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("203.0.113.10")> _
+        Public ReadOnly Property RegistrationServer() As String
+            Get
+                Return CType(Me("RegistrationServer"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

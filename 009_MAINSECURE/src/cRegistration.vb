@@ -1,0 +1,18 @@
+''' <summary>
+''' One row of the registrations table, as frmGridRegistration binds it to its grid.
+''' </summary>
+Public Class cRegistration
+    Public Property Name As String
+    Public Property Address As String
+    Public Property City As String
+    Public Property Email As String
+    Public Property LORVATRO1 As String
+    Public Property LORVATRO2 As String
+    Public Property LORVATRO3 As String
+    Public Property Licence As String
+    Public Property Modul As String
+    Public Property Organization As String
+    Public Property Phone As String
+    Public Property Product As String
+    Public Property Zip As String
+End Class
