@@ -1,0 +1,252 @@
+Imports System.IO
+Imports System.Reflection
+Imports MAIN.UI
+Imports Xunit
+
+''' <summary>The jobs of MAIN.UI (008) through its real controls and forms, shown under Xvfb.</summary>
+Public Class UITests
+
+    Private Shared Function Ctl(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return CType(parent.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Raises a protected On... method, as a click or key would.</summary>
+    Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    Private Shared Sub Click(ByVal c As Control)
+        Raise(c, "OnClick", EventArgs.Empty)
+    End Sub
+
+    Private Shared Function Pump(ByVal done As Func(Of Boolean), Optional ByVal ms As Integer = 5000) As Boolean
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While Not done() AndAlso sw.ElapsedMilliseconds < ms
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return done()
+    End Function
+
+    ''' <summary>Answers the next modal window of type T (shown by ShowDialog) with the given action.</summary>
+    Private Shared Sub Answer(Of T As Form)(ByVal act As Action(Of T))
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If TypeOf f Is T AndAlso f.Visible Then
+                                        tm.Stop()
+                                        act(CType(f, T))
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+
+    Private Shared Function Shown(ByVal c As Control) As Form
+        Dim f As New Form With {.Size = New Size(700, 500)}
+        c.Dock = DockStyle.Fill
+        f.Controls.Add(c)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Shared Function TempDir() As String
+        Dim d As String = Path.Combine(Path.GetTempPath(), "uitest_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(d, "config"))
+        Return d
+    End Function
+
+    ''' <summary>Expands the tree from the drive root down to dir and selects its node.</summary>
+    Private Shared Function SelectFolder(ByVal tree As TreeView, ByVal dir As String) As TreeNode
+        Dim nodes As TreeNodeCollection = tree.Nodes
+        Dim n As TreeNode = Nothing
+        For Each part As String In dir.Trim("/"c).Split("/"c)
+            n = nodes.Cast(Of TreeNode).First(Function(x) x.Text = part)
+            n.Expand()
+            nodes = n.Nodes
+        Next
+        tree.SelectedNode = n
+        Return n
+    End Function
+
+    <Fact>
+    Public Sub XmlEditorTransformsWithStylesheetEditedInResultWindowAndSaves()
+        Dim d As String = TempDir()
+        File.WriteAllText(Path.Combine(d, "order.xml"), "<order><item>pen</item></order>")
+        Dim xsl As String = Path.Combine(d, "map.xsl")
+        Dim sheet As String = "<xsl:stylesheet version=""1.0"" xmlns:xsl=""http://www.w3.org/1999/XSL/Transform""><xsl:template match=""/""><r>{0}<xsl:value-of select=""order/item""/></r></xsl:template></xsl:stylesheet>"
+        File.WriteAllText(xsl, String.Format(sheet, "A:"))
+        Dim ed As New EPOrichtextBoxXML2 With {.Name = "rtxtXmlJob"}
+        Using f As Form = Shown(ed)
+            ed.LoadSTREAM1(Path.Combine(d, "order.xml"))
+            ed.XSLT = True
+            ed.Saved(xsl)
+            Dim outFile As String = Path.Combine(d, "order_map.xml")
+            Assert.Contains("<r>A:pen</r>", File.ReadAllText(outFile))
+            Assert.Contains("<r>A:pen</r>", ed.Caption)
+            ' The stylesheet is edited in frmResult; its Save writes it and the editor transforms again.
+            Click(Ctl(Of Control)(ed, "btnEdit"))
+            Dim r As frmResult = Application.OpenForms.OfType(Of frmResult)().Single()
+            Ctl(Of RichTextBox)(r, "rtx").Text = String.Format(sheet, "B:")
+            Click(Ctl(Of Control)(r, "btnSave"))
+            r.Close()
+            Assert.Contains("B:", File.ReadAllText(xsl))
+            Assert.Contains("<r>B:pen</r>", ed.Caption)
+            ' Save writes the result back to its file, Save As to another.
+            Dim rtx As RichTextBox = Ctl(Of RichTextBox)(ed, "rtx")
+            rtx.Text = "<r>edited</r>"
+            rtx.ContextMenuStrip.Items("toolSave").PerformClick()
+            Assert.Contains("<r>edited</r>", File.ReadAllText(outFile))
+            Assert.True(ed.Save1(Path.Combine(d, "copy.xml")))
+            Assert.Contains("<r>edited</r>", File.ReadAllText(Path.Combine(d, "copy.xml")))
+        End Using
+    End Sub
+
+    ''' <summary>Selects dir, creates "made" in it through frmFolderCreate, then deletes dir/old after Yes.</summary>
+    Private Shared Sub FolderJob(ByVal c As Control, ByVal create As Action, ByVal delete As Action)
+        Dim cwd As String = Environment.CurrentDirectory
+        Dim d As String = TempDir()
+        Directory.CreateDirectory(Path.Combine(d, "old"))
+        Try
+            Using f As Form = Shown(c)
+                Dim tree As TreeView = Ctl(Of TreeView)(c, "TreeView1")
+                SelectFolder(tree, d)
+                CallByName(c, "AppPath", CallType.Let, d & "/")
+                Answer(Of frmFolderCreate)(Sub(fc)
+                                               Ctl(Of EPOtextbox)(fc, "txtLorvatroFolder").TextBox.Text = "made"
+                                               Click(Ctl(Of Control)(fc, "btnCreate"))
+                                           End Sub)
+                create()
+                Assert.True(Directory.Exists(Path.Combine(d, "made")))
+                ' The refresh saved the tree state and rebuilt the tree with the new folder.
+                Assert.Contains(d, File.ReadAllText(Path.Combine(d, "config", c.Name & ".xml")))
+                Assert.Equal(d, tree.SelectedNode.Tag)
+                Assert.Contains("made", tree.SelectedNode.Nodes.Cast(Of TreeNode).Select(Function(x) x.Text))
+                SelectFolder(tree, Path.Combine(d, "old"))
+                Answer(Of msgboxLORVATRO)(Sub(m) Click(Ctl(Of Control)(m, "btnOK")))
+                delete()
+                Assert.False(Directory.Exists(Path.Combine(d, "old")))
+            End Using
+        Finally
+            Environment.CurrentDirectory = cwd
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FolderTreeCreatesSavesStateAndDeletesAfterYes()
+        Dim fo As New EPOfolder With {.Name = "EPOfolderJob"}
+        FolderJob(fo, Sub() Click(Ctl(Of Control)(fo, "EpObutton2")), Sub() Click(Ctl(Of Control)(fo, "EpObutton1")))
+    End Sub
+
+    <Fact>
+    Public Sub FolderBrowserCreatesSavesStateAndDeletesAfterYes()
+        Dim br As New LORVATROBrowser With {.Name = "LORVATROBrowserJob"}
+        FolderJob(br, Sub() br.ContextMenu.MenuItems(0).PerformClick(), Sub() br.ContextMenu.MenuItems(1).PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub FolderTreeKeepsFolderWhenDeleteIsAnsweredNo()
+        Dim cwd As String = Environment.CurrentDirectory
+        Dim old As String = Path.Combine(TempDir(), "old")
+        Directory.CreateDirectory(old)
+        Dim fo As New EPOfolder
+        Try
+            Using f As Form = Shown(fo)
+                SelectFolder(Ctl(Of TreeView)(fo, "TreeView1"), old)
+                Answer(Of msgboxLORVATRO)(Sub(m) Click(Ctl(Of Control)(m, "btnCancel")))
+                Click(Ctl(Of Control)(fo, "EpObutton1"))
+                Assert.True(Directory.Exists(old))
+            End Using
+        Finally
+            Environment.CurrentDirectory = cwd
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FindReachesItsEditorAndStatusAndInfoCloseThemselves()
+        Dim ed As New EPOrichtextBoxXML2 With {.Name = "rtxtFindJob", .Caption = "one two one two"}
+        Using f As Form = Shown(ed)
+            Dim ff As New frmFind("rtxtFindJob")
+            ff.Show()
+            Ctl(Of TextBox)(ff, "comFind1").Text = "two"
+            Click(Ctl(Of Control)(ff, "btnLorvaTroFind"))
+            Assert.Equal(4, Ctl(Of RichTextBox)(ed, "rtx").SelectionStart)
+            Click(Ctl(Of Control)(ff, "btnLorvaTroFind"))
+            Assert.Equal(12, Ctl(Of RichTextBox)(ed, "rtx").SelectionStart)
+            ff.Close()
+        End Using
+        Dim closedWith As String = Nothing
+        Dim h As frmStatus.StatusClosedEventHandler = Sub(t) closedWith = t
+        AddHandler frmStatus.StatusClosed, h
+        Dim st As New frmStatus With {.LORVATRO1 = "Saving", .TimeOut = 50, .TimeOutText = "done"}
+        st.Show()
+        st.Start()
+        Assert.True(Pump(Function() st.IsDisposed))
+        RemoveHandler frmStatus.StatusClosed, h
+        Assert.Equal("done", closedWith)
+        Dim inf As New frmInfo With {.myPosition = New Point(30, 40)}
+        inf.Show()
+        inf.Info = "hint"
+        Assert.Equal(New Point(30, 40), inf.Location)
+        Assert.True(Pump(Function() inf.IsDisposed))
+    End Sub
+
+    Private Class NumProbe
+        Inherits EPOnumbox
+        ''' <summary>True when the box refuses the key.</summary>
+        Public Function Press(ByVal c As Char) As Boolean
+            Dim e As New KeyPressEventArgs(c)
+            OnKeyPress(e)
+            Return e.Handled
+        End Function
+    End Class
+
+    Private Shared Function Typed(ByVal box As MaskedTextBox, ByVal keys As String) As String
+        box.Text = ""
+        For Each ch As Char In keys
+            Raise(box, "OnKeyPress", New KeyPressEventArgs(ch))
+        Next
+        Return box.Text
+    End Function
+
+    <Fact>
+    Public Sub InputBoxesTakeOnlyWhatTheirFormatAllows()
+        Dim num As New NumProbe, rc As New LORVATROMaskedTextBoxRC, tel As New LORVATROMaskedTextBoxTel
+        Dim sum As New LORVATROMaskedTextBoxSuma, tm As New LORVATROMaskedTime
+        Using f As New Form
+            f.Controls.AddRange(New Control() {num, rc, tel, sum, tm})
+            f.Show()
+            Assert.True(num.Press("x"c))
+            Assert.True(num.Press("."c)) ' "0.00" has its point already
+            Assert.False(num.Press("7"c))
+            num.TextBox.Text = "1.239"
+            Raise(num.TextBox, "OnKeyUp", New KeyEventArgs(Keys.D9))
+            Assert.Equal("1.23", num.Caption)
+            Assert.Equal("800101¤1234", Typed(rc.TextBox, "800101x1234"))
+            Assert.True(rc.TextBox.MaskFull)
+            Assert.Equal("0 905 123 456", Typed(tel.TextBox, "09a05123456"))
+            Typed(sum.TextBox, "15x00")
+            Assert.Equal("1500", sum.Caption)
+            Assert.Equal("12:30", Typed(tm.TextBox, "12b30"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MaskedBoxIsActiveWhileItHasTheFocus()
+        Dim tel As New LORVATROMaskedTextBoxTel, tm As New LORVATROMaskedTime With {.Top = 40}
+        Using f As New Form
+            f.Controls.AddRange(New Control() {tel, tm})
+            f.Show()
+            tel.TextBox.Focus()
+            Application.DoEvents()
+            Assert.True(tel.Active)
+            tm.TextBox.Focus()
+            Application.DoEvents()
+            Assert.False(tel.Active)
+            Assert.True(tm.Active)
+        End Using
+    End Sub
+
+End Class
