@@ -1,6 +1,7 @@
 Imports System.IO
 Imports MAIN.UI
 Imports MAIN.VAR
+Imports MAIN.VAR.SharedVariables
 
 Public Class EPOlicense
 
@@ -182,6 +183,7 @@ Public Class EPOlicense
                     readfile.Close()
                     fs.Close()
                     Dim mber As New msgboxLORVATRO(msgboxLORVATRO.dlg.Err, "Wrong reading", ApplicationName)
+                    mber.ShowDialog()
                     Return False
                 End If
                 x = x + 1

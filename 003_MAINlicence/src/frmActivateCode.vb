@@ -57,14 +57,16 @@ Public Class frmActivateCode
 
             sw = Nothing
             s = System.Environment.SystemDirectory & "\" & MAIN.VAR.SharedVariables.ApplicationShortCut & "reg.dat"
-            If Not System.IO.File.Exists(s) Then
-                Dim fw As New System.IO.FileStream(s, System.IO.FileMode.CreateNew)
-            End If
 
             Dim txtLicenceCode As String = Me.txtLicence.Text.Substring(0, Me.txtLicence.Text.IndexOf("-"))
             Dim mCheck As Boolean = myCheck.LicenceCodeGenerated(0, txtLicenceCode)
             Dim p As String = System.Environment.SystemDirectory & "\" & MAIN.VAR.SharedVariables.ApplicationShortCut & "2.dat"
             If mCheck Then
+                ' reg.dat is written only for a valid date code: while 2.dat exists, reg.dat alone passes LicenceCheck.
+                If Not System.IO.File.Exists(s) Then
+                    Dim fw As New System.IO.FileStream(s, System.IO.FileMode.CreateNew)
+                    fw.Close()
+                End If
                 If System.IO.File.Exists(p) Then
                     System.IO.File.Delete(p)
                 End If
@@ -134,6 +136,7 @@ Public Class frmActivateCode
         If pTyp = 0 Then
             If pHdd Is Nothing Then
                 Dim om As New msgboxLORVATRO(msgboxLORVATRO.dlg.imError, "Bad hardisk information" & vbCrLf & "Send informations to generate product key doesn't match with PC information", pAppName)
+                om.ShowDialog()
                 Return False
             End If
             If pHdd.Length > 10 Then
@@ -147,6 +150,7 @@ Public Class frmActivateCode
         ElseIf pTyp = 1 Then
             If pMAC Is Nothing Then
                 Dim oy As New msgboxLORVATRO(msgboxLORVATRO.dlg.imError, "Bad MAC information" & "Send informations to generate product key doesn't match with PC information", pAppName)
+                oy.ShowDialog()
                 Return False
             End If
             If pMAC.Length > 10 Then
@@ -157,6 +161,7 @@ Public Class frmActivateCode
         ElseIf pTyp = 2 Then
             If pDomain Is Nothing Then
                 Dim om As New msgboxLORVATRO(msgboxLORVATRO.dlg.imWarning, "Bad domain information" & "Send informations to generate product key doesn't match with PC information", "")
+                om.ShowDialog()
                 Return False
             End If
             If pDomain.Length > 10 Then

@@ -1,6 +1,7 @@
 Imports System.Resources
 Imports O.SS
 Imports MAIN.VAR
+Imports SharedVariables = MAIN.VAR.SharedVariables
 
 Public Class frmFeedBack
     Private rm As ResourceManager
@@ -56,11 +57,13 @@ Public Class frmFeedBack
             myMsg = myPost.SendData("http://www.feedback.example/myXMLTransmitter.php", "", "", 10, info, sendResult)
 
             m = New UI.msgboxLORVATRO(UI.msgboxLORVATRO.dlg.INFO, myMsg, "Info")
+            m.ShowDialog()
 
         Catch
             ' Any exception while building or sending lands here: the error is shown and the
             ' default mail client opens with a mailto address instead.
             m = New UI.msgboxLORVATRO(UI.msgboxLORVATRO.dlg.ErrInfo, Err.Description, "Info")
+            m.ShowDialog()
             Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start("mailto:" & txtTo.Text)
         End Try
 

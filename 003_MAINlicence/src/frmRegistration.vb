@@ -243,8 +243,10 @@ Partial Public Class frmRegistration
             ' e-mail fallback. An exception gets the same fallback before its message is shown.
             If IsQuery Then
                 Dim x As New UI.msgboxLORVATRO(UI.msgboxLORVATRO.dlg.info, response)
+                x.ShowDialog()
             Else
                 Dim y As New UI.msgboxLORVATRO(UI.msgboxLORVATRO.dlg.bad, "Error - registration was not send.")
+                y.ShowDialog()
                 badOffice()
             End If
         Catch ex As Exception
@@ -270,6 +272,7 @@ Partial Public Class frmRegistration
             ' Opens a blank message to pEmail and opens the saved registration.xml in its default
             ' program, so the user can paste the file into the message by hand.
             Dim fail As New UI.msgboxLORVATRO(UI.msgboxLORVATRO.dlg.warning, "Registration form was not send." & vbCrLf & Err.Description & vbCrLf & "Please copy XML file to the body message and send.", pAppName)
+            fail.ShowDialog()
             System.Diagnostics.Process.Start("mailto:" & pEmail)
             System.Diagnostics.Process.Start(pAppDir + "config\registration.xml")
         Catch ex As Exception

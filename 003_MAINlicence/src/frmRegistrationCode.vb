@@ -5,6 +5,7 @@ Imports MAIN.UI
 Imports MAIN.Config
 Imports MAIN.SECURE
 Imports MAIN.VAR
+Imports SharedVariables = MAIN.VAR.SharedVariables
 
 ''' <summary>
 '''froma za unos šifre proizvoda

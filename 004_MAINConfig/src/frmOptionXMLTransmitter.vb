@@ -1,6 +1,7 @@
 Imports MAIN.SECURE
 Imports MAIN.VAR
 Imports MAIN.UI
+Imports SharedVariables = MAIN.VAR.SharedVariables
 
 Public Class frmOptionXMLTransmitter
 
@@ -10,9 +11,9 @@ Public Class frmOptionXMLTransmitter
             Call LoadOptions()
             ' Empty folder fields fall back to relative defaults, so a first run or a blank
             ' options file still gets usable paths.
-            If savetxtHttp.Text = "" Then savetxtHttp.Text = "XML\"
-            If savetxtXML.Text = "" Then savetxtXML.Text = "XML\"
-            If savetxtLog.Text = "" Then savetxtLog.Text = "Log\"
+            If savetxtHttp.FileName = "" Then savetxtHttp.FileName = "XML\"
+            If savetxtXML.FileName = "" Then savetxtXML.FileName = "XML\"
+            If savetxtLog.FileName = "" Then savetxtLog.FileName = "Log\"
             ' The timeout is held as text. Blank becomes 0 and then 10, so "", "0" and any
             ' non-numeric text such as "abc" all end up as 10.
             If savenumTimeOut.Value = "" Then savenumTimeOut.Value = 0
@@ -22,7 +23,7 @@ Public Class frmOptionXMLTransmitter
 
                 savenumTimeOut.Value = 10
             End Try
-            If saveTxtXMLeditor.Text = "" Then saveTxtXMLeditor.Text = "notepad.exe"
+            If saveTxtXMLeditor.FileName = "" Then saveTxtXMLeditor.FileName = "notepad.exe"
             ' This is called directly after loading so the proxy fields' enabled state matches the
             ' loaded checkbox, even if no change event fired.
             Call saveChboxUseFireWall_CheckedChanged(Nothing, Nothing)
@@ -123,11 +124,12 @@ Public Class frmOptionXMLTransmitter
     ''' </summary>
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.myClick
         Dim msg As New msgboxLORVATRO(msgboxLORVATRO.dlg.YesNo, "Save changes?", SharedVariables.ApplicationName)
-        If msg.DialogResult = Windows.Forms.DialogResult.Yes Then
+        If msg.ShowDialog() = Windows.Forms.DialogResult.Yes Then
             Try
                 Call SaveConfig()
             Catch
                 Dim errMsg As New msgboxLORVATRO(msgboxLORVATRO.dlg.OkOnly, "Saving was not successfull!" & vbCrLf & Err.Description, SharedVariables.ApplicationName)
+                errMsg.ShowDialog()
             End Try
         End If
         Me.Close()
@@ -210,6 +212,7 @@ Public Class frmOptionXMLTransmitter
             .ShowDialog()
             If System.IO.File.Exists(.FileName) = False Then
                 Dim msg As New msgboxLORVATRO(msgboxLORVATRO.dlg.OkOnly, "Wrong load file name.", SharedVariables.ApplicationName)
+                msg.ShowDialog()
                 Exit Sub
             Else
                 saveTxtXMLeditor.Text = .FileName

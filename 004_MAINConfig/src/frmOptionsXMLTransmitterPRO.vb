@@ -1,6 +1,7 @@
 Imports MAIN.SECURE
 Imports MAIN.UI
 Imports MAIN.VAR
+Imports SharedVariables = MAIN.VAR.SharedVariables
 
 Partial Public Class frmOptionsXMLTransmitterPRO
 
@@ -26,13 +27,16 @@ Partial Public Class frmOptionsXMLTransmitterPRO
         End If
         Me.Close()
     End Sub
+    Private Sub frmOptionsXMLTransmitterPRO_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        saveChboxUseLogin.Checked = (options.returnValue(saveChboxUseLogin.Name) = "True")
+    End Sub
     Private Sub btnClose_myClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.myClick
         Me.Close()
     End Sub
     ''' <summary>
-    ''' Only controls whose names start with "save" and that sit directly inside a Panel on the form
+    ''' Only controls whose names start with "save" and that sit directly on the form
     ''' are read. All values go into row 0 of the options table as strings. For example, a checked
-    ''' CheckBox is stored as "True".
+    ''' EPOcheckbox is stored as "True".
     ''' </summary>
     Private Sub SaveConfig()
         Dim objDs As DataSet = options.GetTable(Nothing)
@@ -43,9 +47,7 @@ Partial Public Class frmOptionsXMLTransmitterPRO
         Dim objTable As DataTable
         objTable = objDs.Tables(0)
 
-        For Each obj In Me.Controls
-            If TypeOf obj Is Panel Then
-                For Each objctl In obj.controls
+                For Each objctl In Me.Controls
                     If objctl.Name.StartsWith("save") Then
                         If TypeOf objctl Is MAIN.UI.EPOtextbox Then
                             ' Fields tagged "Decrypt" (in any case) are stored encrypted and read
@@ -57,7 +59,7 @@ Partial Public Class frmOptionsXMLTransmitterPRO
                             End If
                         ElseIf TypeOf objctl Is NumericUpDown Then
                             objField = objctl.value
-                        ElseIf TypeOf objctl Is CheckBox Then
+                        ElseIf TypeOf objctl Is MAIN.UI.EPOcheckbox Then
                             objField = objctl.checked
                         End If
                         If objField IsNot Nothing Then
@@ -77,8 +79,6 @@ Partial Public Class frmOptionsXMLTransmitterPRO
                         End If
                     End If
                 Next
-            End If
-        Next
 
         ' The file is rewritten only when at least one value was added or changed.
         If allToSave Then objDs.WriteXml(SharedVariables.ApplicationDir & "config\options.xml")

@@ -1,5 +1,6 @@
 Imports MAIN.UI
 Imports MAIN.VAR
+Imports MAIN.VAR.SharedVariables
 
 Public Class options
     Public Shared Function Check() As Boolean
@@ -59,6 +60,7 @@ Public Class options
     End Function
     Friend Shared Function GetTable(Optional ByVal file As String = Nothing) As DataSet
         Dim status As New DataSet
+        Check()
         ' Only the default path shows the error dialog and returns an empty DataSet; an
         ' explicit path lets the read error reach the caller.
         If file Is Nothing Then
@@ -66,6 +68,7 @@ Public Class options
                 status.ReadXml(ApplicationDir + "config\options.xml")
             Catch
                 Dim MSG As New msgboxLORVATRO(msgboxLORVATRO.dlg.msgboxLORVATRO_Error, Err.Description, "")
+                MSG.ShowDialog()
             End Try
         Else
             status.ReadXml(file)

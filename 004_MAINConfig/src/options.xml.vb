@@ -46,7 +46,7 @@ Public Class cFavorities
             ' The column was created as "Url". This finds it because a column lookup by name falls
             ' back to a case-insensitive match when there is no exact one.
             objTable.Rows.Item(0).Item("URL") = url
-            objTable.Rows.Item(0).Item("Hash") = templatePath.GetHashCode()
+            objTable.Rows.Item(0).Item("Hash") = url.GetHashCode()
 
             objDs.Tables.Add(objTable)
             objDs.WriteXml(fileXML)

@@ -310,7 +310,7 @@ Namespace My.Resources
         End Property
         
         '<summary>
-        '  Looks up a localized string similar to Valid for {0}.
+        '  Looks up a localized string similar to License is not valid for this computer.
         '</summary>
         Friend Shared ReadOnly Property msgNotValid() As String
             Get
