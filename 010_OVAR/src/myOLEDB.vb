@@ -169,10 +169,10 @@ Public Class myOLEDB
             For idx = 0 To CmdLocal.Parameters.Count - 1
                 CmdServer.Parameters.Add(CmdLocal.Parameters(idx).ParameterName, MapingParametersType(CmdLocal.Parameters(idx)))
                 CmdServer.Parameters(idx).Value = CmdLocal.Parameters(idx).Value
-                ' With UseHtmlEncoding on, every non-null value passes through CStr before
-                ' encoding, so numbers, dates and booleans reach the server as strings. The local
-                ' command keeps the unencoded values.
-                If (Not CmdServer.Parameters(idx).Value Is Nothing) AndAlso (CmdServer.Parameters(idx).Value IsNot DBNull.Value) AndAlso SharedVariables.UseHtmlEncoding Then
+                ' With UseHtmlEncoding on, every non-null value but a byte array (binary data)
+                ' passes through CStr before encoding, so numbers, dates and booleans reach the
+                ' server as strings. The local command keeps the unencoded values.
+                If (Not CmdServer.Parameters(idx).Value Is Nothing) AndAlso (CmdServer.Parameters(idx).Value IsNot DBNull.Value) AndAlso Not TypeOf CmdServer.Parameters(idx).Value Is Byte() AndAlso SharedVariables.UseHtmlEncoding Then
                     CmdServer.Parameters(idx).Value = html.ConvertToHTML_(CStr(CmdServer.Parameters(idx).Value))
                 End If
             Next
@@ -183,11 +183,13 @@ Public Class myOLEDB
                 MapingParametersType = Odbc.OdbcType.BigInt
             ElseIf inParameter.OleDbType = OleDb.OleDbType.Binary Then
                 MapingParametersType = Odbc.OdbcType.Binary
+            ElseIf inParameter.OleDbType = OleDb.OleDbType.VarBinary Then
+                MapingParametersType = Odbc.OdbcType.VarBinary
             ElseIf inParameter.OleDbType = OleDb.OleDbType.Boolean Then
                 MapingParametersType = Odbc.OdbcType.Int
             ElseIf inParameter.OleDbType = OleDb.OleDbType.Currency Then
                 MapingParametersType = Odbc.OdbcType.Text
-            ElseIf inParameter.OleDbType = OleDb.OleDbType.Date Then
+            ElseIf inParameter.OleDbType = OleDb.OleDbType.Date Or inParameter.OleDbType = OleDb.OleDbType.DBTimeStamp Then
                 MapingParametersType = Odbc.OdbcType.DateTime
             ElseIf inParameter.OleDbType = OleDb.OleDbType.Decimal Then
                 MapingParametersType = Odbc.OdbcType.Decimal

@@ -72,7 +72,7 @@ namespace System.Data.OleDb
             {
                 string script = Path.ChangeExtension(file, ".sql");
                 if (File.Exists(script))
-                    foreach (string sql in File.ReadAllText(script).Split(';'))
+                    foreach (string sql in Regex.Replace(File.ReadAllText(script), "^\\s*--.*$", "", RegexOptions.Multiline).Split(';'))
                         if (sql.Trim().Length > 0)
                             using (var c = new OdbcCommand(sql, Inner)) c.ExecuteNonQuery();
             }

@@ -28,22 +28,30 @@ public class RepointOleDb : Task
         foreach (string file in Directory.GetFiles(Folder).Where(f => f.EndsWith(".dll") || f.EndsWith(".exe")))
         {
             if (Path.GetFileName(file) == "OleDbStandIn.dll") continue;
-            ModuleDefinition module;
-            string pdb = Path.ChangeExtension(file, ".pdb");
-            bool symbols = File.Exists(pdb);
-            try { module = ModuleDefinition.ReadModule(file, new ReaderParameters { InMemory = true, ReadSymbols = symbols }); }
-            catch (BadImageFormatException) { continue; }
-            using (module)
-            {
-                var refs = module.GetTypeReferences().Where(t => t.Namespace == "System.Data.OleDb"
-                    && t.Scope is AssemblyNameReference && t.Scope.Name == "System.Data").ToList();
-                if (refs.Count == 0) continue;
-                var target = new AssemblyNameReference("OleDbStandIn", new Version(0, 0, 0, 0));
-                module.AssemblyReferences.Add(target);
-                foreach (var t in refs) t.Scope = target;
-                module.Write(file, new WriterParameters { WriteSymbols = symbols });
-                Log.LogMessage(MessageImportance.Normal, "OleDb stand-in: re-pointed " + refs.Count + " types in " + file);
-            }
+            // another build of the same folder may hold a file for a moment: try again
+            for (int attempt = 1; ; attempt++)
+                try { Repoint(file); break; }
+                catch (IOException) when (attempt < 10) { System.Threading.Thread.Sleep(1000); }
+        }
+    }
+
+    private void Repoint(string file)
+    {
+        ModuleDefinition module;
+        string pdb = Path.ChangeExtension(file, ".pdb");
+        bool symbols = File.Exists(pdb);
+        try { module = ModuleDefinition.ReadModule(file, new ReaderParameters { InMemory = true, ReadSymbols = symbols }); }
+        catch (BadImageFormatException) { return; }
+        using (module)
+        {
+            var refs = module.GetTypeReferences().Where(t => t.Namespace == "System.Data.OleDb"
+                && t.Scope is AssemblyNameReference && t.Scope.Name == "System.Data").ToList();
+            if (refs.Count == 0) return;
+            var target = new AssemblyNameReference("OleDbStandIn", new Version(0, 0, 0, 0));
+            module.AssemblyReferences.Add(target);
+            foreach (var t in refs) t.Scope = target;
+            module.Write(file, new WriterParameters { WriteSymbols = symbols });
+            Log.LogMessage(MessageImportance.Normal, "OleDb stand-in: re-pointed " + refs.Count + " types in " + file);
         }
     }
 }
