@@ -413,6 +413,9 @@ namespace System.Data.OleDb
         public OleDbDataAdapter(string selectCommandText, OleDbConnection selectConnection)
         { SelectCommand = new OleDbCommand(selectCommandText, selectConnection); }
 
+        // filling from an ADO Recordset (a COM object) is not to be had here
+        public int Fill(DataTable dataTable, object ADODBRecordSet) { throw new NotSupportedException("ADO Recordset"); }
+        public int Fill(DataSet dataSet, object ADODBRecordSet, string srcTable) { throw new NotSupportedException("ADO Recordset"); }
         private OleDbCommand _select, _insert, _update, _delete;
         public new OleDbCommand SelectCommand { get { return _select; } set { _select = value; } }
         public new OleDbCommand InsertCommand { get { return _insert; } set { _insert = value; } }
