@@ -20,7 +20,7 @@ Partial Class frmMain
             "Info", New Action(Sub()
                         Dim i As New frmInfo With {.myPosition = New Point(Me.Left + 40, Me.Top + 60)}
                         i.Show()
-                        i.Info = "MAIN.UI " & Application.ProductVersion
+                        i.Info = Global.MAIN.VAR.SharedVariables.ApplicationName & " " & Global.MAIN.VAR.SharedVariables.VersionMajor & "." & Global.MAIN.VAR.SharedVariables.VersionMinor
                     End Sub),
             "Input controls", New Action(Sub() InputWindow().Show()))
     End Sub
@@ -32,6 +32,7 @@ Partial Class frmMain
         Dim m As New MenuStrip
         m.Items.Add("Open XML...", Nothing, Sub(s, e) ed.Loads())
         f.Controls.Add(m)
+        ed.BringToFront() ' the editor fills what the menu leaves
         Return f
     End Function
 
