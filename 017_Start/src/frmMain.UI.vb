@@ -9,8 +9,8 @@ Partial Class frmMain
         IO.Directory.CreateDirectory(appDir & "config")
         AddMenu("Tools",
             "XML editor", New Action(Sub() XmlEditorWindow().Show()),
-            "Folder browser", New Action(Sub() Host(New LORVATROBrowser With {.Name = "LORVATROBrowser1", .AppPath = appDir}, "Folder browser").Show()),
-            "Folder tree", New Action(Sub() Host(New EPOfolder With {.Name = "EPOfolder1", .AppPath = appDir}, "Folder tree", 340, 380).Show()),
+            "Folder browser", New Action(Sub() KeepDir(Host(New LORVATROBrowser With {.Name = "LORVATROBrowser1", .AppPath = appDir}, "Folder browser")).Show()),
+            "Folder tree", New Action(Sub() KeepDir(Host(New EPOfolder With {.Name = "EPOfolder1", .AppPath = appDir}, "Folder tree", 340, 380)).Show()),
             "Find in XML editor", New Action(Sub() Call New frmFind("rtxtXMLEditor").Show()),
             "Status", New Action(Sub()
                           Dim s As New frmStatus With {.LORVATRO1 = "Status", .LORVATRO2 = Now.ToString(), .TimeOut = 3000, .TimeOutText = "closed"}
@@ -33,6 +33,19 @@ Partial Class frmMain
         m.Items.Add("Open XML...", Nothing, Sub(s, e) ed.Loads())
         f.Controls.Add(m)
         ed.BringToFront() ' the editor fills what the menu leaves
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' The folder controls move the current directory to the drive they list, while the parts read DATA\ and
+    ''' config\ relative to it; the directory is put back whenever the window is left.
+    ''' </summary>
+    Private Function KeepDir(ByVal f As Form) As Form
+        Dim dir As String = Environment.CurrentDirectory
+        Dim back As EventHandler = Sub(s, e) Environment.CurrentDirectory = dir
+        AddHandler f.Shown, back
+        AddHandler f.Deactivate, back
+        AddHandler f.FormClosed, Sub(s, e) Environment.CurrentDirectory = dir
         Return f
     End Function
 

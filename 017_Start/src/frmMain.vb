@@ -23,7 +23,8 @@ Public Class frmMain
     Friend Function AddMenu(ByVal title As String, ParamArray entries() As Object) As ToolStripMenuItem
         Dim top As New ToolStripMenuItem(title)
         For i As Integer = 0 To entries.Length - 1 Step 2
-            Dim act As Action = entries(i + 1)
+            Dim d As [Delegate] = entries(i + 1) ' a lambda passed as Object has a delegate type of its own
+            Dim act As Action = [Delegate].CreateDelegate(GetType(Action), d.Target, d.Method)
             top.DropDownItems.Add(CStr(entries(i)), Nothing, Sub(s, e) act())
         Next
         Menu.Items.Add(top)
