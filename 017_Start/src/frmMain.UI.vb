@@ -38,14 +38,13 @@ Partial Class frmMain
 
     ''' <summary>
     ''' The folder controls move the current directory to the drive they list, while the parts read DATA\ and
-    ''' config\ relative to it; the directory is put back whenever the window is left.
+    ''' config\ relative to it; while the window is open the directory is put back whenever the program is idle.
     ''' </summary>
     Private Function KeepDir(ByVal f As Form) As Form
         Dim dir As String = Environment.CurrentDirectory
         Dim back As EventHandler = Sub(s, e) Environment.CurrentDirectory = dir
-        AddHandler f.Shown, back
-        AddHandler f.Deactivate, back
-        AddHandler f.FormClosed, Sub(s, e) Environment.CurrentDirectory = dir
+        AddHandler Application.Idle, back
+        AddHandler f.FormClosed, Sub(s, e) RemoveHandler Application.Idle, back
         Return f
     End Function
 
