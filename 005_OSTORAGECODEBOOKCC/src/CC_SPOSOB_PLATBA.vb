@@ -666,7 +666,6 @@ Partial Public Class CC_SPOSOB_PLATBA
 
     Public Function FILL() As Boolean
 
-        prikaz.CommandText = strSQL
         strSQL = " SELECT N_SPOSOB_PLATBA, POZN, ZRUS, STAMP_TIME, STAMP_USER, ID_PERSON, STAMP_TICKS, ID_SPOSOB_PLATBA FROM C_SPOSOB_PLATBA"
         strSQL = strSQL & " WHERE "
         strSQL = strSQL & " ID_SPOSOB_PLATBA = ?"

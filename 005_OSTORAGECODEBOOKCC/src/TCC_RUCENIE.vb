@@ -141,9 +141,9 @@ Public Class TCC_RUCENIE
 
     Public Sub UpdateRow()
         FillArrrayRow()
-        For i = 0 To TCC_RUCENIE.tTable.Columns.Count - 1
-            ' Columns are paired with arr_N_ALL by position. A table with more than six columns
-            ' runs past the list and throws.
+        For i = 0 To arr_N_ALL.Count - 1
+            ' Columns are paired with arr_N_ALL by position; columns after the list's six keep
+            ' their values.
             TCC_RUCENIE.tTable.Rows(FindRowIndex()).Item(TCC_RUCENIE.tTable.Columns(i).ColumnName) = arr_N_ALL.Item(i)
 
         Next

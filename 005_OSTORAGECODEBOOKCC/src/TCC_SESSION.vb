@@ -154,8 +154,8 @@ Public Class TCC_SESSION : Inherits CC_SESSION
     End Sub
     Public Sub UpdateRow()
         FillArrrayRow()
-        For j As Integer = 0 To tTable.Columns.Count - 1
-            ' FindRowIndex runs once per column. arr_N_ALL must hold one value per column, in
+        For j As Integer = 0 To arr_N_ALL.Count - 1
+            ' FindRowIndex runs once per column. arr_N_ALL holds the leading columns' values, in
             ' column order.
             tTable.Rows(FindRowIndex)(tTable.Columns(j).ColumnName) = arr_N_ALL(j)
 

@@ -136,7 +136,7 @@ Public Class TCC_STATE
 
     Public Sub UpdateRow()
         FillArrrayRow()
-        For i = 0 To tTable.Columns.Count - 1
+        For i = 0 To arr_N_ALL.Count - 1
             tTable.Rows(FindRowIndex).Item(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
         Next
     End Sub

@@ -161,7 +161,7 @@ Public Class TCMETA_OBJECT
     ''' </summary>
     Public Sub UpdateRow()
         FillArrrayRow()
-        For i = 0 To tTable.Columns.Count - 1
+        For i = 0 To arr_N_ALL.Count - 1
             ' FindRowIndex scans the table again for every column.
             tTable.Rows(FindRowIndex).Item(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
         Next

@@ -136,7 +136,7 @@ Public Class TCMETA_OBJECT_PRINT
     Public Sub UpdateRow()
         FillArrrayRow()
         Dim x As Integer
-        For x = 0 To tTable.Columns.Count - 1
+        For x = 0 To arr_N_ALL.Count - 1
             ' Copies by position: the value at index x goes to column x. Adding or reordering a
             ' field needs the same change here, in AddRow and in the table.
             tTable.Rows(FindRowIndex)(tTable.Columns(x).ColumnName) = arr_N_ALL(x)

@@ -144,7 +144,7 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
     Public Sub UpdateRow()
         FillArrrayRow()
         Dim Col As Integer
-        For Col = 0 To tTable.Columns.Count - 1
+        For Col = 0 To arr_N_ALL.Count - 1
             tTable.Rows(FindRowIndex).Item(tTable.Columns(Col).ColumnName) = arr_N_ALL.Item(Col)
         Next Col
     End Sub
