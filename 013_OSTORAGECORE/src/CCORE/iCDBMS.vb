@@ -93,6 +93,7 @@ Public Class iCDBMS
                 Next
                 Debug.WriteLine(i + 1 & "/" & myTable.Rows.Count.ToString)
             Next
+            Return True
         Catch
             MessageBox.Show(Err.Description)
         End Try
