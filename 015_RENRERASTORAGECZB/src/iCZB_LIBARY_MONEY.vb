@@ -73,10 +73,11 @@ Public Class iCZB_LIBARY_MONEY
             End If
             strSQL = "SELECT " & Column.ToUpper & " FROM ZB_LIBARY_MONEY WHERE ID_MONEY=" & IdMoney.ToString
             prikaz.CommandText = strSQL
-            ImageBits = prikaz.ExecuteScalar
-            If ImageBits Is Nothing Then
+            Dim value As Object = prikaz.ExecuteScalar
+            If value Is Nothing OrElse value Is DBNull.Value Then
                 Return Nothing
             End If
+            ImageBits = value
             Dim fstream As New System.IO.FileStream(FileName, System.IO.FileMode.Create)
             fstream.Write(ImageBits, 0, ImageBits.Length)
             fstream.Close()

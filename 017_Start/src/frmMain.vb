@@ -15,6 +15,7 @@ Public Class frmMain
         AddUIEntries()
         AddOfficeEntries()
         AddComparerEntries()
+        AddCollectionEntries()
         AddDataEntries()
         ' area entries
     End Sub

@@ -165,7 +165,8 @@ namespace System.Data.OleDb
         }
         public override object ExecuteScalar()
         {
-            using (var c = Build()) return c.ExecuteScalar();
+            // Through this reader, so that BLOB and BIGINT columns come back by their declared type (below).
+            using (var r = ExecuteReader()) return r.Read() ? r.GetValue(0) : null;
         }
         public new OleDbDataReader ExecuteReader() { return ExecuteReader(CommandBehavior.Default); }
         public new OleDbDataReader ExecuteReader(CommandBehavior behavior) { return new OleDbDataReader(Build().ExecuteReader(behavior)); }
