@@ -516,7 +516,7 @@ namespace Office.UI
 
                     // Rebuilt from scratch each time a grid is assigned, so columns from a
                     // previous grid do not remain.
-                    ac.Clear();
+                    ac = new ArrayList();
 
                     //naplni combobox podla Columns DataGridView
                     for (int i = 0; i <= _myGrid.ColumnCount - 1; i++)

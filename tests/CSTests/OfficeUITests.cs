@@ -1,17 +1,41 @@
 using System;
+using System.Collections.Generic;
 using System.Data;
+using System.IO;
 using System.Reflection;
 using System.Windows.Forms;
+using O.STORAGE.CODEBOOK.CC;
+using O.STORAGE.CORE.CCORE;
 using Office.UI;
 using Xunit;
 
-/// <summary>014 Office.UI: the screens through their real classes.</summary>
-[Collection("UI")]
-public class OfficeUITests
+[CollectionDefinition("Office", DisableParallelization = true)]
+public class OfficeCollection { }
+
+/// <summary>
+/// 014 Office.UI: the screens through their real classes, on the local data files (DATA\*.sql) and the MariaDB of
+/// .ci/mariadb.sh in Mixed mode, as the program runs. Modal windows are answered once the message loop idles.
+/// </summary>
+[Collection("Office")]
+public class OfficeUITests : IDisposable
 {
-    static OfficeUITests()
+    static readonly List<EventHandler> answers = new List<EventHandler>();
+    readonly O.VAR.eMode mode = O.VAR.SharedVariables.Mode;
+
+    public OfficeUITests()
     {
         MAIN.VAR.SharedVariables.Culture = new System.Globalization.CultureInfo("sk-SK");
+        O.VAR.SharedVariables.DesignMode = false;
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Mixed;
+        string cs = new LoginDBMS.cLoadConnString().LoadConnectionString(Path.Combine(Environment.CurrentDirectory, "config", "DBMSsettings.xml"));
+        if (O.VAR.Connect.ConnectionStringServer != cs) O.VAR.Connect.ConnectionStringServer = cs;
+    }
+
+    public void Dispose()
+    {
+        foreach (EventHandler h in answers) Application.Idle -= h;
+        answers.Clear();
+        O.VAR.SharedVariables.Mode = mode;
     }
 
     internal static T F<T>(object o, string name)
@@ -29,22 +53,98 @@ public class OfficeUITests
 
     internal static void Key(Control c, Keys k) { Call(c, "OnKeyDown", new KeyEventArgs(k)); }
 
-    /// <summary>Answers the next modal window of type T (a message box or dialog) once the message loop idles.</summary>
-    internal static void Answer<T>(DialogResult r, Action<T> before = null) where T : Form
+    /// <summary>Runs act on the next visible window that match picks, once the message loop idles.</summary>
+    internal static void Answer(Func<Form, bool> match, Action<Form> act)
     {
         EventHandler h = null;
         h = (s, e) =>
         {
             foreach (Form f in Application.OpenForms)
-                if (f is T && f.Visible)
-                {
-                    Application.Idle -= h;
-                    if (before != null) before((T)f);
-                    f.DialogResult = r;
-                    return;
-                }
+                if (f.Visible && match(f)) { Application.Idle -= h; act(f); return; }
+        };
+        answers.Add(h);
+        Application.Idle += h;
+    }
+
+    internal static void Answer<T>(Action<T> act) where T : Form { Answer(f => f is T, f => act((T)f)); }
+
+    /// <summary>
+    /// Runs a while every message box that opens (MAIN.UI's or a plain one) is answered with OK/Yes, or with
+    /// Cancel/No; returns how many were answered.
+    /// </summary>
+    internal static int Boxes(bool yes, Action a)
+    {
+        int n = 0;
+        EventHandler h = (s, e) =>
+        {
+            foreach (Form f in Application.OpenForms)
+                if (f.Visible && f is MAIN.UI.msgboxLORVATRO) { n++; Call(f, yes ? "btnOK_Click" : "btnCancel_Click", null, EventArgs.Empty); return; }
+                else if (f.Visible && f.Modal && f.GetType().Name.Contains("MessageBox")) { n++; f.DialogResult = yes ? DialogResult.Yes : DialogResult.No; return; }
         };
         Application.Idle += h;
+        try { a(); } finally { Application.Idle -= h; }
+        return n;
+    }
+
+    internal static Form Show(Control c)
+    {
+        Form f = new Form();
+        c.Dock = DockStyle.Fill;
+        f.Controls.Add(c);
+        Boxes(true, () => { f.Show(); Application.DoEvents(); });
+        return f;
+    }
+
+    static string NewName() { return "T" + Guid.NewGuid().ToString("N").Substring(0, 8); }
+
+    static void Edit(GridView g, string col, int row, object value)
+    {
+        g[col, row].Value = value;
+        Call(g, "OnCellEndEdit", new DataGridViewCellEventArgs(g.Columns[col].Index, row));
+    }
+
+    static void Filter(controlF cf, string col, string value)
+    {
+        ComboBox pole = F<ComboBox>(cf, "comPole");
+        foreach (myColumns m in pole.Items) if (m.ColumnName == col) pole.SelectedItem = m;
+        F<ComboBox>(cf, "comHodnota").Text = value;
+        Call(cf, "comHodnota_KeyDown", null, new KeyEventArgs(Keys.Return));
+    }
+
+    [Theory]
+    [InlineData(typeof(controlC_POMER), "NAZOV")]
+    [InlineData(typeof(controlC_SPOSOB_PLATBA), "N_SPOSOB_PLATBA")]
+    [InlineData(typeof(controlC_TITUL), "SKR_TITUL")]
+    [InlineData(typeof(controlCountryZoznam), "XSTATE")]
+    [InlineData(typeof(controlKS), "NAZ_KS")]
+    public void CodeListAddsEditsFiltersCountsAndDeletesAfterConfirmation(Type type, string col)
+    {
+        UserControl c = (UserControl)Activator.CreateInstance(type);
+        using (Show(c))
+        {
+            GridView g = F<GridView>(c, "epOgrid1");
+            controlF cf = F<controlF>(c, "controlF1");
+            controlDatabase db = F<controlDatabase>(c, "controlDatabase1");
+            int before = g.Rows.Count;
+            db.btnPlus.PerformClick();
+            Assert.Equal(before + 1, cf.controlPocetZaznamov1.Celkom);
+            string name = NewName();
+            Edit(g, col, g.Rows.Count - 1, name);
+            db.btnRefresh.PerformClick();
+            Assert.Equal(name, g[col, g.Rows.Count - 1].Value);
+
+            Filter(cf, col, name);
+            Assert.Equal(1, cf.controlPocetZaznamov1.Celkom);
+            Call(cf, "linkFilter_LinkClicked", null, null);
+            Assert.Equal(before + 1, cf.controlPocetZaznamov1.Celkom);
+
+            g.CurrentCell = g[col, g.Rows.Count - 1];
+            Assert.Equal(1, Boxes(false, () => Key(g, Keys.Delete)));
+            Assert.Equal(before + 1, g.Rows.Count);
+            Assert.Equal(1, Boxes(true, () => Key(g, Keys.Delete)));
+            Boxes(true, () => db.btnRefresh.PerformClick());
+            Assert.Equal(before, g.Rows.Count);
+        }
     }
 
     [Fact]
@@ -60,14 +160,14 @@ public class OfficeUITests
     }
 
     [Fact]
-    public void NoteEditorStampsTheLastNoteOnEnteringTheAuditTab()
+    public void NoteEditorStampsTheLastNoteOnceOnEnteringTheAuditTab()
     {
         controlPoznamka p = new controlPoznamka();
         Call(p, "richPozn1_Enter", null, EventArgs.Empty);
         Call(p, "richPozn1_Enter", null, EventArgs.Empty);
         string last = F<RichTextBox>(p, "richPozn4").Text;
         Assert.StartsWith("[", last);
-        Assert.Single(last.Split('['), s => s.Length > 0);
+        Assert.Equal(1, last.Split('[').Length - 1);
     }
 
     [Fact]
