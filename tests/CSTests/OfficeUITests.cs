@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.IO;
+using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
 using O.STORAGE.CODEBOOK.CC;
@@ -145,6 +146,116 @@ public class OfficeUITests : IDisposable
             Boxes(true, () => db.btnRefresh.PerformClick());
             Assert.Equal(before, g.Rows.Count);
         }
+    }
+
+    /// <summary>A constant symbol added through controlKS for the grid tests; removed afterwards.</summary>
+    static void WithKS(Action<controlKS, GridView, int> act)
+    {
+        controlKS c = new controlKS();
+        using (Show(c))
+        {
+            GridView g = F<GridView>(c, "epOgrid1");
+            F<controlDatabase>(c, "controlDatabase1").btnPlus.PerformClick();
+            int row = g.Rows.Count - 1, id = Convert.ToInt32(g["ID_KS", row].Value);
+            try { Edit(g, "NAZ_KS", row, "KS" + id); act(c, g, row); }
+            finally { new CC_KS(id.ToString()).DELETE(); }
+        }
+    }
+
+    static GridView NewKSGrid() { controlKS c = new controlKS(); Show(c); return F<GridView>(c, "epOgrid1"); }
+
+    static void AsUser(int user, Action a)
+    {
+        int was = O.STORAGE.CORE.SharedVariables.UserID;
+        O.STORAGE.CORE.SharedVariables.UserID = user;
+        try { a(); }
+        finally { new iCMETA_OBJECT_DATAGRID().DeleteRecord("controlKS", "epOgrid1", user); O.STORAGE.CORE.SharedVariables.UserID = was; }
+    }
+
+    [Fact]
+    public void ColumnChooserHidesAColumnForThisUserOnly()
+    {
+        AsUser(9101, () =>
+        {
+            WithKS((c, g, row) =>
+            {
+                Answer<frmColumns>(fc =>
+                {
+                    foreach (TreeNode n in F<TreeView>(fc, "treeViewColumns").Nodes)
+                        if ((int)n.Tag == g.Columns["KOD_KS"].Index) n.Checked = false;
+                    Call(fc, "btnZavriet_myClick", null, EventArgs.Empty);
+                });
+                Call(g, "pEditVisible_click", null, EventArgs.Empty);
+                Assert.False(g.Columns["KOD_KS"].Visible);
+            });
+            Assert.False(NewKSGrid().Columns["KOD_KS"].Visible);
+            AsUser(9102, () => Assert.True(NewKSGrid().Columns["KOD_KS"].Visible));
+        });
+    }
+
+    [Fact]
+    public void MiddleDoubleClickOnAHeaderEditsAndStoresItsCaption()
+    {
+        AsUser(9103, () =>
+        {
+            WithKS((c, g, row) =>
+            {
+                Answer<frmHeaderCaption>(h => { h.ColumnCaption = "Názov symbolu"; Call(h, "btnOK_Click", null, EventArgs.Empty); });
+                Call(g, "OnColumnHeaderMouseDoubleClick", new DataGridViewCellMouseEventArgs(g.Columns["NAZ_KS"].Index, -1, 0, 0,
+                    new MouseEventArgs(MouseButtons.Middle, 2, 0, 0, 0)));
+                Assert.Equal("Názov symbolu", g.Columns["NAZ_KS"].HeaderText);
+            });
+            Assert.Equal("Názov symbolu", NewKSGrid().Columns["NAZ_KS"].HeaderText);
+        });
+    }
+
+    [Fact]
+    public void FreezingTheCurrentColumnAndUnfreezingAll()
+    {
+        WithKS((c, g, row) =>
+        {
+            g.CurrentCell = g["KOD_KS", row];
+            Call(g, "pEditFrozen_click", null, EventArgs.Empty);
+            Assert.True(g.Columns["KOD_KS"].Frozen);
+            Call(g, "pEditUnfrozen_click", null, EventArgs.Empty);
+            Assert.Equal(-1, g.FindFrozenCollumn());
+        });
+    }
+
+    [Fact]
+    public void SaveXmlWritesVisibleColumnsUnderTheirCaptions()
+    {
+        string file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".xml");
+        WithKS((c, g, row) =>
+        {
+            g.Columns["POZN1"].Visible = false;
+            g.Columns["NAZ_KS"].HeaderText = "Nazov";
+            Assert.True((bool)Call(g, "SaveXML", file));
+            DataSet ds = new DataSet();
+            ds.ReadXml(file);
+            DataTable t = ds.Tables["controlKS"];
+            Assert.False(t.Columns.Contains("POZN1"));
+            Assert.Contains(t.Rows.Cast<DataRow>(), r => (string)r["Nazov"] == "KS" + g["ID_KS", row].Value);
+        });
+        File.Delete(file);
+    }
+
+    [Fact]
+    public void F9RecordViewWritesTheEditedValueBackAndStoresIt()
+    {
+        WithKS((c, g, row) =>
+        {
+            g.CurrentCell = g["NAZ_KS", row];
+            Answer<frmTestGrid>(t =>
+            {
+                foreach (DataGridViewRow r in t.g.Rows) if ((string)r.Cells[0].Value == "NAZ_KS") r.Cells[2].Value = "F9 záznam";
+                t.DialogResult = DialogResult.OK;
+            });
+            Key(g, Keys.F9);
+            Assert.Equal("F9 záznam", g["NAZ_KS", row].Value);
+            int id = Convert.ToInt32(g["ID_KS", row].Value);
+            Assert.Contains(new CC_KS().SELECTDATA().Rows.Cast<DataRow>(), r => Convert.ToInt32(r["ID_KS"]) == id && (string)r["NAZ_KS"] == "F9 záznam");
+        });
     }
 
     [Fact]
