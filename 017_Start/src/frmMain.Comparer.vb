@@ -14,7 +14,7 @@ Partial Class frmMain
     ''' Runs CompareTables, then CompareIndexes (it skips tables the server lacks), in Online mode,
     ''' the only mode in which DatabaseSynchron reads and writes the server.
     ''' </summary>
-    Friend Shared Function CheckDatabase() As String
+    Public Shared Function CheckDatabase() As String
         Dim mode As O.VAR.eMode = O.VAR.SharedVariables.Mode
         O.VAR.SharedVariables.Mode = O.VAR.eMode.Online
         Try
