@@ -325,3 +325,5 @@ CREATE TABLE IF NOT EXISTS ZB_LIBARY_MONEY (
   RANK int,
   PRIMARY KEY (ID_MONEY)
 );
+-- Picture bytes of a collection item (015 iCZB_LIBARY_MONEY) are blobs also in a server made before they were.
+ALTER TABLE ZB_LIBARY_MONEY MODIFY RESOURCE_FILE1 longblob, MODIFY RESOURCE_FILE2 longblob;
