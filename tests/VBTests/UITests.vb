@@ -35,7 +35,11 @@ Public Class UITests
                                 For Each f As Form In Application.OpenForms
                                     If TypeOf f Is T AndAlso f.Visible Then
                                         tm.Stop()
-                                        act(CType(f, T))
+                                        Try
+                                            act(CType(f, T))
+                                        Catch
+                                            f.Close() ' a failed answer must not leave the test waiting on the dialog
+                                        End Try
                                         Exit For
                                     End If
                                 Next
