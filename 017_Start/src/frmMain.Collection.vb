@@ -45,7 +45,7 @@ Partial Class frmMain
                             If table IsNot Nothing AndAlso Not table.IsDisposed Then FillTable(table, list.TableMoney)
                         End Sub
         AddHandler tree.AfterSelect, Sub(s, e) loadItems()
-        tools.Items.Add("Pridať kategóriu", Nothing, Sub(s, e)
+        tools.Items.Add("Nová kategória...", Nothing, Sub(s, e)
                                                          Dim parent As String = If(tree.SelectedNode Is Nothing, "", tree.SelectedNode.Text)
                                                          If New Global.CM.UI.frmCategoryAdd(parent, idMenu().ToString).ShowDialog() = DialogResult.OK Then loadTree()
                                                      End Sub)
@@ -58,14 +58,14 @@ Partial Class frmMain
                                                      loadItems()
                                                      list.ID = m.ID_MONEY
                                                  End Sub)
-        tools.Items.Add("Pridať zo zoznamu", Nothing, Sub(s, e)
+        tools.Items.Add("Pridať zo zoznamu...", Nothing, Sub(s, e)
                                                           Dim picker As New frmZbierkaZoznam
                                                           If picker.ShowDialog() = DialogResult.OK Then
                                                               LinkMoney(picker.IdMoney, idMenu())
                                                               loadItems()
                                                           End If
                                                       End Sub)
-        tools.Items.Add("Odobrať z kategórie", Nothing, Sub(s, e)
+        tools.Items.Add("Odobrať", Nothing, Sub(s, e)
                                                             Call New iCZB_LIBARY_MONEY().DeleteMoney(list.ID, idMenu())
                                                             loadItems()
                                                         End Sub)
@@ -73,15 +73,15 @@ Partial Class frmMain
                                                Call New frmZbierka2(list.ID, LoadPicture(list.ID, 1), LoadPicture(list.ID, 2)).ShowDialog()
                                                loadItems()
                                            End Sub)
-        tools.Items.Add("Detail (náhľad)", Nothing, Sub(s, e) Call New frmZbierkaDetail(list.ID, LoadPicture(list.ID, 1), LoadPicture(list.ID, 2)).ShowDialog())
+        tools.Items.Add("Náhľad", Nothing, Sub(s, e) Call New frmZbierkaDetail(list.ID, LoadPicture(list.ID, 1), LoadPicture(list.ID, 2)).ShowDialog())
         For n As Integer = 1 To 2
             Dim k As Integer = n
-            tools.Items.Add("Obrázok " & k & " zo súboru", Nothing, Sub(s, e)
+            tools.Items.Add("Obrázok " & k & "...", Nothing, Sub(s, e)
                                                                         Dim open As New OpenFileDialog With {.Filter = "Obrázky|*.bmp;*.png;*.jpg;*.jpeg;*.gif|Všetky súbory|*.*"}
                                                                         If open.ShowDialog() = DialogResult.OK Then Call New iCZB_LIBARY_MONEY().UpdateFile(open.FileName, list.ID, PictureColumns(k - 1))
                                                                     End Sub)
         Next
-        tools.Items.Add("Tabuľka kategórie", Nothing, Sub(s, e)
+        tools.Items.Add("Tabuľka", Nothing, Sub(s, e)
                                                           table = New controlZbierkaTable
                                                           FillTable(table, list.TableMoney)
                                                           Host(table, "Zbierka - " & If(tree.SelectedNode Is Nothing, "", tree.SelectedNode.Text), 720, 560).Show()
