@@ -8,8 +8,8 @@ Public Class ServerConnectionCollection
 End Class
 
 ''' <summary>
-''' The server schema comparer (007) on a database of its own on the MariaDB server: the main
-''' window's "Check database" entry builds it from nothing, then restores a dropped column and index.
+''' The server schema comparer (007) through the main window's "Check database" entry, on a database of its own
+''' on the MariaDB server, made from the shipped server schema DATA\server.sql less a table, a column and an index.
 ''' </summary>
 <Collection("Server connection")>
 Public Class ComparerTests
@@ -17,15 +17,19 @@ Public Class ComparerTests
     ''' <summary>The server of the shipped settings file, as the start reads it.</summary>
     Private Shared ReadOnly Server As String = New LoginDBMS.cLoadConnString().LoadConnectionString(Start.frmMain.SettingsFile)
 
-    Private Shared Sub Exec(ByVal sql As String)
-        Using c As New OdbcConnection(Server)
+    Private Shared ReadOnly Test As String = Text.RegularExpressions.Regex.Replace(Server, "DATABASE=[^;]*", "DATABASE=cmp_test")
+
+    Private Shared Sub Exec(ByVal cs As String, ParamArray sql() As String)
+        Using c As New OdbcConnection(cs)
             c.Open()
-            Call New OdbcCommand(sql, c).ExecuteNonQuery()
+            For Each q As String In sql
+                Call New OdbcCommand(q, c).ExecuteNonQuery()
+            Next
         End Using
     End Sub
 
     Private Shared Function Scalar(ByVal sql As String) As Object
-        Using c As New OdbcConnection(Server)
+        Using c As New OdbcConnection(Test)
             c.Open()
             Return New OdbcCommand(sql, c).ExecuteScalar()
         End Using
@@ -41,36 +45,36 @@ Public Class ComparerTests
     End Function
 
     <Fact>
-    Public Sub CheckDatabaseCreatesTablesThenRestoresDroppedColumnAndIndex()
-        Exec("DROP DATABASE IF EXISTS cmp_test")
-        Exec("CREATE DATABASE cmp_test")
+    Public Sub CheckDatabaseRestoresTableColumnTypeAndIndexOfServerSchema()
+        Exec(Server, "DROP DATABASE IF EXISTS cmp_test", "CREATE DATABASE cmp_test CHARACTER SET utf8mb4")
+        Dim script As String = IO.File.ReadAllText(IO.Path.Combine(Environment.CurrentDirectory, "DATA", "server.sql"))
+        Exec(Test, script.Split({";" & vbLf}, StringSplitOptions.RemoveEmptyEntries).Where(Function(q) q.Trim <> "").ToArray)
+        Exec(Test, "DROP TABLE C_TITUL", "ALTER TABLE META_TEXT DROP COLUMN TEXTFORM", "ALTER TABLE C_KS DROP PRIMARY KEY",
+             "ALTER TABLE C_JAZYK MODIFY SKR INT", "ALTER TABLE C_JAZYK ALTER STAMP_TICKS SET DEFAULT 7")
         Dim design As Boolean = O.VAR.SharedVariables.DesignMode, mode As O.VAR.eMode = O.VAR.SharedVariables.Mode
         O.VAR.SharedVariables.Mode = O.VAR.eMode.Online
         O.VAR.SharedVariables.DesignMode = True ' no offline prompt: a server that is down fails the test
-        Dim old As String = UseServer(Text.RegularExpressions.Regex.Replace(Server, "DATABASE=[^;]*", "DATABASE=cmp_test"))
+        Dim old As String = UseServer(Test)
         O.VAR.SharedVariables.DesignMode = False
         Try
             Dim first As String = Start.frmMain.CheckDatabase()
-            Assert.Contains("Table created: META_AUDIT", first)
-            Dim expected As Hashtable = New CreateVyvojMirror().Check()
-            Assert.Equal(CLng(expected.Count), CLng(Scalar("SELECT COUNT(*) FROM information_schema.tables WHERE table_schema='cmp_test'")))
-            Assert.StartsWith("Nothing to do", Start.frmMain.CheckDatabase())
-
-            Exec("ALTER TABLE cmp_test.META_AUDIT DROP COLUMN METANOTE2")
-            Exec("ALTER TABLE cmp_test.META_AUDIT DROP INDEX UNIQUE_ID_AUDIT")
-            Exec("ALTER TABLE cmp_test.META_AUDIT MODIFY ID_META VARCHAR(20)")
-            Dim second As String = Start.frmMain.CheckDatabase()
-            Assert.Contains("Column added: META_AUDIT.METANOTE2 VARCHAR", second)
-            Assert.Contains("Column modified: META_AUDIT.ID_META VARCHAR -> INT", second)
-            Assert.Contains("Indexes created: META_AUDIT (1)", second)
-            Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema='cmp_test' AND table_name='META_AUDIT' AND column_name='ID_AUDIT' AND non_unique=0")))
+            Assert.Contains("Table created: C_TITUL", first)
+            Assert.Contains("Indexes created: C_TITUL (1)", first)
+            Assert.Contains("Column added: META_TEXT.TEXTFORM VARCHAR", first)
+            Assert.Contains("Indexes created: C_KS (1)", first)
+            ' the reference list has the script's types: the one column changed here is the only one modified
+            Assert.Equal("Column modified: C_JAZYK.SKR INT -> VARCHAR", first.Split({vbCrLf, vbLf}, StringSplitOptions.None).Single(Function(l) l.StartsWith("Column modified")))
+            ' a matching column after the changed one is left as it is (its default stays)
+            Assert.Equal("7", CStr(Scalar("SELECT COLUMN_DEFAULT FROM information_schema.columns WHERE table_schema='cmp_test' AND table_name='C_JAZYK' AND column_name='STAMP_TICKS'")))
+            Assert.Equal(CLng(New CreateVyvojMirror().Check().Count), CLng(Scalar("SELECT COUNT(*) FROM information_schema.tables WHERE table_schema='cmp_test'")))
+            Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema='cmp_test' AND table_name='C_KS' AND column_name='ID_KS' AND non_unique=0")))
             Assert.StartsWith("Nothing to do", Start.frmMain.CheckDatabase())
         Finally
             O.VAR.SharedVariables.DesignMode = True
             UseServer(old)
             O.VAR.SharedVariables.DesignMode = design
             O.VAR.SharedVariables.Mode = mode
-            Exec("DROP DATABASE IF EXISTS cmp_test")
+            Exec(Server, "DROP DATABASE IF EXISTS cmp_test")
         End Try
     End Sub
 
