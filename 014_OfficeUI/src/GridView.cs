@@ -839,6 +839,8 @@ namespace Office.UI
             // Walks the columns by index while removing, so i is stepped back after each removal
             // to revisit the column that slid into slot i. Only columns named with the "save"
             // prefix survive, so every other column is rebuilt from stored settings.
+            // (No current cell meanwhile: Mono throws when the column holding it is removed.)
+            CurrentCell = null;
             for (int i = 0; i <= Columns.Count - 1; i++)
             {
                 if (!Columns[i].Name.StartsWith("save"))

@@ -96,6 +96,11 @@ public class OfficeUITests : IDisposable
         return f;
     }
 
+    static IEnumerable<Control> All(Control c)
+    {
+        foreach (Control x in c.Controls) { yield return x; foreach (Control y in All(x)) yield return y; }
+    }
+
     static string NewName() { return "T" + Guid.NewGuid().ToString("N").Substring(0, 8); }
 
     static void Edit(GridView g, string col, int row, object value)
@@ -256,6 +261,140 @@ public class OfficeUITests : IDisposable
             int id = Convert.ToInt32(g["ID_KS", row].Value);
             Assert.Contains(new CC_KS().SELECTDATA().Rows.Cast<DataRow>(), r => Convert.ToInt32(r["ID_KS"]) == id && (string)r["NAZ_KS"] == "F9 záznam");
         });
+    }
+
+    static string NewRtf(string text)
+    {
+        string dir = Path.Combine(Path.GetTempPath(), "tpl" + Guid.NewGuid().ToString("N"));
+        Directory.CreateDirectory(dir);
+        string rtf = Path.Combine(dir, NewName() + ".rtf");
+        File.WriteAllText(rtf, text);
+        return rtf;
+    }
+
+    [Fact]
+    public void TemplateAdminUploadsSyncsDownloadsAndDeletes()
+    {
+        // Online: the file itself is stored on the server only, so a download reads it there.
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Online;
+        string rtf = NewRtf("old");
+        controlC_META_OBJECT_PRINT c = new controlC_META_OBJECT_PRINT();
+        using (Show(c))
+        {
+            GridView g = F<GridView>(c, "epOgrid1");
+            int before = g.Rows.Count;
+            DragEventArgs drop = new DragEventArgs(new DataObject(DataFormats.FileDrop, new[] { rtf }), 0, 0, 0, DragDropEffects.All, DragDropEffects.Link);
+            Assert.Equal(0, Boxes(true, () => Call(c, "epOgrid1_DragDrop", g, drop)));
+            Assert.Equal(before + 1, g.Rows.Count);
+            int row = g.Rows.Count - 1;
+            Assert.Equal(Path.GetFileNameWithoutExtension(rtf), g["METANAME", row].Value);
+            g.CurrentCell = g["METAOBJECT", row];
+            Edit(g, "METAOBJECT", row, "controlKS");
+
+            File.WriteAllText(rtf, "newer");
+            File.SetLastWriteTime(rtf, DateTime.Now.AddMinutes(1));
+            Assert.Equal(1, Boxes(true, () => Call(c, "btnApply_myClick", null, EventArgs.Empty)));
+            File.Delete(rtf);
+            string target = Path.Combine(Path.GetDirectoryName(rtf), "down.zip");
+            Answer(f => f.GetType().FullName.Contains("CommonDialog"), f =>
+            {
+                foreach (Control x in All(f)) if (x is ComboBox && x.Text.EndsWith(".zip")) x.Text = target;
+                foreach (Control x in All(f)) if (x is Button && x.Text.Replace("&", "") == "Save") { ((Button)x).PerformClick(); return; }
+            });
+            Assert.Equal(1, Boxes(false, () => Call(c, "btnDownload_myClick", null, EventArgs.Empty)));
+            Assert.Equal("newer", File.ReadAllText(rtf));
+
+            Assert.Equal(1, Boxes(true, () => Key(g, Keys.Delete)));
+            Boxes(true, () => F<controlDatabase>(c, "controlDatabase1").btnRefresh.PerformClick());
+            Assert.Equal(before, g.Rows.Count);
+        }
+    }
+
+    [Fact]
+    public void MiniTemplateListAddsUploadsAndDeletesAfterConfirmation()
+    {
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Online;
+        string rtf = NewRtf("mini");
+        controlC_META_OBJECT_PRINTmini c = new controlC_META_OBJECT_PRINTmini();
+        using (Show(c))
+        {
+            GridView g = F<GridView>(c, "epOgrid1");
+            int before = g.Rows.Count;
+            Boxes(true, () => F<controlDatabase>(c, "controlDatabase1").btnPlus.PerformClick());
+            DragEventArgs drop = new DragEventArgs(new DataObject(DataFormats.FileDrop, new[] { rtf }), 0, 0, 0, DragDropEffects.All, DragDropEffects.Link);
+            Boxes(true, () => Call(c, "epOgrid1_DragDrop", g, drop));
+            Assert.Equal(before + 2, g.Rows.Count);
+            Assert.EndsWith(Path.GetFileNameWithoutExtension(rtf) + ".zip", (string)g["METAFILE", g.Rows.Count - 1].Value);
+            for (int i = 0; i < 2; i++)
+            {
+                g.CurrentCell = g["METAFILE", g.Rows.Count - 1];
+                Assert.Equal(1, Boxes(true, () => Key(g, Keys.Delete)));
+            }
+            Boxes(true, () => F<controlDatabase>(c, "controlDatabase1").btnRefresh.PerformClick());
+            Assert.Equal(before, g.Rows.Count);
+        }
+    }
+
+    [Fact]
+    public void PrintFillsTheChosenRtfTemplateWithTheRecordAndOpensIt()
+    {
+        string obj = NewName(), rtf = NewRtf(@"{\rtf1 Symbol: (%X1_NAZ_KS%)}");
+        iCMETA_OBJECT_PRINT p = new iCMETA_OBJECT_PRINT();
+        int id = p.UploadFile(rtf, "", "");
+        new CMETA_OBJECT_PRINT(id.ToString()) { FLUSH = true }.METAOBJECT = obj;
+        try
+        {
+            DataTable t = new DataTable("C_KS");
+            t.Columns.Add("ID_KS", typeof(int));
+            t.Columns.Add("NAZ_KS");
+            t.Rows.Add(5, "Päť");
+            t.Rows.Add(7, "Sedem");
+            Answer<frmTlac>(f => Call(f, "btnOK_myClick", null, EventArgs.Empty));
+            Boxes(true, () => new cTlac().ShowDialog(obj, "C_KS", t, "ID_KS", 7, null, null, false));
+            Assert.Contains("Symbol: Sedem", File.ReadAllText(rtf.Replace(".rtf", "_tmp.rtf"), System.Text.Encoding.Default));
+        }
+        finally { new CMETA_OBJECT_PRINT(id.ToString()).DELETE(); }
+    }
+
+    [Fact]
+    public void SqlConsoleRunsStatementsKeepsHistoryDecryptsOnYesAndSavesToMdb()
+    {
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline;
+        string t = "OFFICE_" + NewName();
+        frmDBMSTable f = new frmDBMSTable();
+        f.Show();
+        try
+        {
+            Action<string, string> run = (box, sql) => { F<TextBox>(f, box).Text = sql; Call(f, box == "txtSQL" ? "btnDo_myClick" : "btnExecute_myClick", null, EventArgs.Empty); };
+            run("txtExecute", "CREATE TABLE " + t + " (ID int, NAME varchar(50))");
+            run("txtExecute", "INSERT INTO " + t + " (ID, NAME) VALUES (1, '" + O.SS.EncryptEngine.ConvertToEncrypted("tajné") + "')");
+            run("txtSQL", "SELECT ID, NAME FROM " + t);
+            Assert.Equal("1", F<Label>(f, "lblPocet").Text);
+
+            F<TextBox>(f, "txtSQL").Text = "";
+            Answer<frmSQLHistory>(h => { h.epOgrid1.CurrentCell = h.epOgrid1["XSQL", h.epOgrid1.Rows.Count - 1]; Call(h, "Choose"); });
+            Call(f, "btnHistory_myClick", null, EventArgs.Empty);
+            Assert.Equal("SELECT ID, NAME FROM " + t, F<TextBox>(f, "txtSQL").Text);
+
+            F<TextBox>(f, "txtTabulka").Text = t;
+            F<TextBox>(f, "txtIndex").Text = "ID";
+            F<CheckBox>(f, "chboxKodovanie").Checked = true;
+            Func<object> name = () => new iCDBMS().LoadTable("SELECT NAME FROM " + t, false).Rows[0][0];
+            Assert.Equal(1, Boxes(false, () => Call(f, "btnVykonaj_myClick", null, EventArgs.Empty)));
+            Assert.StartsWith("*", (string)name());
+            Assert.Equal(2, Boxes(true, () => Call(f, "btnVykonaj_myClick", null, EventArgs.Empty)));
+            Assert.Equal("tajné", name());
+
+            F<TextBox>(f, "txtTabulka").Text = t + "_K";
+            Call(f, "btnSaveTable_myClick", null, EventArgs.Empty);
+            Assert.Equal(1, new iCDBMS().LoadTable("SELECT * FROM " + t + "_K", false).Rows.Count);
+        }
+        finally
+        {
+            new iCDBMS().Execute("DROP TABLE " + t);
+            new iCDBMS().Execute("DROP TABLE " + t + "_K");
+            f.Close();
+        }
     }
 
     [Fact]
