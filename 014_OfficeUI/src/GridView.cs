@@ -894,6 +894,9 @@ namespace Office.UI
                 {
 
                     int savei = 0;
+                    // The stored layout gives the columns (Mono would generate the bound ones again
+                    // when a column is added to a bound grid left without columns).
+                    AutoGenerateColumns = false;
 
                     if (aName.Count > 0)
                     {
