@@ -177,6 +177,41 @@ public class OfficeUITests : IDisposable
         finally { new iCMETA_OBJECT_DATAGRID().DeleteRecord("controlKS", "epOgrid1", user); O.STORAGE.CORE.SharedVariables.UserID = was; }
     }
 
+    /// <summary>Answers the next file dialog with this file and its Open/Save button.</summary>
+    static void FileDialog(string file, string button)
+    {
+        Answer(f => f.GetType().FullName.Contains("CommonDialog"), f =>
+        {
+            foreach (Control x in All(f)) if (x is ComboBox && x.Enabled && x.Visible && x.Width > 150) x.Text = file;
+            foreach (Control x in All(f)) if (x is Button && x.Text.Replace("&", "") == button) { ((Button)x).PerformClick(); return; }
+        });
+    }
+
+    [Fact]
+    public void CountryFlagPickedForARowIsStored()
+    {
+        string png = Path.Combine(Path.GetTempPath(), NewName() + ".png");
+        using (var b = new System.Drawing.Bitmap(4, 3)) b.Save(png, System.Drawing.Imaging.ImageFormat.Png);
+        controlCountryZoznam c = new controlCountryZoznam();
+        using (Show(c))
+        {
+            GridView g = F<GridView>(c, "epOgrid1");
+            F<controlDatabase>(c, "controlDatabase1").btnPlus.PerformClick();
+            int row = g.Rows.Count - 1, id = Convert.ToInt32(g["ID_STATE", row].Value);
+            try
+            {
+                g.CurrentCell = g["XSTATE", row];
+                FileDialog(png, "Open");
+                Call(c, "epOgrid1_CellClick", g, new DataGridViewCellEventArgs(g.Columns["XSOURCE"].Index, row));
+                F<controlDatabase>(c, "controlDatabase1").btnRefresh.PerformClick();
+                Assert.Equal(png, g["XSOURCE", row].Value);
+                byte[] flag = (byte[])F<DataTable>(c, "myTable").Select("ID_STATE=" + id)[0]["XFLAG"];
+                Assert.Equal(File.ReadAllBytes(png), flag.Take((int)new FileInfo(png).Length));
+            }
+            finally { new CC_STATE(id.ToString()).DELETE(); File.Delete(png); }
+        }
+    }
+
     [Fact]
     public void ColumnChooserHidesAColumnForThisUserOnly()
     {
@@ -296,11 +331,7 @@ public class OfficeUITests : IDisposable
             Assert.Equal(1, Boxes(true, () => Call(c, "btnApply_myClick", null, EventArgs.Empty)));
             File.Delete(rtf);
             string target = Path.Combine(Path.GetDirectoryName(rtf), "down.zip");
-            Answer(f => f.GetType().FullName.Contains("CommonDialog"), f =>
-            {
-                foreach (Control x in All(f)) if (x is ComboBox && x.Text.EndsWith(".zip")) x.Text = target;
-                foreach (Control x in All(f)) if (x is Button && x.Text.Replace("&", "") == "Save") { ((Button)x).PerformClick(); return; }
-            });
+            FileDialog(target, "Save");
             Assert.Equal(1, Boxes(false, () => Call(c, "btnDownload_myClick", null, EventArgs.Empty)));
             Assert.Equal("newer", File.ReadAllText(rtf));
 
