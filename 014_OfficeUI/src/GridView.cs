@@ -894,8 +894,9 @@ namespace Office.UI
                 {
 
                     int savei = 0;
-                    // The stored layout gives the columns (Mono would generate the bound ones again
-                    // when a column is added to a bound grid left without columns).
+                    // No generated columns while the stored ones are added (Mono generates the data
+                    // source's columns when a column is added to a bound grid left without columns).
+                    bool generate = AutoGenerateColumns;
                     AutoGenerateColumns = false;
 
                     if (aName.Count > 0)
@@ -989,7 +990,7 @@ namespace Office.UI
                         }
                     }
 
-
+                    AutoGenerateColumns = generate;
                     this.ScrollBars = ScrollBars.Both;
                     return true;
                 }
