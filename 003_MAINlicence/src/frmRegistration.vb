@@ -163,7 +163,7 @@ Partial Public Class frmRegistration
         s += "        </soap:Body>" & vbCrLf
         s += "    </soap:Envelope>"
 
-        Dim swt As New IO.StreamWriter(pAppDir + "\Config\TEMPLATE_registration.xml", False)
+        Dim swt As New IO.StreamWriter(pAppDir + "\config\TEMPLATE_registration.xml", False)
         swt.Write(s)
         swt.Close()
         Return True

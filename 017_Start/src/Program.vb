@@ -23,6 +23,7 @@ Public Class Program
         Dim online As Boolean
         Global.O.VAR.Connect.OpenConnectionServer(online)
         ' licence gate
+        If Not New Global.MAIN.licence.EPOlicense().Licence() Then Return
         Application.Run(New frmMain)
     End Sub
 

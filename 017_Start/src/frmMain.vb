@@ -17,6 +17,7 @@ Public Class frmMain
         AddComparerEntries()
         AddCollectionEntries()
         AddDataEntries()
+        AddLicenceEntries()
         ' area entries
     End Sub
 
