@@ -366,25 +366,45 @@ public class OfficeUITests : IDisposable
         }
     }
 
-    [Fact]
-    public void PrintFillsTheChosenRtfTemplateWithTheRecordAndOpensIt()
+    /// <summary>Prints record 7 of a two-row table through a template of a new object; returns the template.</summary>
+    static void Print(string ext, string text, Action<string, string> check)
     {
-        string obj = NewName(), rtf = NewRtf(@"{\rtf1 Symbol: (%X1_NAZ_KS%)}");
-        iCMETA_OBJECT_PRINT p = new iCMETA_OBJECT_PRINT();
-        int id = p.UploadFile(rtf, "", "");
+        string obj = NewName(), file = NewRtf(text);
+        File.Move(file, file = Path.ChangeExtension(file, ext));
+        int id = new iCMETA_OBJECT_PRINT().UploadFile(file, "", "");
         new CMETA_OBJECT_PRINT(id.ToString()) { FLUSH = true }.METAOBJECT = obj;
         try
         {
-            DataTable t = new DataTable("C_KS");
+            DataTable t = new DataTable("OFFICE_" + obj);
             t.Columns.Add("ID_KS", typeof(int));
             t.Columns.Add("NAZ_KS");
             t.Rows.Add(5, "Päť");
             t.Rows.Add(7, "Sedem");
             Answer<frmTlac>(f => Call(f, "btnOK_myClick", null, EventArgs.Empty));
-            Boxes(true, () => new cTlac().ShowDialog(obj, "C_KS", t, "ID_KS", 7, null, null, false));
-            Assert.Contains("Symbol: Sedem", File.ReadAllText(rtf.Replace(".rtf", "_tmp.rtf"), System.Text.Encoding.Default));
+            Boxes(true, () => new cTlac().ShowDialog(obj, t.TableName, t, "ID_KS", 7, null, null, false));
+            check(file, t.TableName);
         }
         finally { new CMETA_OBJECT_PRINT(id.ToString()).DELETE(); }
+    }
+
+    [Fact]
+    public void PrintFillsTheChosenRtfTemplateWithTheRecordAndOpensIt()
+    {
+        Print(".rtf", @"{\rtf1 Symbol: (%X1_NAZ_KS%)}", (rtf, table) =>
+            Assert.Contains("Symbol: Sedem", File.ReadAllText(rtf.Replace(".rtf", "_tmp.rtf"), System.Text.Encoding.Default)));
+    }
+
+    [Fact]
+    public void PrintOfACrystalReportExportsTheRecordAndShowsTheReportFile()
+    {
+        string shown = null;
+        Answer<frmZostava>(z => { shown = z.crv.Text; z.Close(); });
+        Print(".rpt", "report", (rpt, table) =>
+        {
+            Assert.Equal("Report: " + rpt, shown);
+            Assert.Equal(2, new iCDBMS().LoadTable("SELECT * FROM " + table, false).Rows.Count);
+            new iCDBMS().Execute("DROP TABLE " + table);
+        });
     }
 
     [Fact]
