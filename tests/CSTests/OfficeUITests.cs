@@ -174,7 +174,14 @@ public class OfficeUITests : IDisposable
         int was = O.STORAGE.CORE.SharedVariables.UserID;
         O.STORAGE.CORE.SharedVariables.UserID = user;
         try { a(); }
-        finally { new iCMETA_OBJECT_DATAGRID().DeleteRecord("controlKS", "epOgrid1", user); O.STORAGE.CORE.SharedVariables.UserID = was; }
+        finally
+        {
+            new iCMETA_OBJECT_DATAGRID().DeleteRecord("controlKS", "epOgrid1", user);
+            // The server copy holds the names encrypted, so it is cleared by user.
+            using (var d = new System.Data.Odbc.OdbcCommand("DELETE FROM META_OBJECT_DATAGRID WHERE ID_PERSON = ?", O.VAR.Connect.ConnectionServer))
+            { d.Parameters.AddWithValue("p", user); d.ExecuteNonQuery(); }
+            O.STORAGE.CORE.SharedVariables.UserID = was;
+        }
     }
 
     /// <summary>Answers the next file dialog with this file and its Open/Save button.</summary>
