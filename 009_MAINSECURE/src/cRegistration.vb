@@ -1,8 +1,9 @@
 ''' <summary>
-''' One row of the registrations table, as frmGridRegistration binds it to its grid.
+''' One row of the registrations table, as frmGridRegistration binds it to its grid (NAME and
+''' ORGANIZATION spelled as its column styles map them).
 ''' </summary>
 Public Class cRegistration
-    Public Property Name As String
+    Public Property NAME As String
     Public Property Address As String
     Public Property City As String
     Public Property Email As String
@@ -11,7 +12,7 @@ Public Class cRegistration
     Public Property LORVATRO3 As String
     Public Property Licence As String
     Public Property Modul As String
-    Public Property Organization As String
+    Public Property ORGANIZATION As String
     Public Property Phone As String
     Public Property Product As String
     Public Property Zip As String
