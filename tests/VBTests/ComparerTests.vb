@@ -17,7 +17,9 @@ Public Class ComparerTests
     ''' <summary>The server of the shipped settings file, as the start reads it.</summary>
     Private Shared ReadOnly Server As String = New LoginDBMS.cLoadConnString().LoadConnectionString(Start.frmMain.SettingsFile)
 
-    Private Shared ReadOnly Test As String = Text.RegularExpressions.Regex.Replace(Server, "DATABASE=[^;]*", "DATABASE=cmp_test")
+    ''' <summary>A database of this test run (one per process, so runs side by side don't meet).</summary>
+    Private Shared ReadOnly Db As String = "cmp_test_" & Process.GetCurrentProcess().Id
+    Private Shared ReadOnly Test As String = Text.RegularExpressions.Regex.Replace(Server, "DATABASE=[^;]*", "DATABASE=" & Db)
 
     Private Shared Sub Exec(ByVal cs As String, ParamArray sql() As String)
         Using c As New OdbcConnection(cs)
@@ -46,7 +48,7 @@ Public Class ComparerTests
 
     <Fact>
     Public Sub CheckDatabaseRestoresTableColumnTypeAndIndexOfServerSchema()
-        Exec(Server, "DROP DATABASE IF EXISTS cmp_test", "CREATE DATABASE cmp_test CHARACTER SET utf8mb4")
+        Exec(Server, "DROP DATABASE IF EXISTS " & Db, "CREATE DATABASE " & Db & " CHARACTER SET utf8mb4")
         Dim script As String = IO.File.ReadAllText(IO.Path.Combine(Environment.CurrentDirectory, "DATA", "server.sql"))
         Exec(Test, script.Split({";" & vbLf}, StringSplitOptions.RemoveEmptyEntries).Where(Function(q) q.Trim <> "").ToArray)
         Exec(Test, "DROP TABLE C_TITUL", "ALTER TABLE META_TEXT DROP COLUMN TEXTFORM", "ALTER TABLE C_KS DROP PRIMARY KEY",
@@ -65,16 +67,16 @@ Public Class ComparerTests
             ' the reference list has the script's types: the one column changed here is the only one modified
             Assert.Equal("Column modified: C_JAZYK.SKR INT -> VARCHAR", first.Split({vbCrLf, vbLf}, StringSplitOptions.None).Single(Function(l) l.StartsWith("Column modified")))
             ' a matching column after the changed one is left as it is (its default stays)
-            Assert.Equal("7", CStr(Scalar("SELECT COLUMN_DEFAULT FROM information_schema.columns WHERE table_schema='cmp_test' AND table_name='C_JAZYK' AND column_name='STAMP_TICKS'")))
-            Assert.Equal(CLng(New CreateVyvojMirror().Check().Count), CLng(Scalar("SELECT COUNT(*) FROM information_schema.tables WHERE table_schema='cmp_test'")))
-            Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema='cmp_test' AND table_name='C_KS' AND column_name='ID_KS' AND non_unique=0")))
+            Assert.Equal("7", CStr(Scalar("SELECT COLUMN_DEFAULT FROM information_schema.columns WHERE table_schema=DATABASE() AND table_name='C_JAZYK' AND column_name='STAMP_TICKS'")))
+            Assert.Equal(CLng(New CreateVyvojMirror().Check().Count), CLng(Scalar("SELECT COUNT(*) FROM information_schema.tables WHERE table_schema=DATABASE()")))
+            Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM information_schema.statistics WHERE table_schema=DATABASE() AND table_name='C_KS' AND column_name='ID_KS' AND non_unique=0")))
             Assert.StartsWith("Nothing to do", Start.frmMain.CheckDatabase())
         Finally
             O.VAR.SharedVariables.DesignMode = True
             UseServer(old)
             O.VAR.SharedVariables.DesignMode = design
             O.VAR.SharedVariables.Mode = mode
-            Exec(Server, "DROP DATABASE IF EXISTS cmp_test")
+            Exec(Server, "DROP DATABASE IF EXISTS " & Db)
         End Try
     End Sub
 
