@@ -23,7 +23,7 @@ public class CollectionUITests : IDisposable
     {
         string dir = Path.Combine(Path.GetTempPath(), "zbui" + Guid.NewGuid().ToString("N"));
         Directory.CreateDirectory(dir);
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DATA", "OA.sql"), Path.Combine(dir, "OA.sql"));
+        File.Copy(Path.Combine(Path.GetDirectoryName(new Uri(typeof(CollectionUITests).Assembly.CodeBase).LocalPath), "DATA", "OA.sql"), Path.Combine(dir, "OA.sql"));
         var c = new OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + Path.Combine(dir, "OA.mdb"));
         c.Open();
         return c;

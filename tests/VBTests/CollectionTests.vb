@@ -23,7 +23,7 @@ Public Class CollectionTests
         Function()
             Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "zb" & Guid.NewGuid().ToString("N"))
             IO.Directory.CreateDirectory(dir)
-            IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DATA", "OA.sql"), IO.Path.Combine(dir, "OA.sql"))
+            IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(New Uri(GetType(CollectionTests).Assembly.CodeBase).LocalPath), "DATA", "OA.sql"), IO.Path.Combine(dir, "OA.sql"))
             Dim c As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & IO.Path.Combine(dir, "OA.mdb"))
             c.Open()
             Return c
