@@ -45,6 +45,8 @@ Public Class LicenceTests
 
     ''' <summary>Runs test with its own trial file names and application folder, restoring both after.</summary>
     Private Shared Sub Isolated(ByVal test As Action(Of String))
+        ' the code's paths use "\" (with a dialog on a failed file access): fail at once rather than hang
+        Assert.True(Path.DirectorySeparatorChar = "\"c OrElse Environment.GetEnvironmentVariable("MONO_IOMAP") = "all", "run the tests with MONO_IOMAP=all")
         Dim shortCut As String = V.ApplicationShortCut, appDir As String = V.ApplicationDir
         Dim dir As String = Path.Combine(Path.GetTempPath(), "lic" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(dir, "config"))
@@ -59,6 +61,7 @@ Public Class LicenceTests
             Next
             V.ApplicationShortCut = shortCut
             V.ApplicationDir = appDir
+            Directory.Delete(dir, True)
         End Try
     End Sub
 
@@ -175,6 +178,7 @@ Public Class LicenceTests
         answer = New XMLProtocolModule.HTTP.POST().SendData("http://127.0.0.1:" & dead & "/x", "", "", 5, "x", ok)
         Assert.False(ok)
         Assert.NotEqual(Stubs.RegistrationServer.Answer, answer)
+        Directory.Delete(folder, True)
     End Sub
 
 End Class
