@@ -101,9 +101,11 @@ namespace java.util.zip
     {
         private readonly ZipArchive archive;
         public ZipFile(string name) { archive = ZipFile_Open(name); }
+        // The archive is read into memory when opened, so the file stays free: an entry may be unpacked over
+        // the archive's own path, as happens on case-sensitive file systems (iCMETA_OBJECT_PRINT.GetFile).
         private static ZipArchive ZipFile_Open(string name)
         {
-            return new ZipArchive(System.IO.File.OpenRead(name), ZipArchiveMode.Read);
+            return new ZipArchive(new System.IO.MemoryStream(System.IO.File.ReadAllBytes(name)), ZipArchiveMode.Read);
         }
         public java.util.Enumeration entries()
         {

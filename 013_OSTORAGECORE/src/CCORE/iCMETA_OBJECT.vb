@@ -438,13 +438,13 @@ Public Class iCMETA_OBJECT
     ''' None when the lookup returns -1.
     ''' </summary>
     Public Function CompareFile(ByVal FileName As String) As enmFileAnswer
-        Dim meta As CMETA_OBJECT_PRINT
+        Dim meta As CMETA_OBJECT
         Dim Fi As New FileInfo(FileName)
         Dim Tic As Double
         Dim Tics As Double
         Dim IDMeta As Integer = GetIDbyFileName(FileName, True)
         If IDMeta < 0 Then Return enmFileAnswer.None
-        meta = New CMETA_OBJECT_PRINT(CStr(IDMeta))
+        meta = New CMETA_OBJECT(CStr(IDMeta))
         meta.FLUSH = True
         Tic = meta.METATICKS
         Tics = Fi.LastWriteTime.Ticks

@@ -1,0 +1,142 @@
+Imports System.IO
+Imports O.STORAGE.CORE.CCORE
+Imports Xunit
+
+''' <summary>
+''' The storage jobs that keep files as blobs (METABLOB) on the MariaDB server that .ci/mariadb.sh starts:
+''' print templates and program/help files, Online. Each test makes its own
+''' files and rows and removes them.
+''' </summary>
+<Collection("Storage data")>
+Public Class StorageServerTests
+    Implements IDisposable
+
+    Private Shared ReadOnly Server As String = If(Environment.GetEnvironmentVariable("OFFICE_TEST_ODBC"),
+        "Driver={MariaDB Unicode};Server=127.0.0.1;Port=3306;User=office;Password=office;") & "Database=OA;"
+
+    Private ReadOnly mode As O.VAR.eMode = O.VAR.SharedVariables.Mode
+    Private ReadOnly design As Boolean = O.VAR.SharedVariables.DesignMode
+    Private ReadOnly oldServer As String = O.VAR.Connect.ConnectionStringServer
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "sts" & Guid.NewGuid.ToString("N"))
+
+    Public Sub New()
+        O.VAR.SharedVariables.DesignMode = False
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Online
+        O.VAR.Connect.ConnectionStringServer = Server
+        O.VAR.Connect.ConnectionServer.Close()
+        Dim ok As Boolean
+        O.VAR.Connect.OpenConnectionServer(ok)
+        Assert.True(ok)
+        Directory.CreateDirectory(dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        O.VAR.Connect.ConnectionStringServer = oldServer
+        O.VAR.Connect.CloseConnectionServer()
+        O.VAR.SharedVariables.Mode = mode
+        O.VAR.SharedVariables.DesignMode = design
+        Directory.Delete(dir, True)
+    End Sub
+
+    Private Shared Sub Write(ByVal file As String, ByVal text As String, ByVal time As Date)
+        IO.File.WriteAllText(file, text)
+        IO.File.SetLastWriteTime(file, time)
+    End Sub
+
+    <Fact>
+    Public Sub PrintTemplateUploadsDownloadsComparesAndSyncs()
+        Dim name As String = "sablona" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim src As String = Path.Combine(dir, name & ".rtf")
+        Write(src, "{\rtf1 v1}", New Date(2024, 3, 1, 10, 0, 0))
+        Dim p As New iCMETA_OBJECT_PRINT
+        Dim id As Integer = p.UploadFile(src, "pozn", "controlTlac")
+        Try
+            Dim row As DataRow = p.LoadData().Select("ID_META=" & id)(0)
+            Assert.Equal(name, row("METANAME"))
+            Assert.Equal("RTF", row("METATYPE"))
+            Dim zip As String = CStr(row("METAFILE"))
+            Assert.EndsWith(name & ".zip", zip)
+
+            ' download: the zipped blob is saved under the chosen name and unpacked beside it
+            Directory.CreateDirectory(Path.Combine(dir, "out"))
+            Dim dest As String = Path.Combine(dir, "out", name & ".zip")
+            Assert.True(p.DownloadFile(zip, dest, Date.Now))
+            Assert.Equal("{\rtf1 v1}", File.ReadAllText(Path.Combine(dir, "out", name & ".rtf")))
+
+            ' compare: the stored ticks against the file's write time
+            File.SetLastWriteTime(zip, New Date(2024, 3, 1, 10, 0, 0))
+            Assert.Equal(enmFileAnswer.Same, p.CompareFile(zip))
+            File.SetLastWriteTime(zip, New Date(2025, 1, 1))
+            Assert.Equal(enmFileAnswer.NewerFile, p.CompareFile(zip))
+            File.SetLastWriteTime(zip, New Date(2023, 1, 1))
+            Assert.Equal(enmFileAnswer.NewerDatabase, p.CompareFile(zip))
+
+            ' sync: a newer file on disk is uploaded ...
+            Write(src, "{\rtf1 v2}", New Date(2024, 4, 1))
+            Dim target As String = src
+            Assert.True(p.SynchronizeFile(id, target, False, True))
+            Assert.Equal(New Date(2024, 4, 1).Ticks, New CMETA_OBJECT_PRINT(CStr(id)) With {.FLUSH = True}.METATICKS)
+            ' ... and a newer database copy is downloaded over an older file
+            Write(src, "{\rtf1 old}", New Date(2024, 2, 1))
+            Assert.True(p.SynchronizeFile(id, target, False, True))
+            Assert.Equal(src, target)
+            Assert.Equal("{\rtf1 v2}", File.ReadAllText(src))
+        Finally
+            Assert.True(New CMETA_OBJECT_PRINT(CStr(id)).DELETE())
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ProgramFileUploadsDownloadsAndCompares()
+        Dim f As String = Path.Combine(dir, "prog" & Guid.NewGuid.ToString("N").Substring(0, 8) & ".exe")
+        Dim data(2999) As Byte
+        Call New Random(5).NextBytes(data)
+        File.WriteAllBytes(f, data)
+        File.SetLastWriteTime(f, New Date(2024, 5, 6, 7, 8, 9))
+        Call New iCMETA_OBJECT(False).UploadFile(f)
+        Dim m As New iCMETA_OBJECT(True)
+        Dim id As Integer = m.GetIDbyFileName(f, False)
+        Try
+            Assert.True(id > 0)
+            Dim down As String = Path.Combine(dir, "down", Path.GetFileName(f))
+            Assert.True(m.GetFilebyID(id, down, New Date(2024, 5, 6)))
+            Assert.Equal(data, File.ReadAllBytes(down))
+            Assert.Equal(New Date(2024, 5, 6), File.GetLastWriteTime(down))
+            Assert.Equal(enmFileAnswer.Same, m.CompareFile(f))
+            File.SetLastWriteTime(f, New Date(2025, 1, 1))
+            Assert.Equal(enmFileAnswer.NewerFile, m.CompareFile(f))
+            File.SetLastWriteTime(f, New Date(2023, 1, 1))
+            Assert.Equal(enmFileAnswer.NewerDatabase, m.CompareFile(f))
+        Finally
+            Assert.True(New CMETA_OBJECT(CStr(id)).DELETE())
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Upload stores each prepared SendFolder\NAME.ZIP of a matching program file; Download fetches the rows whose
+    ''' file is missing in the program folder into DownloadFolder and unpacks them there.
+    ''' </summary>
+    <Fact>
+    Public Sub ProgramFolderUploadsAndDownloads()
+        Dim name As String = "P" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
+        For Each d As String In {"app", "send", "down", "app2", Path.Combine("app2", "CR"), Path.Combine("app2", "HELP")}
+            Directory.CreateDirectory(Path.Combine(dir, d))
+        Next
+        Dim exe As String = Path.Combine(dir, "app", name & ".EXE")
+        File.WriteAllText(exe, "program 1")
+        Call New Office.Utils.Zip().myZip(Path.Combine(dir, "send", name & ".ZIP"), exe)
+        File.WriteAllText(Path.Combine(dir, "app2", "README.TXT"), "x")
+        Dim count As Integer, answer As New ArrayList
+        Assert.True(New iCMETA_OBJECT(False).SynchronizeDir(Path.Combine(dir, "app"), Path.Combine(dir, "send"), "", New ArrayList({".EXE", ".ZIP"}), enmAction.Upload, count, answer, ""))
+        Assert.Equal(1, count)
+        Dim id As Integer = New iCMETA_OBJECT(True).GetIDbyFileName(name & ".ZIP", False)
+        Try
+            Assert.True(New iCMETA_OBJECT(False).SynchronizeDir(Path.Combine(dir, "app2"), "", Path.Combine(dir, "down"), New ArrayList({".ZIP"}), enmAction.Download, count, answer, ""))
+            Assert.Contains(Path.Combine(dir, "down") & "\" & name & ".ZIP", answer.Cast(Of String))
+            Assert.Equal("program 1", File.ReadAllText(Path.Combine(dir, "down", name & ".EXE")))
+        Finally
+            Assert.True(New CMETA_OBJECT(CStr(id)).DELETE())
+        End Try
+    End Sub
+
+End Class
