@@ -142,11 +142,13 @@ namespace System.Data.OleDb
 
         // SQL the Jet engine knows and SQLite spells otherwise.
         private static readonly Regex Len = new Regex(@"\bLEN\s*\(", RegexOptions.IgnoreCase);
+        // a table alias in DELETE: Jet takes "DELETE FROM T x WHERE", SQLite wants "AS x"
+        private static readonly Regex DeleteAlias = new Regex(@"\bDELETE\s+FROM\s+(\w+)\s+(?!AS\b|WHERE\b)(\w+)\s+WHERE\b", RegexOptions.IgnoreCase);
 
         private OdbcCommand Build()
         {
             if (_conn == null) throw new InvalidOperationException("ExecuteReader: Connection property has not been initialized.");
-            string text = _conn.IsJet ? Len.Replace(_text, "LENGTH(") : _text;
+            string text = _conn.IsJet ? DeleteAlias.Replace(Len.Replace(_text, "LENGTH("), "DELETE FROM $1 AS $2 WHERE") : _text;
             var c = new OdbcCommand(text, _conn.Inner) { CommandTimeout = CommandTimeout, CommandType = CommandType };
             if (_tx != null) c.Transaction = _tx.Inner;
             foreach (OleDbParameter p in _params) c.Parameters.Add(p.ToOdbc());

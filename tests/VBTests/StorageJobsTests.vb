@@ -5,7 +5,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The jobs of 013, 005 and 012 that work on the local data files (Offline): the SQL console with its
-''' history, the audit lists, country flags, and O.PRINT's table export and RTF fill. Each test makes its own
+''' history, the audit lists, grid layouts, country flags, and O.PRINT's table export and RTF fill. Each test makes its own
 ''' rows, tables and files and removes them.
 ''' </summary>
 <Collection("Storage data")>
@@ -161,6 +161,51 @@ Public Class StorageJobsTests
         Assert.Equal(5, idOsoba)
         Assert.Contains("(%X2_SUMA%)", shown)
         Assert.Equal("{\rtf1 (%X1_MENO%) (%X1_PRIEZVISKO%), id (%X1_ID_OSOBA%), suma (%X2_SUMA%)\par}", File.ReadAllText(rtf))
+    End Sub
+
+    Private Shared Sub AddColumn(ByVal form As String, ByVal col As String, ByVal order As Integer, ByVal caption As String, ByVal red As Object)
+        Dim c As New CMETA_OBJECT_DATAGRID
+        c.ID_META_DATAGRID = c.maxID_META_DATAGRID + 1
+        c.NAMEFORM = form
+        c.NAMEDATAGRID = "epOgrid1"
+        c.NAMEGRIDCOLUMN = col
+        c.ID_PERSON = 7
+        c.COLORDER = order
+        c.METAHEADERTEXT = caption
+        c.METAHEADERTEXT_ENG = caption & " (en)"
+        If red IsNot Nothing Then
+            c.R = red
+            c.G = 0
+            c.B = 0
+        End If
+        Assert.True(c.ADD())
+    End Sub
+
+    ''' <summary>A user's grid layout. (Offline, LoadColumns encrypts the names it looks for; encryption is off here.)</summary>
+    <Fact>
+    Public Sub GridLayoutLoadsColumnsInOrderAndFindsAColumn()
+        O.SS.SharedVariables.UseEncryption = False
+        Dim form As String = "frm" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        AddColumn(form, "PRIEZVISKO", 2, "Priezvisko", Nothing)
+        AddColumn(form, "MENO", 1, "Meno", 255)
+        Dim g As New iCMETA_OBJECT_DATAGRID
+        Dim aName, aStatus, aFrozen, aCaption, aProperty, aType, aColor, aRank, aLang As New ArrayList
+        Try
+            Assert.True(g.LoadColumns(form, "epOgrid1", 7, aName, aStatus, aFrozen, aCaption, aProperty, aType, aColor, aRank, aLang))
+            Assert.Equal({"MENO", "PRIEZVISKO"}, aName.Cast(Of String))
+            Assert.Equal({"Meno", "Priezvisko"}, aCaption.Cast(Of String))
+            Assert.Equal(Color.Red.ToArgb(), CType(aColor(0), Color).ToArgb())
+            Assert.True(CType(aColor(1), Color).IsEmpty)
+            Assert.Equal("Meno (en)", CType(aLang(0), Hashtable)("ENG"))
+            Dim id As Integer = g.FindColumn(form, "epOgrid1", 7, "PRIEZVISKO")
+            Assert.Equal("PRIEZVISKO", New CMETA_OBJECT_DATAGRID(CStr(id)) With {.FLUSH = True}.NAMEGRIDCOLUMN)
+            Assert.Equal(0, g.FindColumn(form, "epOgrid1", 8, "PRIEZVISKO"))
+            Assert.True(g.DeleteRecord(form, "epOgrid1", 7))
+            Assert.True(g.LoadColumns(form, "epOgrid1", 7, aName, aStatus, aFrozen, aCaption, aProperty, aType, aColor, aRank, aLang))
+            Assert.Empty(aName)
+        Finally
+            O.SS.SharedVariables.UseEncryption = True
+        End Try
     End Sub
 
 End Class

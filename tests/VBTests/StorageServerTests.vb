@@ -4,7 +4,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The storage jobs that keep files as blobs (METABLOB) on the MariaDB server that .ci/mariadb.sh starts:
-''' print templates and program/help files, Online. Each test makes its own
+''' print templates and program/help files (Online) and O.PRINT's table download and sync. Each test makes its own
 ''' files and rows and removes them.
 ''' </summary>
 <Collection("Storage data")>
@@ -136,6 +136,50 @@ Public Class StorageServerTests
             Assert.Equal("program 1", File.ReadAllText(Path.Combine(dir, "down", name & ".EXE")))
         Finally
             Assert.True(New CMETA_OBJECT(CStr(id)).DELETE())
+        End Try
+    End Sub
+
+    Private Shared Sub Exec(ByVal sql As String)
+        Using c As New Odbc.OdbcConnection(Server)
+            c.Open()
+            Call New Odbc.OdbcCommand(sql, c).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' O.PRINT copies a server table into the local file, then (in the LOKAL mode) brings it in step by
+    ''' STAMP_TICKS: rows gone from the server go, newer rows are fetched again, new rows are added.
+    ''' </summary>
+    <Fact>
+    Public Sub PrintUtilsDownloadAndSyncAServerTable()
+        Dim t As String = "T_SYNC_" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
+        Exec("CREATE TABLE " & t & " (ID int PRIMARY KEY, NAZOV varchar(50), STAMP_TICKS bigint)")
+        Dim oldCs As String = O.PRINT.Utils.ConnectionString, oldDb As String = O.PRINT.Utils.Database
+        O.PRINT.Utils.ConnectionString = Server
+        O.PRINT.Utils.Database = "OA"
+        Dim db As New iCDBMS
+        Try
+            Exec("INSERT INTO " & t & " VALUES (1, 'jeden', 100), (2, 'dva', 100)")
+            O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
+            Dim u As New O.PRINT.Utils(O.PRINT.Utils.eAction.CM)
+            u.DownloadTable(t, "ID")
+            Assert.Equal(2, db.LoadTable("SELECT * FROM " & t, False).Rows.Count)
+
+            Exec("UPDATE " & t & " SET NAZOV='prvy', STAMP_TICKS=200 WHERE ID=1")
+            Exec("DELETE FROM " & t & " WHERE ID=2")
+            Exec("INSERT INTO " & t & " VALUES (3, 'tri', 100)")
+            O.VAR.SharedVariables.Mode = O.VAR.eMode.LOKAL
+            u.SynchronTablesServerToLocal(t, "ID", Date.Now)
+            O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
+            Dim local As DataTable = db.LoadTable("SELECT ID, NAZOV FROM " & t & " ORDER BY ID", False)
+            Assert.Equal({"1 prvy", "3 tri"}, local.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
+        Finally
+            O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
+            db.Execute("DROP TABLE " & t)
+            db.Execute("DROP TABLE " & t & "_connect")
+            Exec("DROP TABLE " & t)
+            O.PRINT.Utils.ConnectionString = oldCs
+            O.PRINT.Utils.Database = oldDb
         End Try
     End Sub
 
