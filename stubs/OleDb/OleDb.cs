@@ -27,7 +27,7 @@ namespace System.Data.OleDb
         LongVarChar = 201, VarWChar = 202, LongVarWChar = 203, VarBinary = 204, LongVarBinary = 205
     }
 
-    public sealed class OleDbConnection : DbConnection, ICloneable
+    public sealed class OleDbConnection : DbConnection
     {
         internal readonly OdbcConnection Inner = new OdbcConnection();
         private string _cs = "";
@@ -84,12 +84,8 @@ namespace System.Data.OleDb
         public override string DataSource { get { return Inner.DataSource; } }
         public override string ServerVersion { get { return Inner.ServerVersion; } }
         public override void ChangeDatabase(string databaseName) { Inner.ChangeDatabase(databaseName); }
-        public new OleDbTransaction BeginTransaction() { return new OleDbTransaction(this, Inner.BeginTransaction()); }
-        public new OleDbTransaction BeginTransaction(IsolationLevel isolationLevel) { return new OleDbTransaction(this, Inner.BeginTransaction(isolationLevel)); }
-        protected override DbTransaction BeginDbTransaction(IsolationLevel isolationLevel) { return BeginTransaction(isolationLevel); }
-        public new OleDbCommand CreateCommand() { return new OleDbCommand("", this); }
-        protected override DbCommand CreateDbCommand() { return CreateCommand(); }
-        object ICloneable.Clone() { return new OleDbConnection(_cs); }
+        protected override DbTransaction BeginDbTransaction(IsolationLevel isolationLevel) { return new OleDbTransaction(this, Inner.BeginTransaction(isolationLevel)); }
+        protected override DbCommand CreateDbCommand() { return new OleDbCommand("", this); }
         protected override void Dispose(bool disposing) { if (disposing) Inner.Dispose(); base.Dispose(disposing); }
     }
 
@@ -105,7 +101,7 @@ namespace System.Data.OleDb
         public override void Rollback() { Inner.Rollback(); }
     }
 
-    public sealed class OleDbCommand : DbCommand, ICloneable
+    public sealed class OleDbCommand : DbCommand
     {
         private OleDbConnection _conn;
         private OleDbTransaction _tx;
@@ -129,16 +125,9 @@ namespace System.Data.OleDb
         protected override DbTransaction DbTransaction { get { return _tx; } set { _tx = (OleDbTransaction)value; } }
         public new OleDbParameterCollection Parameters { get { return _params; } }
         protected override DbParameterCollection DbParameterCollection { get { return _params; } }
-        public new OleDbParameter CreateParameter() { return new OleDbParameter(); }
-        protected override DbParameter CreateDbParameter() { return CreateParameter(); }
+        protected override DbParameter CreateDbParameter() { return new OleDbParameter(); }
         public override void Cancel() { }
         public override void Prepare() { }
-        object ICloneable.Clone()
-        {
-            var c = new OleDbCommand(_text, _conn, _tx);
-            foreach (OleDbParameter p in _params) c.Parameters.Add(p.Copy());
-            return c;
-        }
 
         // SQL the Jet engine knows and SQLite spells otherwise.
         private static readonly Regex Len = new Regex(@"\bLEN\s*\(", RegexOptions.IgnoreCase);
@@ -175,14 +164,13 @@ namespace System.Data.OleDb
         protected override DbDataReader ExecuteDbDataReader(CommandBehavior behavior) { return ExecuteReader(behavior); }
     }
 
-    public sealed class OleDbParameter : DbParameter, ICloneable
+    public sealed class OleDbParameter : DbParameter
     {
         private object _value;
         private OleDbType? _type;
         private DbType? _dbType;
 
         public OleDbParameter() { }
-        public OleDbParameter(string name, object value) { ParameterName = name; Value = value; }
         public OleDbParameter(string name, OleDbType dataType) { ParameterName = name; OleDbType = dataType; }
         public OleDbParameter(string name, OleDbType dataType, int size) : this(name, dataType) { Size = size; }
 
@@ -267,13 +255,6 @@ namespace System.Data.OleDb
         }
         public override void ResetDbType() { _type = null; _dbType = null; }
 
-        internal OleDbParameter Copy()
-        {
-            var p = (OleDbParameter)MemberwiseClone();
-            return p;
-        }
-        object ICloneable.Clone() { return Copy(); }
-
         internal OdbcParameter ToOdbc()
         {
             var p = new OdbcParameter { ParameterName = ParameterName, Direction = Direction, Size = Size };
@@ -301,9 +282,7 @@ namespace System.Data.OleDb
         public new OleDbParameter this[int index] { get { return _items[index]; } set { _items[index] = value; } }
         public new OleDbParameter this[string parameterName] { get { return _items[IndexOf(parameterName)]; } set { _items[IndexOf(parameterName)] = value; } }
         public OleDbParameter Add(OleDbParameter value) { _items.Add(value); return value; }
-        public OleDbParameter Add(string parameterName, OleDbType oleDbType) { return Add(new OleDbParameter(parameterName, oleDbType)); }
-        public OleDbParameter Add(string parameterName, OleDbType oleDbType, int size) { return Add(new OleDbParameter(parameterName, oleDbType, size)); }
-        public OleDbParameter AddWithValue(string parameterName, object value) { return Add(new OleDbParameter(parameterName, value)); }
+        public OleDbParameter AddWithValue(string parameterName, object value) { return Add(new OleDbParameter { ParameterName = parameterName, Value = value }); }
         public override int Add(object value) { _items.Add((OleDbParameter)value); return _items.Count - 1; }
         public override void AddRange(Array values) { foreach (object v in values) Add(v); }
         public override void Clear() { _items.Clear(); }
