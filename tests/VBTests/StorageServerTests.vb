@@ -130,12 +130,18 @@ Public Class StorageServerTests
         Assert.True(New iCMETA_OBJECT(False).SynchronizeDir(Path.Combine(dir, "app"), Path.Combine(dir, "send"), "", New ArrayList({".EXE", ".ZIP"}), enmAction.Upload, count, answer, ""))
         Assert.Equal(1, count)
         Dim id As Integer = New iCMETA_OBJECT(True).GetIDbyFileName(name & ".ZIP", False)
+        ' a file uploaded on its own has no METAFILEORIG (NULL), which the download must pass over
+        Dim lone As String = Path.Combine(dir, name & "S.TXT")
+        File.WriteAllText(lone, "s")
+        Call New iCMETA_OBJECT(False).UploadFile(lone)
+        Dim id2 As Integer = New iCMETA_OBJECT(True).GetIDbyFileName(lone, False)
         Try
             Assert.True(New iCMETA_OBJECT(False).SynchronizeDir(Path.Combine(dir, "app2"), "", Path.Combine(dir, "down"), New ArrayList({".ZIP"}), enmAction.Download, count, answer, ""))
             Assert.Contains(Path.Combine(dir, "down") & "\" & name & ".ZIP", answer.Cast(Of String))
             Assert.Equal("program 1", File.ReadAllText(Path.Combine(dir, "down", name & ".EXE")))
         Finally
             Assert.True(New CMETA_OBJECT(CStr(id)).DELETE())
+            Assert.True(New CMETA_OBJECT(CStr(id2)).DELETE())
         End Try
     End Sub
 

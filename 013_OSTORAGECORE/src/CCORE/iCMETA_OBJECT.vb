@@ -398,7 +398,7 @@ Public Class iCMETA_OBJECT
         ElseIf eAction = enmAction.Download Then
             For x = 0 To data.Rows.Count - 1
                 ' Matched by file name only, from METAFILEORIG against all local files.
-                Name = data.Rows(x).Item("METAFILEORIG").ToUpper
+                Name = data.Rows(x).Item("METAFILEORIG").ToString.ToUpper
 
                 For ss = 0 To aSendFiles.Count - 1
 
