@@ -7,28 +7,28 @@ Public Enum eMode
     ''' </summary>
     OfflinePernament = 3
     ''' <summary>
-    ''' Local draft mode: maxID_* hands out negative ids (min-2), which SELECTDATA's id>-1 filters hide.
-    ''' Each part names it in its own spelling.
+    ''' The permanent local mode under the names the parts give it: maxID_* hands out negative ids (min-2),
+    ''' which SELECTDATA's id>-1 filters hide.
     ''' </summary>
-    LOCAL = 4
-    DebugWithSampleData = 4
-    NEXTVERSION = 4
-    TEST = 4
-    RFC = 4
-    Server = 4
-    SuplikReader = 4
-    myOLEDB_ODBC = 4
-    DeviceNew = 4
-    slave = 4
-    Draft = 4
-    SubMode = 4
-    [Private] = 4
-    ExportProducts = 4
-    Client = 4
-    Dictionary = 4
-    mStart = 4
-    SINGLE_USER = 4
-    SQLITE = 4
+    LOCAL = OfflinePernament
+    DebugWithSampleData = OfflinePernament
+    NEXTVERSION = OfflinePernament
+    TEST = OfflinePernament
+    RFC = OfflinePernament
+    Server = OfflinePernament
+    SuplikReader = OfflinePernament
+    myOLEDB_ODBC = OfflinePernament
+    DeviceNew = OfflinePernament
+    slave = OfflinePernament
+    Draft = OfflinePernament
+    SubMode = OfflinePernament
+    [Private] = OfflinePernament
+    ExportProducts = OfflinePernament
+    Client = OfflinePernament
+    Dictionary = OfflinePernament
+    mStart = OfflinePernament
+    SINGLE_USER = OfflinePernament
+    SQLITE = OfflinePernament
     ''' <summary>Online with encrypted filter values.</summary>
     Online_MUT_Sync_Encrypted = 5
     DB_ENCRYPTED = 5

@@ -151,7 +151,7 @@ Public Class StorageTests
     End Sub
 
     ''' <summary>
-    ''' In the local draft mode the code lists hand out min-2 (or -2 when that is not negative; 0 on an empty table): a row added with it makes the next
+    ''' In the local draft mode the code lists and meta tables hand out min-2 (or -2 when that is not negative; 0 on an empty table): a row added with it makes the next
     ''' id two lower, and SELECTDATA (id > -1) does not list it. (Built Offline: in that mode a constructor
     ''' would wait for the server.)
     ''' </summary>
@@ -159,7 +159,8 @@ Public Class StorageTests
     Public Sub LocalModeHandsOutNegativeIdsThatSelectDataHides()
         For Each c In {(GetType(CC_BANKY), "ID_BANKY"), (GetType(CC_JAZYK), "ID_JAZYK"), (GetType(CC_KS), "ID_KS"), (GetType(CC_POMER), "ID_POMER"),
                        (GetType(CC_RUCENIE), "ID_RUCENIE"), (GetType(CC_SESSION), "ID_SESSION"), (GetType(CC_SPOSOB_PLATBA), "ID_SPOSOB_PLATBA"),
-                       (GetType(CC_STATE), "ID_STATE"), (GetType(CC_TITUL), "ID_TITUL"), (GetType(CC_ZARADENIE), "ID_ZARADENIE")}
+                       (GetType(CC_STATE), "ID_STATE"), (GetType(CC_TITUL), "ID_TITUL"), (GetType(CC_ZARADENIE), "ID_ZARADENIE"),
+                       (GetType(CMETA_TEXT), "ID_TEXT"), (GetType(CMETA_AUDIT), "ID_AUDIT")}
             O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
             Dim a As Object = Activator.CreateInstance(c.Item1)
             Dim pos As Integer = CInt(CallByName(a, "max" & c.Item2, CallType.Get)) + 1
