@@ -45,6 +45,7 @@ Public Class StorageServerTests
 
     <Fact>
     Public Sub PrintTemplateUploadsDownloadsComparesAndSyncs()
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Mixed ' the program's mode: the blob lies on the server only
         Dim name As String = "sablona" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Dim src As String = Path.Combine(dir, name & ".rtf")
         Write(src, "{\rtf1 v1}", New Date(2024, 3, 1, 10, 0, 0))

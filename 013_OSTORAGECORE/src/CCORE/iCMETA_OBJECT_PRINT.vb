@@ -250,8 +250,9 @@ Namespace CCORE
         End Function
         Private Function GetFile(ByVal strStatement As String, ByVal FilePath As String, ByVal ZipFile As String, ByVal UseZip As Boolean, ByVal DateWrite As Date) As Boolean
             prikaz.CommandText = strStatement
-            ' ExecuteScalar returns Nothing when no row matches, which ends here with False.
-            Dim b() As Byte = CType(prikaz.ExecuteScalar, Byte())
+            ' ExecuteScalar returns Nothing when no row matches, which ends here with False. UpdateFile writes
+            ' the blob on the server only, so in Mixed mode it is read there too.
+            Dim b() As Byte = CType(If(O.VAR.SharedVariables.Mode = eMode.Mixed, prikaz.ExecuteScalarServer, prikaz.ExecuteScalar), Byte())
             If b Is Nothing Then Return False
             Try
                 If IO.File.Exists(FilePath) Then
