@@ -417,7 +417,7 @@ public class OfficeUITests : IDisposable
     [Fact]
     public void SqlConsoleRunsStatementsKeepsHistoryDecryptsOnYesAndSavesToMdb()
     {
-        O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline;
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Mixed; // the program's mode
         string t = "OFFICE_" + NewName();
         frmDBMSTable f = new frmDBMSTable();
         f.Show();

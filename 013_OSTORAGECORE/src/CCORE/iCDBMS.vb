@@ -55,7 +55,7 @@ Public Class iCDBMS
                 prikaz.ConnectionServer = VAR.Connect.ConnectionServer
             Else
                 prikaz.ConnectionLocal = VAR.Connect.ConnectionLocal
-
+                prikaz.IsCodebook = True ' locally only, also in Mixed mode
             End If
             prikaz.CommandText = sql
             prikaz.ExecuteNonQuery()
