@@ -1,16 +1,10 @@
 Imports RENRERA.STORAGE.CZB
 Imports Xunit
 
-''' <summary>The collection's data tests change the process-wide Mode and run alone.</summary>
-<CollectionDefinition("Collection data", DisableParallelization:=True)>
-Public Class CollectionDataCollection
-End Class
-
 ''' <summary>
 ''' 015 storage classes of the collection on the local data file (DATA\OA.mdb): the category tree, a
 ''' category's items, unlinking, and picture bytes. Each test adds its own rows.
 ''' </summary>
-<Collection("Collection data")>
 Public Class CollectionTests
     Implements IDisposable
 

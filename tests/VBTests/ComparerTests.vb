@@ -2,16 +2,10 @@ Imports System.Data.Odbc
 Imports DatabaseComparer
 Imports Xunit
 
-''' <summary>Tests that change the process-wide server connection of O.VAR run alone.</summary>
-<CollectionDefinition("Server connection", DisableParallelization:=True)>
-Public Class ServerConnectionCollection
-End Class
-
 ''' <summary>
 ''' The server schema comparer (007) through the main window's "Check database" entry, on a database of its own
 ''' on the MariaDB server, made from the shipped server schema DATA\server.sql less a table, a column and an index.
 ''' </summary>
-<Collection("Server connection")>
 Public Class ComparerTests
 
     ''' <summary>The server of the shipped settings file, as the start reads it.</summary>

@@ -1,16 +1,10 @@
 Imports O.VAR
 Imports Xunit
 
-''' <summary>The data layer's tests change the process-wide Mode and server connection and run alone.</summary>
-<CollectionDefinition("Data layer", DisableParallelization:=True)>
-Public Class DataLayerCollection
-End Class
-
 ''' <summary>
 ''' 010 myOLEDB over the OLE DB stand-in (DATA\OA.mdb, made from DATA\OA.sql) and the MariaDB that .ci/mariadb.sh
 ''' starts, with the server string read from the shipped config\DBMSsettings.xml as the start reads it; 006 settings.
 ''' </summary>
-<Collection("Data layer")>
 Public Class DataTests
     Implements IDisposable
 

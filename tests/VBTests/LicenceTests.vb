@@ -5,12 +5,7 @@ Imports MAIN.Config
 Imports Xunit
 Imports V = MAIN.VAR.SharedVariables
 
-<CollectionDefinition("Licence", DisableParallelization:=True)>
-Public Class LicenceCollection
-End Class
-
 ''' <summary>Licence gate, activation, registration and feedback (003), options (004), the POST stand-in.</summary>
-<Collection("Licence")>
 Public Class LicenceTests
 
     ''' <summary>Runs a form's private event handler, as its button would.</summary>

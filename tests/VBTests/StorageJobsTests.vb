@@ -8,7 +8,6 @@ Imports Xunit
 ''' history, the audit lists, grid layouts, country flags, and O.PRINT's table export and RTF fill. Each test makes its own
 ''' rows, tables and files and removes them.
 ''' </summary>
-<Collection("Storage data")>
 Public Class StorageJobsTests
     Implements IDisposable
 

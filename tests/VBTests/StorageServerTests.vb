@@ -7,7 +7,6 @@ Imports Xunit
 ''' print templates and program/help files (Online) and O.PRINT's table download and sync. Each test makes its own
 ''' files and rows and removes them.
 ''' </summary>
-<Collection("Storage data")>
 Public Class StorageServerTests
     Implements IDisposable
 

@@ -3,16 +3,10 @@ Imports O.STORAGE.CODEBOOK.CC
 Imports O.STORAGE.CORE.CCORE
 Imports Xunit
 
-''' <summary>Storage tests change the process-wide Mode and the shared connections, so they run alone.</summary>
-<CollectionDefinition("Storage data", DisableParallelization:=True)>
-Public Class StorageDataCollection
-End Class
-
 ''' <summary>
 ''' 013 (META_*) and 005 (C_*) row classes on the local data files (DATA\OA.mdb, DATA\cMain.mdb) in Offline
 ''' mode: the record jobs of every class and the id rules. Each test makes and removes its own rows.
 ''' </summary>
-<Collection("Storage data")>
 Public Class StorageTests
     Implements IDisposable
 
