@@ -187,6 +187,8 @@ public class OfficeUITests : IDisposable
     /// <summary>Answers the next file dialog with this file and its Open/Save button.</summary>
     static void FileDialog(string file, string button)
     {
+        // Mono's dialog opens on the desktop folder and stops on a box of its own where there is none
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop, Environment.SpecialFolderOption.DoNotVerify));
         Answer(f => f.GetType().FullName.Contains("CommonDialog"), f =>
         {
             foreach (Control x in All(f)) if (x is ComboBox && x.Enabled && x.Visible && x.Width > 150) x.Text = file;
