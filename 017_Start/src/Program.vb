@@ -22,6 +22,7 @@ Public Class Program
         Global.O.VAR.Connect.ConnectionStringServer = New Global.LoginDBMS.cLoadConnString().LoadConnectionString(frmMain.SettingsFile)
         Dim online As Boolean
         Global.O.VAR.Connect.OpenConnectionServer(online)
+        If Not online Then Return ' the server is down and the off-line question was answered No
         ' licence gate
         If Not New Global.MAIN.licence.EPOlicense().Licence() Then Return
         Application.Run(New frmMain)
