@@ -346,9 +346,8 @@ namespace Office.UI
                 // reported in the message box below.
                 DataView dvData = (DataView)DataSource;
                 dt = dvData.ToTable();
-                // WriteXml needs a table name. It comes from NameForGrid, which is null unless set
-                // by the caller.
-                dt.TableName = NameForGrid;
+                // WriteXml needs a table name: the grid's layout name, NameForGrid when it is set.
+                dt.TableName = NameForGrid ?? FormName;
 
                 for (int i = 0; i <= ColumnCount - 1; i++)
                 {
@@ -434,7 +433,7 @@ namespace Office.UI
         private void pEditVisible_click(object sender, EventArgs e)
         {
             DialogResult cnfClear;
-            frmColumns frmColumns = new frmColumns(this, this.Name);
+            frmColumns frmColumns = new frmColumns(this, FormName);
             frmColumns.OnVisibleChangedView += new VisibleChangedView(frmColumns_OnVisibleChangedView);
             cnfClear = frmColumns.ShowDialog();
 

@@ -110,7 +110,7 @@ namespace Office.UI
       }
     }
 
-    private void Save()
+    internal void Save()
     {
       O.STORAGE.CORE.CCORE.iCMETA_OBJECT_DATAGRID obj = new O.STORAGE.CORE.CCORE.iCMETA_OBJECT_DATAGRID();
 

@@ -169,14 +169,14 @@ public class OfficeUITests : IDisposable
 
     static GridView NewKSGrid() { controlKS c = new controlKS(); Show(c); return F<GridView>(c, "epOgrid1"); }
 
-    static void AsUser(int user, Action a)
+    static void AsUser(int user, Action a, string form = "controlKS")
     {
         int was = O.STORAGE.CORE.SharedVariables.UserID;
         O.STORAGE.CORE.SharedVariables.UserID = user;
         try { a(); }
         finally
         {
-            new iCMETA_OBJECT_DATAGRID().DeleteRecord("controlKS", "epOgrid1", user);
+            new iCMETA_OBJECT_DATAGRID().DeleteRecord(form, "epOgrid1", user);
             // The server copy holds the names encrypted, so it is cleared by user.
             using (var d = new System.Data.Odbc.OdbcCommand("DELETE FROM META_OBJECT_DATAGRID WHERE ID_PERSON = ?", O.VAR.Connect.ConnectionServer))
             { d.Parameters.AddWithValue("p", user); d.ExecuteNonQuery(); }
@@ -256,6 +256,77 @@ public class OfficeUITests : IDisposable
             });
             Assert.Equal("Názov symbolu", NewKSGrid().Columns["NAZ_KS"].HeaderText);
         });
+    }
+
+    /// <summary>Pomery, a list whose grid has no NameForGrid: its layout goes under the control's name.</summary>
+    static GridView NewPomerGrid(out controlC_POMER c) { c = new controlC_POMER(); Show(c); return F<GridView>(c, "epOgrid1"); }
+
+    [Fact]
+    public void ColumnChooserOfAListWithoutGridNameKeepsTheHiddenColumnOnReopening()
+    {
+        AsUser(9104, () =>
+        {
+            controlC_POMER c;
+            GridView g = NewPomerGrid(out c);
+            Answer<frmColumns>(fc =>
+            {
+                foreach (TreeNode n in F<TreeView>(fc, "treeViewColumns").Nodes)
+                    if ((int)n.Tag == g.Columns["POZN1"].Index) n.Checked = false;
+                Call(fc, "btnZavriet_myClick", null, EventArgs.Empty);
+            });
+            Call(g, "pEditVisible_click", null, EventArgs.Empty);
+            Assert.False(NewPomerGrid(out c).Columns["POZN1"].Visible);
+        }, "controlC_POMER");
+    }
+
+    [Fact]
+    public void CaptionChangeWithoutALayoutKeepsAllColumnsAndDeleteTakesTheSelectedRecord()
+    {
+        AsUser(9105, () =>
+        {
+            controlC_POMER c;
+            GridView g = NewPomerGrid(out c);
+            int columns = g.Columns.Count;
+            Answer<frmHeaderCaption>(h => { h.ColumnCaption = "Názov pomeru"; Call(h, "btnOK_Click", null, EventArgs.Empty); });
+            Call(g, "OnColumnHeaderMouseDoubleClick", new DataGridViewCellMouseEventArgs(g.Columns["NAZOV"].Index, -1, 0, 0,
+                new MouseEventArgs(MouseButtons.Middle, 2, 0, 0, 0)));
+            g = NewPomerGrid(out c);
+            Assert.Equal(columns, g.Columns.Count);
+            Assert.Equal("Názov pomeru", g.Columns["NAZOV"].HeaderText);
+            controlDatabase db = F<controlDatabase>(c, "controlDatabase1");
+            db.btnPlus.PerformClick();
+            db.btnPlus.PerformClick();
+            Func<int, int> id = r => Convert.ToInt32(((DataRowView)g.Rows[r].DataBoundItem)["ID_POMER"]);
+            int row = g.Rows.Count - 2, picked = id(row), other = id(row + 1);
+            try
+            {
+                g.CurrentCell = g["NAZOV", row];
+                Assert.Equal(1, Boxes(true, () => Key(g, Keys.Delete)));
+                var ids = new CC_POMER().SELECTDATA().Rows.Cast<DataRow>().Select(r => Convert.ToInt32(r["ID_POMER"])).ToList();
+                Assert.DoesNotContain(picked, ids);
+                Assert.Contains(other, ids);
+            }
+            finally { new CC_POMER(picked.ToString()).DELETE(); new CC_POMER(other.ToString()).DELETE(); }
+        }, "controlC_POMER");
+    }
+
+    [Fact]
+    public void SaveXmlOfAListWithoutGridNameWritesItsRows()
+    {
+        string file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".xml");
+        controlC_POMER c;
+        GridView g = NewPomerGrid(out c);
+        F<controlDatabase>(c, "controlDatabase1").btnPlus.PerformClick();
+        int row = g.Rows.Count - 1, id = Convert.ToInt32(g["ID_POMER", row].Value);
+        try
+        {
+            Edit(g, "NAZOV", row, "XML" + id);
+            Assert.Equal(0, Boxes(true, () => Call(g, "SaveXML", file)));
+            DataSet ds = new DataSet();
+            ds.ReadXml(file);
+            Assert.Contains(ds.Tables["controlC_POMER"].Rows.Cast<DataRow>(), r => (string)r["Názov"] == "XML" + id);
+        }
+        finally { new CC_POMER(id.ToString()).DELETE(); File.Delete(file); }
     }
 
     [Fact]
