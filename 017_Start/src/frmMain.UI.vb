@@ -7,6 +7,8 @@ Partial Class frmMain
         Dim appDir As String = Global.MAIN.VAR.SharedVariables.ApplicationDir
         ' The folder controls keep their tree state in <AppPath>config\<Name>.xml.
         IO.Directory.CreateDirectory(appDir & "config")
+        ' The editor's "Open XML Editor" asks its host to open the file in an editor window of its own.
+        AddHandler EPOrichtextBoxXML2.OpenXMLEditorEvent, Sub(file) XmlEditorWindow(file).Show()
         AddMenu("Tools",
             "XML editor", New Action(Sub() XmlEditorWindow().Show()),
             "Folder browser", New Action(Sub() KeepDir(Host(New LORVATROBrowser With {.Name = "LORVATROBrowser1", .AppPath = appDir}, "Folder browser")).Show()),
@@ -26,8 +28,9 @@ Partial Class frmMain
     End Sub
 
     ''' <summary>The XML editor hosted in a window, with Open; Save, Save As, XSLT and Find sit in its own menu.</summary>
-    Private Function XmlEditorWindow() As Form
+    Private Function XmlEditorWindow(Optional ByVal file As String = Nothing) As Form
         Dim ed As New EPOrichtextBoxXML2 With {.Name = "rtxtXMLEditor"}
+        If file IsNot Nothing Then ed.LoadSTREAM1(file)
         Dim f As Form = Host(ed, "XML editor")
         Dim m As New MenuStrip
         m.Items.Add("Open XML...", Nothing, Sub(s, e) ed.Loads())

@@ -108,6 +108,26 @@ Public Class UITests
         End Using
     End Sub
 
+    ''' <summary>The editor's "Open XML Editor" makes the main window open its file in a second editor window.</summary>
+    <Fact>
+    Public Sub OpenXmlEditorOpensTheFileInASecondEditorWindow()
+        Dim file As String = Path.Combine(TempDir(), "order.xml")
+        IO.File.WriteAllText(file, "<order>pen</order>")
+        Using main As New Start.frmMain
+            Dim tools = main.MainMenuStrip.Items.OfType(Of ToolStripMenuItem).First(Function(i) i.Text = "Tools")
+            tools.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "XML editor").PerformClick()
+            Dim first As Form = Application.OpenForms.OfType(Of Form).Last(Function(f) f.Text = "XML editor")
+            Dim ed As EPOrichtextBoxXML2 = Ctl(Of EPOrichtextBoxXML2)(first, "rtxtXMLEditor")
+            ed.LoadSTREAM1(file)
+            Ctl(Of RichTextBox)(ed, "rtx").ContextMenuStrip.Items("OpenXMLEditorToolStripMenuItem").PerformClick()
+            Dim second As Form = Application.OpenForms.OfType(Of Form).Last(Function(f) f.Text = "XML editor")
+            Assert.NotSame(first, second)
+            Assert.Equal("<order>pen</order>", Ctl(Of EPOrichtextBoxXML2)(second, "rtxtXMLEditor").Caption)
+            second.Close()
+            first.Close()
+        End Using
+    End Sub
+
     ''' <summary>Selects dir, creates "made" in it through frmFolderCreate, then deletes dir/old after Yes.</summary>
     Private Shared Sub FolderJob(ByVal c As Control, ByVal create As Action, ByVal delete As Action)
         Dim cwd As String = Environment.CurrentDirectory
