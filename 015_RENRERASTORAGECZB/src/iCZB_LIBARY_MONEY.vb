@@ -135,7 +135,7 @@ Public Class iCZB_LIBARY_MONEY
         Dim fStream As System.IO.FileStream = New System.IO.FileStream(FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read, 8192)
         Dim reader As New System.IO.BinaryReader(fStream)
         '--- For copying image from file to the Byte Array 
-        Dim imageData(fStream.Length) As Byte
+        Dim imageData(fStream.Length - 1) As Byte
         '--- Updat eData Command for Updating Database 
         strSQL = " UPDATE ZB_LIBARY_MONEY"
         strSQL &= " SET  " & Column & "=?"
@@ -149,7 +149,7 @@ Public Class iCZB_LIBARY_MONEY
         '--- Clears the Parameter 
         prikaz.Parameters.Clear()
         '--- Creates OledbParameter 
-        oleParam = New System.Data.OleDb.OleDbParameter("@DATA", OleDbType.Binary, imageData.Length - 1)
+        oleParam = New System.Data.OleDb.OleDbParameter("@DATA", OleDbType.Binary, imageData.Length)
         '--- Crates Image 
         oleParam.Value = imageData
         '--- Insert Image into Datatable

@@ -104,7 +104,7 @@ Public Class CollectionTests
         End Using
         Dim money As New iCZB_LIBARY_MONEY
         Dim stored As Byte() = money.UpdateFile(file, id, "RESOURCE_FILE1")
-        Assert.Equal(IO.File.ReadAllBytes(file), stored.Take(stored.Length - 1).ToArray())
+        Assert.Equal(IO.File.ReadAllBytes(file), stored)
         Dim img As Bitmap = money.DownloadFile(file & ".out", id, "RESOURCE_FILE1")
         Assert.Equal(New Size(7, 5), img.Size)
         Assert.Equal(Color.Red.ToArgb(), img.GetPixel(3, 2).ToArgb())

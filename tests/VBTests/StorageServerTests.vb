@@ -1,11 +1,12 @@
 Imports System.IO
 Imports O.STORAGE.CORE.CCORE
+Imports RENRERA.STORAGE.CZB
 Imports Xunit
 
 ''' <summary>
 ''' The storage jobs that keep files as blobs (METABLOB) on the MariaDB server that .ci/mariadb.sh starts:
-''' print templates and program/help files (Online) and O.PRINT's table download and sync. Each test makes its own
-''' files and rows and removes them.
+''' print templates and program/help files (Online), a collection picture and O.PRINT's table download and sync.
+''' Each test makes its own files and rows and removes them.
 ''' </summary>
 Public Class StorageServerTests
     Implements IDisposable
@@ -142,6 +143,26 @@ Public Class StorageServerTests
         Finally
             Assert.True(New CMETA_OBJECT(CStr(id)).DELETE())
             Assert.True(New CMETA_OBJECT(CStr(id2)).DELETE())
+        End Try
+    End Sub
+
+    ''' <summary>A picture attached to a collection item (015) lies on the server with exactly its file's bytes.</summary>
+    <Fact>
+    Public Sub CollectionPictureIsStoredOnTheServerWithItsFileBytes()
+        Dim m As New CZB_LIBARY_MONEY
+        m.ID_MONEY = m.maxID_MONEY + 1
+        Assert.True(m.ADD())
+        Try
+            Dim file As String = Path.Combine(dir, "obr.png")
+            Using b As New Bitmap(7, 5)
+                b.Save(file, Imaging.ImageFormat.Png)
+            End Using
+            Dim money As New iCZB_LIBARY_MONEY
+            money.UpdateFile(file, m.ID_MONEY, "RESOURCE_FILE1")
+            money.DownloadFile(file & ".out", m.ID_MONEY, "RESOURCE_FILE1").Dispose()
+            Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(file & ".out"))
+        Finally
+            Assert.True(m.DELETE())
         End Try
     End Sub
 
