@@ -20,22 +20,13 @@ Public Class LicenceTests
 
     ''' <summary>Runs action while a timer answers each dialog it opens: Yes/OK on our message box, close on others.</summary>
     Private Shared Sub Answering(ByVal action As Action)
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If TypeOf f Is MAIN.UI.msgboxLORVATRO Then
-                                       Click(f, "btnOK_Click")
-                                   ElseIf f.Modal Then
-                                       f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Stop()
-        End Try
+        StartTests.Answering(Sub(f)
+                                 If TypeOf f Is MAIN.UI.msgboxLORVATRO Then
+                                     Click(f, "btnOK_Click")
+                                 ElseIf f.Modal Then
+                                     f.Close()
+                                 End If
+                             End Sub, action)
     End Sub
 
     ''' <summary>Runs test with its own trial file names and application folder, restoring both after.</summary>

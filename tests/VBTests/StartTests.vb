@@ -18,7 +18,7 @@ Public Class StartTests
     End Sub
 
     ''' <summary>Runs action while a timer hands every visible window to answer.</summary>
-    Private Shared Sub Answering(ByVal answer As Action(Of Form), ByVal action As Action)
+    Friend Shared Sub Answering(ByVal answer As Action(Of Form), ByVal action As Action)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
