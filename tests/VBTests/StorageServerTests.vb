@@ -189,4 +189,122 @@ Public Class StorageServerTests
         End Try
     End Sub
 
+    ''' <summary>The start's settings file on a database of this test holding server table t (rows 1 and 3).</summary>
+    Private Function TablesServer(ByVal db As String, ByVal t As String) As String
+        Exec("DROP DATABASE IF EXISTS " & db)
+        Exec("CREATE DATABASE " & db)
+        Exec("CREATE TABLE " & db & "." & t & " (ID int PRIMARY KEY, NAZOV varchar(50), STAMP_TICKS bigint)")
+        Exec("INSERT INTO " & db & "." & t & " VALUES (1, 'prvy', 200), (3, 'tri', 100)")
+        Dim file As String = Path.Combine(dir, "DBMSsettings.xml")
+        IO.File.WriteAllText(file, IO.File.ReadAllText(Start.frmMain.SettingsFile).Replace("<Database>OA</Database>", "<Database>" & db & "</Database>"))
+        Return file
+    End Function
+
+    Private Shared Function LocalRows(ByVal t As String) As String()
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
+        Dim local As DataTable = New iCDBMS().LoadTable("SELECT ID, NAZOV FROM " & t & " ORDER BY ID", False)
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Mixed
+        Return local.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0) & " " & r(1))).ToArray
+    End Function
+
+    ''' <summary>Data → Download tables (in the program's Mixed mode): each table of the server database is rebuilt in the local file.</summary>
+    <Fact>
+    Public Sub DownloadTablesEntryRebuildsTheServerTablesInTheLocalFile()
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Mixed
+        Dim db As String = "tbl_test_" & Process.GetCurrentProcess().Id, t As String = "T_DOWN_" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
+        Dim file As String = TablesServer(db, t)
+        Try
+            Assert.Equal("Tables downloaded: 1" & vbCrLf & t, Start.frmMain.DownloadTables(file))
+            Assert.Equal({"1 prvy", "3 tri"}, LocalRows(t))
+        Finally
+            O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
+            Call New iCDBMS().Execute("DROP TABLE IF EXISTS " & t)
+            Exec("DROP DATABASE " & db)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Data → Synchronize tables (in the program's Mixed mode): a row gone from the server goes, a row changed
+    ''' there (newer STAMP_TICKS) is fetched again, a new one is added.
+    ''' </summary>
+    <Fact>
+    Public Sub SynchronizeTablesEntryBringsTheServerRowsIntoTheLocalFile()
+        Dim db As String = "tbl_test_" & Process.GetCurrentProcess().Id, t As String = "T_SYNC_" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
+        Dim file As String = TablesServer(db, t), local As New iCDBMS
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
+        Assert.True(local.Execute("CREATE TABLE " & t & " (ID INTEGER, NAZOV VARCHAR(50), STAMP_TICKS INTEGER)"))
+        Assert.True(local.Execute("INSERT INTO " & t & " VALUES (1, 'jeden', 100)"))
+        Assert.True(local.Execute("INSERT INTO " & t & " VALUES (2, 'dva', 100)"))
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Mixed
+        Try
+            Assert.Equal("Tables synchronized (changed since " & O.VAR.SharedVariables.LastSynchron & "): 1" & vbCrLf & t, Start.frmMain.SynchronizeTables(file))
+            Assert.Equal(O.VAR.eMode.Mixed, O.VAR.SharedVariables.Mode)
+            Assert.Equal({"1 prvy", "3 tri"}, LocalRows(t))
+        Finally
+            O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
+            local.Execute("DROP TABLE IF EXISTS " & t)
+            local.Execute("DROP TABLE IF EXISTS " & t & "_connect")
+            Exec("DROP DATABASE " & db)
+        End Try
+    End Sub
+
+    ''' <summary>A program folder with a report in CR and a help file in HELP.</summary>
+    Private Function ProgramFolder(ByVal name As String) As String
+        Dim app As String = Path.Combine(dir, "app")
+        Directory.CreateDirectory(Path.Combine(app, "CR"))
+        Directory.CreateDirectory(Path.Combine(app, "HELP"))
+        File.WriteAllText(Path.Combine(app, "CR", "R" & name & ".RPT"), "report")
+        File.WriteAllText(Path.Combine(app, "HELP", "H" & name & ".HTM"), "<p>help</p>")
+        Return app
+    End Function
+
+    ''' <summary>Deletes the META_OBJECT rows of the uploaded zips.</summary>
+    Private Shared Sub DeleteUploads(ByVal ParamArray zips() As String)
+        For Each z As String In zips
+            Dim id As Integer = New iCMETA_OBJECT(True).GetIDbyFileName(z, False)
+            If id > 0 Then Call New CMETA_OBJECT(CStr(id)).DELETE()
+        Next
+    End Sub
+
+    ''' <summary>Data → Upload program files: each file of CR and HELP goes up zipped, marked with its folder.</summary>
+    <Fact>
+    Public Sub UploadProgramFilesEntrySendsTheReportAndHelpFiles()
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Mixed
+        Dim name As String = Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
+        Dim app As String = ProgramFolder(name)
+        Try
+            Dim report As String = Start.frmMain.UploadProgramFiles(app)
+            Assert.StartsWith("Files uploaded: 2", report)
+            Dim rows As DataTable = New iCMETA_OBJECT(True).SELECTDATA1()
+            For Each f As String() In {({"CR", "R" & name & ".RPT"}), ({"HELP", "H" & name & ".HTM"})}
+                Dim zip As String = Path.GetFileNameWithoutExtension(f(1)) & ".ZIP"
+                Assert.Contains(zip, report)
+                Dim row As DataRow = rows.Select("METAFILEORIG='" & f(1) & "'").Single
+                Assert.Equal("\" & f(0), row("META_SPECIAL_FOLDER"))
+                Assert.EndsWith(zip, CStr(row("METAFILE")))
+            Next
+        Finally
+            DeleteUploads("R" & name & ".ZIP", "H" & name & ".ZIP")
+        End Try
+    End Sub
+
+    ''' <summary>Data → Download program files: the uploaded files come back down, unpacked, into a fresh program folder.</summary>
+    <Fact>
+    Public Sub DownloadProgramFilesEntryUnpacksIntoAFreshProgramFolder()
+        O.VAR.SharedVariables.Mode = O.VAR.eMode.Mixed
+        Dim name As String = Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
+        Start.frmMain.UploadProgramFiles(ProgramFolder(name))
+        Dim fresh As String = Path.Combine(dir, "fresh")
+        Directory.CreateDirectory(fresh)
+        File.WriteAllText(Path.Combine(fresh, "Start.exe"), "x")
+        Try
+            Dim report As String = Start.frmMain.DownloadProgramFiles(fresh)
+            Assert.Contains("R" & name & ".ZIP", report)
+            Assert.Equal("report", File.ReadAllText(Path.Combine(fresh, "CR", "R" & name & ".RPT")))
+            Assert.Equal("<p>help</p>", File.ReadAllText(Path.Combine(fresh, "HELP", "H" & name & ".HTM")))
+        Finally
+            DeleteUploads("R" & name & ".ZIP", "H" & name & ".ZIP")
+        End Try
+    End Sub
+
 End Class
