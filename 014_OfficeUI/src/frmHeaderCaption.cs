@@ -43,7 +43,11 @@ namespace Office.UI
             int num = obj.FindColumn(pFormName, pGrid.Name, O.STORAGE.CORE.SharedVariables.UserID, pColName);
             // A user without a layout gets the whole grid's layout first, as the column chooser stores it,
             // since the grid is then built from this user's rows alone.
-            if (num <= 0) { using (frmColumns all = new frmColumns(pGrid, pFormName)) all.Save(); num = obj.FindColumn(pFormName, pGrid.Name, O.STORAGE.CORE.SharedVariables.UserID, pColName); }
+            if (num <= 0)
+            {
+                using (frmColumns all = new frmColumns(pGrid, pFormName)) all.Save();
+                num = obj.FindColumn(pFormName, pGrid.Name, O.STORAGE.CORE.SharedVariables.UserID, pColName);
+            }
             obj = new O.STORAGE.CORE.CCORE.iCMETA_OBJECT_DATAGRID();
             if (num > 0) { obj.ID_META_DATAGRID = num; obj.FILL(); }
             else

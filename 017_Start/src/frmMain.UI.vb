@@ -7,8 +7,11 @@ Partial Class frmMain
         Dim appDir As String = Global.MAIN.VAR.SharedVariables.ApplicationDir
         ' The folder controls keep their tree state in <AppPath>config\<Name>.xml.
         IO.Directory.CreateDirectory(appDir & "config")
-        ' The editor's "Open XML Editor" asks its host to open the file in an editor window of its own.
-        AddHandler EPOrichtextBoxXML2.OpenXMLEditorEvent, Sub(file) XmlEditorWindow(file).Show()
+        ' The editor's "Open XML Editor" asks its host to open the file in an editor window of its own; the shared
+        ' event is left when this window goes.
+        Dim openEditor As EPOrichtextBoxXML2.OpenXMLEditorEventEventHandler = Sub(file) XmlEditorWindow(file).Show()
+        AddHandler EPOrichtextBoxXML2.OpenXMLEditorEvent, openEditor
+        AddHandler Disposed, Sub(s, e) RemoveHandler EPOrichtextBoxXML2.OpenXMLEditorEvent, openEditor
         AddMenu("Tools",
             "XML editor", New Action(Sub() XmlEditorWindow().Show()),
             "Folder browser", New Action(Sub() KeepDir(Host(New LORVATROBrowser With {.Name = "LORVATROBrowser1", .AppPath = appDir}, "Folder browser")).Show()),
