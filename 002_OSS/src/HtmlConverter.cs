@@ -39,6 +39,9 @@
               var var = Conversions.ToString(text_[i]);
               if (Operators.CompareString(var, "#", false) == 0 & Operators.CompareString(Conversions.ToString(text_[i - 1]), "&", false) == 0) {
                   j = text_.IndexOf(";", i + 1);
+                  if (j == -1) continue;
+                  int n;
+                  if (!int.TryParse(text_.Substring(i + 1, j - i - 1), out n)) continue;
                   a = text_.Substring(i + 1, j - i - 1);
               }
               var = "&#" + a + ";"; // newchr

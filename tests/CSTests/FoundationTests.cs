@@ -11,6 +11,8 @@ public class FoundationTests
             string stored = O.SS.html.ConvertToHTML_("č<ž>");
             Assert.Contains("&#", stored);
             Assert.Equal("č<ž>", O.SS.html.ConvertToHTML_back(stored));
+            Assert.Equal("R&#D č", O.SS.html.ConvertToHTML_back("R&#D &#269;"));
+            Assert.Equal("R&#D", O.SS.html.ConvertToHTML_back("R&#D"));
         }
         finally { O.SS.SharedVariables.UseEncryption = true; }
     }
