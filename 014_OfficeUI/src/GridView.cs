@@ -427,7 +427,8 @@ namespace Office.UI
         private void pEditFrozen_click(object sender, EventArgs e)
         {
             // Freezing a column in a DataGridView also freezes every column displayed to its left.
-            Columns[CurrentCell.ColumnIndex].Frozen = true;
+            if (CurrentCell != null)
+                Columns[CurrentCell.ColumnIndex].Frozen = true;
         }
 
         private void pEditVisible_click(object sender, EventArgs e)
@@ -654,6 +655,8 @@ namespace Office.UI
         public void ShowDetailRow()
         {
             DialogResult cnfClear;
+            if (CurrentCell == null)
+                return;
             frmTestGrid frmTestGridInstance = new frmTestGrid(this, CurrentCell.RowIndex);
 
             cnfClear = frmTestGridInstance.ShowDialog();
