@@ -103,10 +103,13 @@ namespace Office.UI
             }
             else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METADATETIME")
             {
-                // Convert.ToDateTime turns DBNull into an exception here. The other branches call
-                // ToString on Value, which throws on a null cell. Only the METAFILE branch
-                // swallows that.
-                CMETA_OBJECT.METADATETIME = Convert.ToDateTime(epOgrid1[e.ColumnIndex, e.RowIndex].Value);
+                // A cleared date cell holds DBNull and leaves the stored date as it was. The other
+                // branches call ToString on Value, which throws on a null cell. Only the METAFILE
+                // branch swallows that.
+                if (!Convert.IsDBNull(epOgrid1[e.ColumnIndex, e.RowIndex].Value))
+                {
+                    CMETA_OBJECT.METADATETIME = Convert.ToDateTime(epOgrid1[e.ColumnIndex, e.RowIndex].Value);
+                }
             }
             else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METANOTE1")
             {
