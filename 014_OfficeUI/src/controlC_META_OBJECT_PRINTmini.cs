@@ -135,9 +135,9 @@ namespace Office.UI
                 controlF1.controlPocetZaznamov1.Aktualne = epOgrid1.CurrentRow.Index + 1;
 
                 // pID and pFileNanme follow the current row, and the edit, delete and synchronize
-                // actions all act on them. Convert.ToInt16 throws if ID_META exceeds 32767, and
-                // the empty catch then leaves the old values in place.
-                pID = Convert.ToInt16(epOgrid1["ID_META", epOgrid1.CurrentRow.Index].Value);
+                // actions all act on them. If the conversion throws, the empty catch then leaves
+                // the old values in place.
+                pID = Convert.ToInt32(epOgrid1["ID_META", epOgrid1.CurrentRow.Index].Value);
                 pFileNanme = Convert.ToString(epOgrid1["METAFILE", epOgrid1.CurrentRow.Index].Value);
 
                 lblFile.Text = pFileNanme;
