@@ -105,9 +105,9 @@ namespace Office.UI
             try
             {
                 controlF1.controlPocetZaznamov1.Aktualne = epOgrid1.CurrentRow.Index+1;
-                // Convert.ToInt16 throws above 32767, and the empty catch then keeps the previous
+                // A value that cannot be converted throws, and the empty catch then keeps the previous
                 // pID.
-                pID = Convert.ToInt16(epOgrid1["ID_POMER", epOgrid1.CurrentRow.Index].Value);
+                pID = Convert.ToInt32(epOgrid1["ID_POMER", epOgrid1.CurrentRow.Index].Value);
 
             
             }
@@ -162,6 +162,10 @@ namespace Office.UI
             // Refreshes pID from the current row before asking, so the delete targets the row the
             // user sees.
             epOgrid1_CurrentCellChanged(null, null);
+            if (epOgrid1.CurrentRow == null)
+            {
+                return;
+            }
             System.Windows.Forms.DialogResult dlg = MAIN.UI.MessageBox.Show("Chcete zmazať záznam?", msgboxLORVATRO.dlg.OKCancelDelete);
             if (dlg == DialogResult.Cancel)
             {
