@@ -86,6 +86,10 @@ namespace Office.UI
             // Refreshes pID and the record counter from the current row, so the delete targets the
             // row under the cursor even if CurrentCellChanged has not fired since the last load.
             this.epOgrid1_CurrentCellChanged(null, null);
+            if (this.epOgrid1.CurrentRow == null)
+            {
+                return;
+            }
             DialogResult result = MAIN.UI.MessageBox.Show("Chcete zmazať záznam?", MAIN.UI.msgboxLORVATRO.dlg.OKCancel);
             if (result != DialogResult.Cancel)
             {
