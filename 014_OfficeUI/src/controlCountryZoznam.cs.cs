@@ -235,8 +235,8 @@ namespace Office.UI
 
         private void epOgrid1_CellClick(object sender, DataGridViewCellEventArgs e)
         {
-            // Index -1 is the row header. Clicks there must not open the file dialog.
-            if (e.ColumnIndex == -1)
+            // Index -1 is the row or column header. Clicks there must not open the file dialog.
+            if (e.ColumnIndex == -1 || e.RowIndex == -1)
                 return;
             try
             {
