@@ -118,9 +118,9 @@ namespace Office.UI
                 // displayed as 1.
                 controlF1.controlPocetZaznamov1.Aktualne = epOgrid1.CurrentRow.Index + 1;
 
-               // Convert.ToInt16 overflows for an ID above 32767. The catch swallows that, so pID
-               // keeps the previous row's ID.
-               pID = Convert.ToInt16(epOgrid1["ID_KS", (int)(epOgrid1.CurrentRow.Index)].Value);
+               // Convert.ToInt32 matches the range of pID. If the read fails, the catch swallows
+               // it, so pID keeps the previous row's ID.
+               pID = Convert.ToInt32(epOgrid1["ID_KS", (int)(epOgrid1.CurrentRow.Index)].Value);
             }
             catch { }
         }
@@ -164,6 +164,7 @@ namespace Office.UI
 
         private void DelRecord()
         {
+            if (epOgrid1.CurrentRow == null) return;
             // Re-reads pID from the current row, so the delete targets the row the user currently
             // sees.
             epOgrid1_CurrentCellChanged(null, null);
