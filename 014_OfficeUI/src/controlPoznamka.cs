@@ -36,8 +36,7 @@ namespace Office.UI
 
         private void richPozn1_PreviewKeyDown(object sender, PreviewKeyDownEventArgs e)
         {
-            // Pressing Enter in the audit field writes the stamp into the last note, not into the
-            // audit field.
+            // Pressing Enter in the audit field writes the stamp into the audit field.
             if (e.KeyCode == Keys.Return) AddDate(true);
         }
 
@@ -45,19 +44,19 @@ namespace Office.UI
         {
             // On Enter the stamp goes on its own new line, giving "...\n[current date and time] ".
             // The date text follows the current culture's format.
-            if (newLine) richPozn4.Text += "\n";
-            richPozn4.Text += "[" + DateTime.Now + "] ";
+            if (newLine) richPozn1.Text += "\n";
+            richPozn1.Text += "[" + DateTime.Now + "] ";
             // Selects the stamp's trailing space, one character before the end.
-            richPozn4.Select(richPozn4.Text.Length - 1, 1);
+            richPozn1.Select(richPozn1.Text.Length - 1, 1);
             // On first focus the line break comes after the stamp instead of before it.
-            if (!newLine) richPozn4.Text += "\n";
+            if (!newLine) richPozn1.Text += "\n";
         }
 
         private void richPozn1_Enter(object sender, EventArgs e)
         {
-            // Stamps only when the last note is blank or whitespace, so entering the audit field
+            // Stamps only when the audit field is blank or whitespace, so entering the audit field
             // again adds no second stamp.
-            if (richPozn4.Text.Trim() == "") AddDate(false);
+            if (richPozn1.Text.Trim() == "") AddDate(false);
         }
 
         private void btnSave1_myClick(object sender, EventArgs e)

@@ -541,14 +541,15 @@ public class OfficeUITests : IDisposable
     }
 
     [Fact]
-    public void NoteEditorStampsTheLastNoteOnceOnEnteringTheAuditTab()
+    public void NoteEditorStampsTheAuditFieldOnceOnEnteringIt()
     {
         controlPoznamka p = new controlPoznamka();
         Call(p, "richPozn1_Enter", null, EventArgs.Empty);
         Call(p, "richPozn1_Enter", null, EventArgs.Empty);
-        string last = F<RichTextBox>(p, "richPozn4").Text;
-        Assert.StartsWith("[", last);
-        Assert.Equal(1, last.Split('[').Length - 1);
+        string audit = F<RichTextBox>(p, "richPozn1").Text;
+        Assert.StartsWith("[", audit);
+        Assert.Equal(1, audit.Split('[').Length - 1);
+        Assert.Equal("", F<RichTextBox>(p, "richPozn4").Text);
     }
 
     [Fact]
