@@ -39,6 +39,7 @@ namespace Office.Utils
                 {
                     zos.write(buffer, 0, len);
                 }
+                sourceFileStream.close();
             }
             zos.closeEntry();
             sourceFileStream.close();
@@ -122,6 +123,7 @@ namespace Office.Utils
                     }
                 }
             }
+            zipfil.close();
         }
 
         /// <summary>

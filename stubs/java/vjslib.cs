@@ -119,6 +119,7 @@ namespace java.util.zip
             return new ListEnumeration(list);
         }
         public java.io.InputStream getInputStream(ZipEntry e) { return new java.io.InputStream(e.entry.Open()); }
+        public void close() { archive.Dispose(); }
 
         private class ListEnumeration : java.util.Enumeration
         {
