@@ -17,8 +17,9 @@ namespace Office.Utils
                 // The account is the text before the first slash and the bank code is everything
                 // after it, so "123456/0800" gives "123456" and "0800". A null input leaves both
                 // refs unchanged.
-                Ucet = vstupUcet.Substring(0, vstupUcet.IndexOf("/"));
-                Banka = vstupUcet.Substring(vstupUcet.IndexOf("/") + 1);
+                int lomitko = vstupUcet.IndexOf("/");
+                Ucet = lomitko >= 0 ? vstupUcet.Substring(0, lomitko) : vstupUcet;
+                Banka = lomitko >= 0 ? vstupUcet.Substring(lomitko + 1) : "";
             }
         }
     }
