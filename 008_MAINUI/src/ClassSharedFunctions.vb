@@ -34,12 +34,13 @@ Public Class ClassSharedFunctions
         Dim stel As String = Nothing
         Dim source As String = text
         Dim ch As String
-        ' The loop starts at 1 so the character before "#" can be checked. Every "&#" needs a
-        ' later ";", or Substring throws outside the Try.
+        ' The loop starts at 1 so the character before "#" can be checked. An "&#" with no later
+        ' ";" is left as it is.
         For i = 1 To source.Length - 1
             ch = source.Chars(i)
             If ch = "#" And source.Chars(i - 1) = "&" Then
                 ip = source.IndexOf(";", i + 1)
+                If ip = -1 Then Continue For
                 stel = source.Substring(i + 1, ip - i - 1)
             End If
             ch = "&#" & stel & ";"
