@@ -147,9 +147,7 @@ namespace Office.UI
             try
             {
                 controlF1.controlPocetZaznamov1.Aktualne = epOgrid1.CurrentRow.Index + 1;
-                // ToInt16 limits IDs to 32767. A larger ID throws, the exception is swallowed, and
-                // pID keeps the previous row's value.
-                pID = Convert.ToInt16(epOgrid1["ID_META",epOgrid1.CurrentRow.Index].Value);
+                pID = Convert.ToInt32(epOgrid1["ID_META",epOgrid1.CurrentRow.Index].Value);
                 pFileNanme = Convert.ToString(epOgrid1["METAFILE", epOgrid1.CurrentRow.Index].Value);
                 
             }
@@ -210,6 +208,10 @@ namespace Office.UI
             // The current-row handler is called by hand so pID reflects the selected row even if
             // CurrentCellChanged has not fired since the last change.
             epOgrid1_CurrentCellChanged(null, null);
+            if (epOgrid1.CurrentRow == null)
+            {
+                return;
+            }
 
             DialogResult OKCancel = MessageBox.Show("Chcete zmazať záznam?", msgboxLORVATRO.dlg.YesNo);
             // A Cancel result does nothing here and falls out of the method the same way as No.

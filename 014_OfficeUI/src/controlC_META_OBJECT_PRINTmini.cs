@@ -188,6 +188,8 @@ namespace Office.UI
             // Re-reads pID from the current row before deleting, so the record removed is the one
             // that is selected now.
             epOgrid1_CurrentCellChanged(null, null);
+            if (epOgrid1.CurrentRow == null)
+                return;
 
 
             DialogResult result = MAIN.UI.MessageBox.Show("Chcete zmazať záznam?", MAIN.UI.msgboxLORVATRO.dlg.YesNo);

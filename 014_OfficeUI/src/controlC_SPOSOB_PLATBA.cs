@@ -88,9 +88,8 @@ namespace Office.UI
       {
         controlF1.controlPocetZaznamov1.Aktualne = epOgrid1.CurrentRow.Index + 1;
         // pID takes the ID of the current grid row and is the key that the CellEndEdit save and
-        // DelRecord use; Convert.ToInt16 throws on IDs above 32767, the empty catch swallows it,
-        // and pID keeps the previous row's value.
-        pID = Convert.ToInt16((epOgrid1)["ID_SPOSOB_PLATBA", epOgrid1.CurrentRow.Index].Value);
+        // DelRecord use.
+        pID = Convert.ToInt32((epOgrid1)["ID_SPOSOB_PLATBA", epOgrid1.CurrentRow.Index].Value);
       }
       catch
       {
@@ -139,6 +138,8 @@ namespace Office.UI
       // Calling this refreshes pID from the current row before the prompt, so the delete targets
       // the row on screen.
       epOgrid1_CurrentCellChanged(null, null);
+      if (epOgrid1.CurrentRow == null)
+        return;
       DialogResult result = MAIN.UI.MessageBox.Show("Chcete zmazať záznam?", msgboxLORVATRO.dlg.question);
       if (result == DialogResult.Cancel)
       { }

@@ -128,9 +128,9 @@ namespace Office.UI
             try
             {
                 this.controlF1.controlPocetZaznamov1.Aktualne = this.epOgrid1.CurrentRow.Index + 1;
-                // Convert.ToInt16 limits the usable ID range to Int16. The empty catch covers a
-                // null CurrentRow (empty or rebound grid), leaving pID at its previous value.
-                this.pID = Convert.ToInt16(this.epOgrid1["ID_TITUL", this.epOgrid1.CurrentRow.Index].Value);
+                // The empty catch covers a null CurrentRow (empty or rebound grid), leaving pID at
+                // its previous value.
+                this.pID = Convert.ToInt32(this.epOgrid1["ID_TITUL", this.epOgrid1.CurrentRow.Index].Value);
             }
             catch
             {

@@ -124,7 +124,7 @@ namespace Office.UI
                 controlF1.controlPocetZaznamov1.Aktualne = epOgrid1.CurrentRow.Index + 1;
                 // pID always holds the ID_STATE of the current row. The edit, delete, file and
                 // download handlers all act on this value rather than reading the row again.
-                pID = Convert.ToInt16(epOgrid1["ID_STATE", epOgrid1.CurrentRow.Index].Value);
+                pID = Convert.ToInt32(epOgrid1["ID_STATE", epOgrid1.CurrentRow.Index].Value);
             }
             catch
             {
@@ -173,6 +173,8 @@ namespace Office.UI
             // Called by hand with null arguments so pID and the position counter match the current
             // row before the user is asked to confirm.
             epOgrid1_CurrentCellChanged(null, null);
+            if (epOgrid1.CurrentRow == null)
+                return;
             DialogResult dlgr = MAIN.UI.MessageBox.Show("Chcete zmazať záznam?", msgboxLORVATRO.dlg.YesNo);
             if (dlgr == DialogResult.Cancel)
                 return;
