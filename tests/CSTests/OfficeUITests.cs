@@ -139,6 +139,9 @@ public class OfficeUITests : IDisposable
             db.btnRefresh.PerformClick();
             Assert.Equal(name, g[col, g.Rows.Count - 1].Value);
 
+            Filter(cf, col, NewName());
+            Assert.Equal(0, Boxes(true, () => db.btnMinus.PerformClick()));
+            Call(cf, "linkFilter_LinkClicked", null, null);
             Filter(cf, col, name);
             Assert.Equal(1, cf.controlPocetZaznamov1.Celkom);
             Call(cf, "linkFilter_LinkClicked", null, null);
