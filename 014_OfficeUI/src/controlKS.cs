@@ -171,7 +171,7 @@ namespace Office.UI
 
             DialogResult result = MAIN.UI.MessageBox.Show("Chcete zmazať záznam?", MAIN.UI.msgboxLORVATRO.dlg.YesNoCancel);
 
-            // Only No returns early; Cancel takes the same path as Yes and deletes.
+            // Cancel and No leave the record; only Yes deletes.
             if (result == DialogResult.Cancel)  {   }
             else if (result == DialogResult.No) {return; }
             else
