@@ -56,7 +56,7 @@ Partial Public Class CC_JAZYK
                 ' Nothing is written as NULL. Any other string, an empty one included, is
                 ' written as given.
                 If Not (Value Is Nothing AndAlso Not IsDBNull(Value)) Then
-                    myParam.Value = System.Convert.ToString(Value)
+                    myParam.Value = Value
                 Else
                     myParam.Value = System.DBNull.Value
                 End If
@@ -71,7 +71,7 @@ Partial Public Class CC_JAZYK
                 prikaz.ExecuteNonQuery()
 
             Else
-                If Value Is Nothing Then : sN_JAZYK = Nothing : Else : sN_JAZYK = System.Convert.ToString(Value) : End If
+                If Value Is Nothing Then : sN_JAZYK = Nothing : Else : sN_JAZYK = Value : End If
 
             End If
         End Set
@@ -117,7 +117,7 @@ Partial Public Class CC_JAZYK
 
                 prikaz.CommandText = strSQL
                 If Not (Value Is Nothing AndAlso Not IsDBNull(Value)) Then
-                    myParam.Value = System.Convert.ToString(Value)
+                    myParam.Value = Value
                 Else
                     myParam.Value = System.DBNull.Value
                 End If
@@ -128,7 +128,7 @@ Partial Public Class CC_JAZYK
                 prikaz.ExecuteNonQuery()
 
             Else
-                If Value Is Nothing Then : sPOZN = Nothing : Else : sPOZN = System.Convert.ToString(Value) : End If
+                If Value Is Nothing Then : sPOZN = Nothing : Else : sPOZN = Value : End If
 
             End If
         End Set
@@ -175,14 +175,14 @@ Partial Public Class CC_JAZYK
                 strSQL += " ID_JAZYK = ?"
 
                 prikaz.CommandText = strSQL
-                myParam.Value = System.Convert.ToInt32(Value)
+                myParam.Value = Value
                 sTicks.Value = Date.Now.Ticks
                 prikaz.Parameters.Add(myParam)
                 prikaz.Parameters.Add(sTicks)
                 AddIdParameter(ID_JAZYK)
                 prikaz.ExecuteNonQuery()
             Else
-                sZRUS = System.Convert.ToInt32(Value)
+                sZRUS = Value
 
             End If
         End Set
@@ -229,14 +229,14 @@ Partial Public Class CC_JAZYK
                 strSQL += " ID_JAZYK = ?"
 
                 prikaz.CommandText = strSQL
-                myParam.Value = System.Convert.ToDateTime(Value)
+                myParam.Value = Value
                 sTicks.Value = Date.Now.Ticks
                 prikaz.Parameters.Add(myParam)
                 prikaz.Parameters.Add(sTicks)
                 AddIdParameter(ID_JAZYK)
                 prikaz.ExecuteNonQuery()
             Else
-                sSTAMP_TIME = System.Convert.ToDateTime(Value)
+                sSTAMP_TIME = Value
 
             End If
         End Set
@@ -282,14 +282,14 @@ Partial Public Class CC_JAZYK
                 strSQL += " ID_JAZYK = ?"
 
                 prikaz.CommandText = strSQL
-                myParam.Value = System.Convert.ToInt32(Value)
+                myParam.Value = Value
                 sTicks.Value = Date.Now.Ticks
                 prikaz.Parameters.Add(myParam)
                 prikaz.Parameters.Add(sTicks)
                 AddIdParameter(ID_JAZYK)
                 prikaz.ExecuteNonQuery()
             Else
-                sSTAMP_USER = System.Convert.ToInt32(Value)
+                sSTAMP_USER = Value
 
             End If
         End Set
@@ -335,7 +335,7 @@ Partial Public Class CC_JAZYK
 
                 prikaz.CommandText = strSQL
                 If Not (Value Is Nothing AndAlso Not IsDBNull(Value)) Then
-                    myParam.Value = System.Convert.ToString(Value)
+                    myParam.Value = Value
                 Else
                     myParam.Value = System.DBNull.Value
                 End If
@@ -346,7 +346,7 @@ Partial Public Class CC_JAZYK
                 prikaz.ExecuteNonQuery()
 
             Else
-                If Value Is Nothing Then : sSKR = Nothing : Else : sSKR = System.Convert.ToString(Value) : End If
+                If Value Is Nothing Then : sSKR = Nothing : Else : sSKR = Value : End If
 
             End If
         End Set

@@ -73,7 +73,7 @@ Public Class CC_KS
         Dim sSTAMP_TICKS As OleDbParameter
         sSTAMP_TICKS = New OleDbParameter
 
-        If NullValue Then sNAZ_KS.Value = Convert.ToString(Value)
+        If NullValue Then sNAZ_KS.Value = Value
         If Not NullValue Then sNAZ_KS.Value = DBNull.Value
 
 
@@ -86,7 +86,7 @@ Public Class CC_KS
         If Value Is Nothing Then
           sNAZ_KS = Nothing
         Else
-          sNAZ_KS = Convert.ToString(Value)
+          sNAZ_KS = Value
         End If
       End If
     End Set
@@ -135,7 +135,7 @@ Public Class CC_KS
         Dim sSTAMP_TICKS As OleDbParameter
         sSTAMP_TICKS = New OleDbParameter
 
-        If NullValue Then sKOD_KS.Value = Convert.ToString(Value)
+        If NullValue Then sKOD_KS.Value = Value
         If Not NullValue Then sKOD_KS.Value = DBNull.Value
 
 
@@ -148,7 +148,7 @@ Public Class CC_KS
         If Value Is Nothing Then
           sKOD_KS = Nothing
         Else
-          sKOD_KS = Convert.ToString(Value)
+          sKOD_KS = Value
         End If
       End If
     End Set
@@ -197,7 +197,7 @@ Public Class CC_KS
         Dim sSTAMP_TICKS As OleDbParameter
         sSTAMP_TICKS = New OleDbParameter
 
-        If NullValue Then sPOZN1.Value = Convert.ToString(Value)
+        If NullValue Then sPOZN1.Value = Value
         If Not NullValue Then sPOZN1.Value = DBNull.Value
 
 
@@ -210,7 +210,7 @@ Public Class CC_KS
         If Value Is Nothing Then
           sPOZN1 = Nothing
         Else
-          sPOZN1 = Convert.ToString(Value)
+          sPOZN1 = Value
         End If
       End If
     End Set
@@ -259,7 +259,7 @@ Public Class CC_KS
         Dim sSTAMP_TICKS As OleDbParameter
         sSTAMP_TICKS = New OleDbParameter
 
-        If NullValue Then sPOZN2.Value = Convert.ToString(Value)
+        If NullValue Then sPOZN2.Value = Value
         If Not NullValue Then sPOZN2.Value = DBNull.Value
 
 
@@ -272,7 +272,7 @@ Public Class CC_KS
         If Value Is Nothing Then
           sPOZN2 = Nothing
         Else
-          sPOZN2 = Convert.ToString(Value)
+          sPOZN2 = Value
         End If
       End If
     End Set
@@ -321,7 +321,7 @@ Public Class CC_KS
         Dim sSTAMP_TICKS As OleDbParameter
         sSTAMP_TICKS = New OleDbParameter
 
-        If NullValue Then sPOZN3.Value = Convert.ToString(Value)
+        If NullValue Then sPOZN3.Value = Value
         If Not NullValue Then sPOZN3.Value = DBNull.Value
 
 
@@ -334,7 +334,7 @@ Public Class CC_KS
         If Value Is Nothing Then
           sPOZN3 = Nothing
         Else
-          sPOZN3 = Convert.ToString(Value)
+          sPOZN3 = Value
         End If
       End If
     End Set
@@ -383,7 +383,7 @@ Public Class CC_KS
         Dim sSTAMP_TICKS As OleDbParameter
         sSTAMP_TICKS = New OleDbParameter
 
-        If NullValue Then sPOZN4.Value = Convert.ToString(Value)
+        If NullValue Then sPOZN4.Value = Value
         If Not NullValue Then sPOZN4.Value = DBNull.Value
 
 
@@ -396,7 +396,7 @@ Public Class CC_KS
         If Value Is Nothing Then
           sPOZN4 = Nothing
         Else
-          sPOZN4 = Convert.ToString(Value)
+          sPOZN4 = Value
         End If
       End If
     End Set

@@ -72,7 +72,7 @@ Public Class CC_MENA
                 strSQL = strSQL & " MENO = ?"
                 prikaz.CommandText = strSQL
                 If 1 <> Nothing Then
-                    P_MESIAC.Value = Convert.ToInt32(value)
+                    P_MESIAC.Value = value
                 Else
                     P_MESIAC.Value = DBNull.Value
                 End If
@@ -88,7 +88,7 @@ Public Class CC_MENA
                 If 1 = Nothing Then
                     Me.sMESIAC = Nothing
                 Else
-                    Me.sMESIAC = Convert.ToInt32(value)
+                    Me.sMESIAC = value
                 End If
             End If
         End Set
@@ -123,7 +123,7 @@ Public Class CC_MENA
                 strSQL = strSQL & " MENO = ?"
                 prikaz.CommandText = strSQL
                 If 1 <> Nothing Then
-                    P_DEN.Value = Convert.ToInt32(value)
+                    P_DEN.Value = value
                 Else
                     P_DEN.Value = DBNull.Value
                 End If
@@ -136,7 +136,7 @@ Public Class CC_MENA
                 If 1 = Nothing Then
                     Me.sDEN = Nothing
                 Else
-                    Me.sDEN = Convert.ToInt32(value)
+                    Me.sDEN = value
                 End If
             End If
         End Set
@@ -171,7 +171,7 @@ Public Class CC_MENA
                 strSQL = strSQL & " MENO = ?"
                 prikaz.CommandText = strSQL
                 If 1 <> Nothing Then
-                    P_ID_PERSON.Value = Convert.ToInt32(value)
+                    P_ID_PERSON.Value = value
                 Else
                     P_ID_PERSON.Value = DBNull.Value
                 End If
@@ -184,7 +184,7 @@ Public Class CC_MENA
                 If 1 = Nothing Then
                     Me.sID_PERSON = Nothing
                 Else
-                    Me.sID_PERSON = Convert.ToInt32(value)
+                    Me.sID_PERSON = value
                 End If
             End If
         End Set

@@ -76,7 +76,7 @@ Partial Public Class CC_POMER
                 ' A Nothing value makes this test false, so it is stored as NULL. Any other
                 ' string, including an empty one, is written as text.
                 If Not (value Is Nothing And Not IsDBNull(value)) Then
-                    par01.Value = Convert.ToString(value)
+                    par01.Value = value
                 Else
                     par01.Value = DBNull.Value
                 End If
@@ -93,7 +93,7 @@ Partial Public Class CC_POMER
                 If value Is Nothing Then
                     sNAZOV = Nothing
                 Else
-                    sNAZOV = Convert.ToString(value)
+                    sNAZOV = value
                     Return
                 End If
             End If
@@ -136,7 +136,7 @@ Partial Public Class CC_POMER
                 strSQL &= " ID_POMER = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing And Not IsDBNull(value)) Then
-                    par01.Value = Convert.ToString(value)
+                    par01.Value = value
                 Else
                     par01.Value = DBNull.Value
                 End If
@@ -149,7 +149,7 @@ Partial Public Class CC_POMER
                 If value Is Nothing Then
                     sPOZN1 = Nothing
                 Else
-                    sPOZN1 = Convert.ToString(value)
+                    sPOZN1 = value
                     Return
                 End If
             End If
@@ -192,7 +192,7 @@ Partial Public Class CC_POMER
                 strSQL &= " ID_POMER = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing And Not IsDBNull(value)) Then
-                    par01.Value = Convert.ToString(value)
+                    par01.Value = value
                 Else
                     par01.Value = DBNull.Value
                 End If
@@ -205,7 +205,7 @@ Partial Public Class CC_POMER
                 If value Is Nothing Then
                     sPOZN2 = Nothing
                 Else
-                    sPOZN2 = Convert.ToString(value)
+                    sPOZN2 = value
                     Return
                 End If
             End If
@@ -248,7 +248,7 @@ Partial Public Class CC_POMER
                 strSQL &= " ID_POMER = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing And Not IsDBNull(value)) Then
-                    par01.Value = Convert.ToString(value)
+                    par01.Value = value
                 Else
                     par01.Value = DBNull.Value
                 End If
@@ -261,7 +261,7 @@ Partial Public Class CC_POMER
                 If value Is Nothing Then
                     sPOZN3 = Nothing
                 Else
-                    sPOZN3 = Convert.ToString(value)
+                    sPOZN3 = value
                     Return
                 End If
             End If
@@ -304,7 +304,7 @@ Partial Public Class CC_POMER
                 strSQL &= " ID_POMER = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing And Not IsDBNull(value)) Then
-                    par01.Value = Convert.ToString(value)
+                    par01.Value = value
                 Else
                     par01.Value = DBNull.Value
                 End If
@@ -317,7 +317,7 @@ Partial Public Class CC_POMER
                 If value Is Nothing Then
                     sPOZN4 = Nothing
                 Else
-                    sPOZN4 = Convert.ToString(value)
+                    sPOZN4 = value
                     Return
                 End If
             End If
@@ -361,7 +361,7 @@ Partial Public Class CC_POMER
                 strSQL &= " ID_POMER = ?"
                 prikaz.CommandText = strSQL
                 If True Then
-                    par01.Value = Convert.ToInt32(value)
+                    par01.Value = value
                 Else
                     par01.Value = DBNull.Value
                 End If
@@ -374,7 +374,7 @@ Partial Public Class CC_POMER
                 If False Then
                     sID_PERSON = Nothing
                 Else
-                    sID_PERSON = Convert.ToInt32(value)
+                    sID_PERSON = value
                     Return
                 End If
             End If

@@ -98,7 +98,7 @@ Public Class CC_SESSION
                 strSQL &= " " & "ID_SESSION = ?"
                 prikaz.CommandText = strSQL
                 If True Then
-                    Param0.Value = Convert.ToInt32(Value)
+                    Param0.Value = Value
                 Else
                     Param0.Value = System.DBNull.Value
                 End If
@@ -117,7 +117,7 @@ Public Class CC_SESSION
                 If False Then
                     sID_PERSON = Nothing
                 Else
-                    sID_PERSON = Convert.ToInt32(Value)
+                    sID_PERSON = Value
                 End If
 
             End If
@@ -166,7 +166,7 @@ Public Class CC_SESSION
                 strSQL &= " " & "ID_SESSION = ?"
                 prikaz.CommandText = strSQL
                 If Value IsNot Nothing OrElse IsDBNull(Value) Then
-                    Param0.Value = Convert.ToString(Value)
+                    Param0.Value = Value
                 Else
                     Param0.Value = System.DBNull.Value
                 End If
@@ -182,7 +182,7 @@ Public Class CC_SESSION
                 If Value Is Nothing Then
                     sNOTE1 = Nothing
                 Else
-                    sNOTE1 = Convert.ToString(Value)
+                    sNOTE1 = Value
                 End If
 
             End If
@@ -229,7 +229,7 @@ Public Class CC_SESSION
                 strSQL &= " " & "ID_SESSION = ?"
                 prikaz.CommandText = strSQL
                 If Value IsNot Nothing OrElse IsDBNull(Value) Then
-                    Param0.Value = Convert.ToString(Value)
+                    Param0.Value = Value
                 Else
                     Param0.Value = System.DBNull.Value
                 End If
@@ -245,7 +245,7 @@ Public Class CC_SESSION
                 If Value Is Nothing Then
                     sNOTE2 = Nothing
                 Else
-                    sNOTE2 = Convert.ToString(Value)
+                    sNOTE2 = Value
                 End If
 
             End If
@@ -292,7 +292,7 @@ Public Class CC_SESSION
                 strSQL &= " " & "ID_SESSION = ?"
                 prikaz.CommandText = strSQL
                 If Value IsNot Nothing OrElse IsDBNull(Value) Then
-                    Param0.Value = Convert.ToString(Value)
+                    Param0.Value = Value
                 Else
                     Param0.Value = System.DBNull.Value
                 End If
@@ -308,7 +308,7 @@ Public Class CC_SESSION
                 If Value Is Nothing Then
                     sNOTE3 = Nothing
                 Else
-                    sNOTE3 = Convert.ToString(Value)
+                    sNOTE3 = Value
                 End If
 
             End If
@@ -355,7 +355,7 @@ Public Class CC_SESSION
                 strSQL &= " " & "ID_SESSION = ?"
                 prikaz.CommandText = strSQL
                 If Value IsNot Nothing OrElse IsDBNull(Value) Then
-                    Param0.Value = Convert.ToString(Value)
+                    Param0.Value = Value
                 Else
                     Param0.Value = System.DBNull.Value
                 End If
@@ -371,7 +371,7 @@ Public Class CC_SESSION
                 If Value Is Nothing Then
                     sNOTE4 = Nothing
                 Else
-                    sNOTE4 = Convert.ToString(Value)
+                    sNOTE4 = Value
                 End If
 
             End If
@@ -414,7 +414,7 @@ Public Class CC_SESSION
                 strSQL &= " WHERE "
                 strSQL &= " " & "ID_SESSION = ?"
                 prikaz.CommandText = strSQL
-                Param0.Value = Convert.ToDateTime(Value)
+                Param0.Value = Value
                 DATE_ADD_PARAM.Value = Date.Now.Ticks
                 prikaz.Parameters.Add(Param0)
                 prikaz.Parameters.Add(DATE_ADD_PARAM)
@@ -424,7 +424,7 @@ Public Class CC_SESSION
 
             Else
 
-                sDATE_START = Convert.ToDateTime(Value)
+                sDATE_START = Value
 
             End If
 
@@ -465,7 +465,7 @@ Public Class CC_SESSION
                 strSQL &= " WHERE "
                 strSQL &= " " & "ID_SESSION = ?"
                 prikaz.CommandText = strSQL
-                Param0.Value = Convert.ToDateTime(Value)
+                Param0.Value = Value
                 DATE_ADD_PARAM.Value = Date.Now.Ticks
                 prikaz.Parameters.Add(Param0)
                 prikaz.Parameters.Add(DATE_ADD_PARAM)
@@ -475,7 +475,7 @@ Public Class CC_SESSION
 
             Else
 
-                sDATE_STOP = Convert.ToDateTime(Value)
+                sDATE_STOP = Value
 
             End If
 

@@ -72,7 +72,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 prikaz.CommandText = strSQL
 
                 If Not Value Is Nothing OrElse IsDBNull(Value) Then
-                    paraN_SPOSOB_PLATBA.Value = Convert.ToString(Value)
+                    paraN_SPOSOB_PLATBA.Value = Value
                 Else
                     paraN_SPOSOB_PLATBA.Value = DBNull.Value
                 End If
@@ -85,7 +85,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 If Value Is Nothing Then
                     sN_SPOSOB_PLATBA = Nothing
                 Else
-                    sN_SPOSOB_PLATBA = Convert.ToString(Value)
+                    sN_SPOSOB_PLATBA = Value
                 End If
             End If
         End Set
@@ -133,7 +133,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 prikaz.CommandText = strSQL
 
                 If Not Value Is Nothing OrElse IsDBNull(Value) Then
-                    paraPOZN.Value = Convert.ToString(Value)
+                    paraPOZN.Value = Value
                 Else
                     paraPOZN.Value = DBNull.Value
                 End If
@@ -146,7 +146,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 If Value Is Nothing Then
                     sPOZN = Nothing
                 Else
-                    sPOZN = Convert.ToString(Value)
+                    sPOZN = Value
                 End If
             End If
         End Set
@@ -191,7 +191,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 prikaz.CommandText = strSQL
 
                 If (True) Then
-                    paraZRUS.Value = Convert.ToInt32(Value)
+                    paraZRUS.Value = Value
                 Else
                     paraZRUS.Value = DBNull.Value
                 End If
@@ -204,7 +204,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 If False Then
                     sZRUS = Nothing
                 Else
-                    sZRUS = Convert.ToInt32(Value)
+                    sZRUS = Value
                 End If
             End If
         End Set
@@ -249,7 +249,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 prikaz.CommandText = strSQL
 
 
-                paraSTAMP_TIME.Value = Convert.ToDateTime(Value)
+                paraSTAMP_TIME.Value = Value
                 paraSTAMP_TICKS.Value = DateTime.Now.Ticks
                 prikaz.Parameters.Add(paraSTAMP_TIME)
                 prikaz.Parameters.Add(paraSTAMP_TICKS)
@@ -257,7 +257,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 prikaz.ExecuteNonQuery()
             Else
 
-                sSTAMP_TIME = Convert.ToDateTime(Value)
+                sSTAMP_TIME = Value
             End If
         End Set
     End Property
@@ -301,7 +301,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 prikaz.CommandText = strSQL
 
                 If (True) Then
-                    paraSTAMP_USER.Value = Convert.ToInt32(Value)
+                    paraSTAMP_USER.Value = Value
                 Else
                     paraSTAMP_USER.Value = DBNull.Value
                 End If
@@ -314,7 +314,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 If False Then
                     sSTAMP_USER = Nothing
                 Else
-                    sSTAMP_USER = Convert.ToInt32(Value)
+                    sSTAMP_USER = Value
                 End If
             End If
         End Set
@@ -359,7 +359,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 prikaz.CommandText = strSQL
 
                 If (True) Then
-                    paraID_PERSON.Value = Convert.ToInt32(Value)
+                    paraID_PERSON.Value = Value
                 Else
                     paraID_PERSON.Value = DBNull.Value
                 End If
@@ -372,7 +372,7 @@ Partial Public Class CC_SPOSOB_PLATBA
                 If False Then
                     sID_PERSON = Nothing
                 Else
-                    sID_PERSON = Convert.ToInt32(Value)
+                    sID_PERSON = Value
                 End If
             End If
         End Set

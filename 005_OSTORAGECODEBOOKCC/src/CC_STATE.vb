@@ -65,7 +65,7 @@ Public Class CC_STATE
 				' A Nothing value is written as DBNull. Any other value is stored as its string
 				' form.
 				If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-					myParam.Value = System.Convert.ToString(value)
+					myParam.Value = value
 				Else
 					myParam.Value = System.DBNull.Value
 				End If
@@ -80,7 +80,7 @@ Public Class CC_STATE
 				If value Is Nothing Then
 					sMARK = Nothing
 				Else
-					sMARK = System.Convert.ToString(value)
+					sMARK = value
 				End If
 			End If
 		End Set
@@ -118,7 +118,7 @@ Public Class CC_STATE
 					strSQL &= " ID_STATE = ?"
 			prikaz.CommandText = strSQL
 				If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-					myParam.Value = System.Convert.ToString(value)
+					myParam.Value = value
 				Else
 					myParam.Value = System.DBNull.Value
 				End If
@@ -131,7 +131,7 @@ Public Class CC_STATE
 				If value Is Nothing Then
 					sXSTATE = Nothing
 				Else
-					sXSTATE = System.Convert.ToString(value)
+					sXSTATE = value
 				End If
 			End If
 		End Set
@@ -169,7 +169,7 @@ Public Class CC_STATE
 					strSQL &= " ID_STATE = ?"
 			prikaz.CommandText = strSQL
 				If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-					myParam.Value = System.Convert.ToString(value)
+					myParam.Value = value
 				Else
 					myParam.Value = System.DBNull.Value
 				End If
@@ -182,7 +182,7 @@ Public Class CC_STATE
 				If value Is Nothing Then
 					sXSOURCE = Nothing
 				Else
-					sXSOURCE = System.Convert.ToString(value)
+					sXSOURCE = value
 				End If
 			End If
 		End Set
@@ -220,7 +220,7 @@ Public Class CC_STATE
 					strSQL &= " ID_STATE = ?"
 			prikaz.CommandText = strSQL
 				If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-					myParam.Value = System.Convert.ToString(value)
+					myParam.Value = value
 				Else
 					myParam.Value = System.DBNull.Value
 				End If
@@ -233,7 +233,7 @@ Public Class CC_STATE
 				If value Is Nothing Then
 					sXSTATE_SK = Nothing
 				Else
-					sXSTATE_SK = System.Convert.ToString(value)
+					sXSTATE_SK = value
 				End If
 			End If
 		End Set

@@ -61,7 +61,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 strSQL = strSQL & " ID_ZARADENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not value Is Nothing Or IsDBNull(value) Then
-                    ppNAZOV.Value = Convert.ToString(value)
+                    ppNAZOV.Value = value
                 Else
                     ppNAZOV.Value = DBNull.Value
                 End If
@@ -74,7 +74,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 If value Is Nothing Then
                     sNAZOV = Nothing
                 Else
-                    sNAZOV = Convert.ToString(value)
+                    sNAZOV = value
                 End If
             End If
         End Set
@@ -117,7 +117,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 strSQL = strSQL & " ID_ZARADENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not value Is Nothing Or IsDBNull(value) Then
-                    ppPOZN2.Value = Convert.ToString(value)
+                    ppPOZN2.Value = value
                 Else
                     ppPOZN2.Value = DBNull.Value
                 End If
@@ -130,7 +130,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 If value Is Nothing Then
                     sPOZN2 = Nothing
                 Else
-                    sPOZN2 = Convert.ToString(value)
+                    sPOZN2 = value
                 End If
             End If
         End Set
@@ -173,7 +173,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 strSQL = strSQL & " ID_ZARADENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not value Is Nothing Or IsDBNull(value) Then
-                    ppPOZN1.Value = Convert.ToString(value)
+                    ppPOZN1.Value = value
                 Else
                     ppPOZN1.Value = DBNull.Value
                 End If
@@ -186,7 +186,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 If value Is Nothing Then
                     sPOZN1 = Nothing
                 Else
-                    sPOZN1 = Convert.ToString(value)
+                    sPOZN1 = value
                 End If
             End If
         End Set
@@ -229,7 +229,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 strSQL = strSQL & " ID_ZARADENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not value Is Nothing Or IsDBNull(value) Then
-                    ppPOZN3.Value = Convert.ToString(value)
+                    ppPOZN3.Value = value
                 Else
                     ppPOZN3.Value = DBNull.Value
                 End If
@@ -242,7 +242,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 If value Is Nothing Then
                     sPOZN3 = Nothing
                 Else
-                    sPOZN3 = Convert.ToString(value)
+                    sPOZN3 = value
                 End If
             End If
         End Set
@@ -285,7 +285,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 strSQL = strSQL & " ID_ZARADENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not value Is Nothing Or IsDBNull(value) Then
-                    ppPOZN4.Value = Convert.ToString(value)
+                    ppPOZN4.Value = value
                 Else
                     ppPOZN4.Value = DBNull.Value
                 End If
@@ -298,7 +298,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 If value Is Nothing Then
                     sPOZN4 = Nothing
                 Else
-                    sPOZN4 = Convert.ToString(value)
+                    sPOZN4 = value
                 End If
             End If
         End Set
@@ -341,7 +341,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 strSQL = strSQL & " ID_ZARADENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not value Is Nothing Or IsDBNull(value) Then
-                    ppSKR.Value = Convert.ToString(value)
+                    ppSKR.Value = value
                 Else
                     ppSKR.Value = DBNull.Value
                 End If
@@ -354,7 +354,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 If value Is Nothing Then
                     sSKR = Nothing
                 Else
-                    sSKR = Convert.ToString(value)
+                    sSKR = value
                 End If
             End If
         End Set
@@ -393,7 +393,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 strSQL = strSQL & " ID_ZARADENIE = ?"
                 prikaz.CommandText = strSQL
                 If (True) Then
-                    ppID_PERSON.Value = Convert.ToInt32(value)
+                    ppID_PERSON.Value = value
                 Else
                     ppID_PERSON.Value = DBNull.Value
                 End If
@@ -406,7 +406,7 @@ Public Class CC_ZARADENIE : Inherits cMain
                 If (False) Then
                     sID_PERSON = Nothing
                 Else
-                    sID_PERSON = Convert.ToInt32(value)
+                    sID_PERSON = value
                 End If
             End If
         End Set

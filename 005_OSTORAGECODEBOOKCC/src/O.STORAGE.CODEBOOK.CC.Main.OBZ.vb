@@ -85,7 +85,7 @@ End Get
             strSQL &= " ID_BANKY =?"
             prikaz.CommandText = strSQL
             If Not (Value Is Nothing AndAlso Not IsDBNull(Value)) Then
-                parameterNAZ_BANKY.Value = Convert.ToString(Value)
+                parameterNAZ_BANKY.Value = Value
             Else
                 parameterNAZ_BANKY.Value = System.DBNull.Value
             End If
@@ -98,7 +98,7 @@ End Get
             If Value Is Nothing Then
                 sNAZ_BANKY = Nothing
             Else
-                sNAZ_BANKY = Convert.ToString(Value)
+                sNAZ_BANKY = Value
             End If
         End If
     End Set
@@ -150,7 +150,7 @@ Public Property KOD_BANKY() As String
             strSQL &= " ID_BANKY =?"
             prikaz.CommandText = strSQL
             If Not (Value Is Nothing AndAlso Not IsDBNull(Value)) Then
-                parameterKOD_BANKY.Value = Convert.ToString(Value)
+                parameterKOD_BANKY.Value = Value
             Else
                 parameterKOD_BANKY.Value = System.DBNull.Value
             End If
@@ -163,7 +163,7 @@ Public Property KOD_BANKY() As String
             If Value Is Nothing Then
                 sKOD_BANKY = Nothing
             Else
-                sKOD_BANKY = Convert.ToString(Value)
+                sKOD_BANKY = Value
             End If
         End If
     End Set
@@ -215,7 +215,7 @@ Public Property POZN1() As String
             strSQL &= " ID_BANKY =?"
             prikaz.CommandText = strSQL
             If Not (Value Is Nothing AndAlso Not IsDBNull(Value)) Then
-                parameterPOZN1.Value = Convert.ToString(Value)
+                parameterPOZN1.Value = Value
             Else
                 parameterPOZN1.Value = System.DBNull.Value
             End If
@@ -228,7 +228,7 @@ Public Property POZN1() As String
             If Value Is Nothing Then
                 sPOZN1 = Nothing
             Else
-                sPOZN1 = Convert.ToString(Value)
+                sPOZN1 = Value
             End If
         End If
     End Set
@@ -280,7 +280,7 @@ Public Property POZN2() As String
             strSQL &= " ID_BANKY =?"
             prikaz.CommandText = strSQL
             If Not (Value Is Nothing AndAlso Not IsDBNull(Value)) Then
-                parameterPOZN2.Value = Convert.ToString(Value)
+                parameterPOZN2.Value = Value
             Else
                 parameterPOZN2.Value = System.DBNull.Value
             End If
@@ -293,7 +293,7 @@ Public Property POZN2() As String
             If Value Is Nothing Then
                 sPOZN2 = Nothing
             Else
-                sPOZN2 = Convert.ToString(Value)
+                sPOZN2 = Value
             End If
         End If
     End Set
@@ -345,7 +345,7 @@ Public Property POZN3() As String
             strSQL &= " ID_BANKY =?"
             prikaz.CommandText = strSQL
             If Not (Value Is Nothing AndAlso Not IsDBNull(Value)) Then
-                parameterPOZN3.Value = Convert.ToString(Value)
+                parameterPOZN3.Value = Value
             Else
                 parameterPOZN3.Value = System.DBNull.Value
             End If
@@ -358,7 +358,7 @@ Public Property POZN3() As String
             If Value Is Nothing Then
                 sPOZN3 = Nothing
             Else
-                sPOZN3 = Convert.ToString(Value)
+                sPOZN3 = Value
             End If
         End If
     End Set
@@ -410,7 +410,7 @@ Public Property POZN4() As String
             strSQL &= " ID_BANKY =?"
             prikaz.CommandText = strSQL
             If Not (Value Is Nothing AndAlso Not IsDBNull(Value)) Then
-                parameterPOZN4.Value = Convert.ToString(Value)
+                parameterPOZN4.Value = Value
             Else
                 parameterPOZN4.Value = System.DBNull.Value
             End If
@@ -423,7 +423,7 @@ Public Property POZN4() As String
             If Value Is Nothing Then
                 sPOZN4 = Nothing
             Else
-                sPOZN4 = Convert.ToString(Value)
+                sPOZN4 = Value
             End If
         End If
     End Set

@@ -64,7 +64,7 @@ Partial Public Class CC_RUCENIE
                 strSQL += " ID_RUCENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso IsDBNull(value) = False) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -77,7 +77,7 @@ Partial Public Class CC_RUCENIE
                 If value Is Nothing Then
                     sNAZOV = Nothing
                 Else
-                    sNAZOV = Convert.ToString(value)
+                    sNAZOV = value
                 End If
             End If
         End Set
@@ -116,7 +116,7 @@ Partial Public Class CC_RUCENIE
                 strSQL += " ID_RUCENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso IsDBNull(value) = False) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -129,7 +129,7 @@ Partial Public Class CC_RUCENIE
                 If value Is Nothing Then
                     sPOZN1 = Nothing
                 Else
-                    sPOZN1 = Convert.ToString(value)
+                    sPOZN1 = value
                 End If
             End If
         End Set
@@ -168,7 +168,7 @@ Partial Public Class CC_RUCENIE
                 strSQL += " ID_RUCENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso IsDBNull(value) = False) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -181,7 +181,7 @@ Partial Public Class CC_RUCENIE
                 If value Is Nothing Then
                     sPOZN2 = Nothing
                 Else
-                    sPOZN2 = Convert.ToString(value)
+                    sPOZN2 = value
                 End If
             End If
         End Set
@@ -220,7 +220,7 @@ Partial Public Class CC_RUCENIE
                 strSQL += " ID_RUCENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso IsDBNull(value) = False) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -233,7 +233,7 @@ Partial Public Class CC_RUCENIE
                 If value Is Nothing Then
                     sPOZN3 = Nothing
                 Else
-                    sPOZN3 = Convert.ToString(value)
+                    sPOZN3 = value
                 End If
             End If
         End Set
@@ -272,7 +272,7 @@ Partial Public Class CC_RUCENIE
                 strSQL += " ID_RUCENIE = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso IsDBNull(value) = False) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -285,7 +285,7 @@ Partial Public Class CC_RUCENIE
                 If value Is Nothing Then
                     sPOZN4 = Nothing
                 Else
-                    sPOZN4 = Convert.ToString(value)
+                    sPOZN4 = value
                 End If
             End If
         End Set

@@ -82,7 +82,7 @@ Public Class CC_TITUL
                 If IsDBNull(value) OrElse value Is Nothing Then
                     p1.Value = DBNull.Value
                 Else
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 End If
                 ' OLE DB parameters are positional, so they must be added in the order of the ?
                 ' marks: value, stamp, then ID last.
@@ -95,7 +95,7 @@ Public Class CC_TITUL
                 If value Is Nothing Then
                     sSKR_TITUL = Nothing
                 Else
-                    sSKR_TITUL = Convert.ToString(value)
+                    sSKR_TITUL = value
                 End If
             End If
         End Set
@@ -139,7 +139,7 @@ Public Class CC_TITUL
                 prikaz.CommandText = strSQL
                 If 1 = 1 Then
                     ' The value is always written. An Integer cannot be Nothing here.
-                    p1.Value = Convert.ToInt32(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -153,7 +153,7 @@ Public Class CC_TITUL
                 If 1 = 0 Then
                     sID_PERSON = Nothing
                 Else
-                    sID_PERSON = Convert.ToInt32(value)
+                    sID_PERSON = value
                 End If
             End If
         End Set
