@@ -15,15 +15,15 @@ Public Class iCC_POMER : Inherits CC_POMER
         strSQL = "SELECT * FROM C_MENA"
         prikaz.CommandText = strSQL
         myDao.SelectCommand = prikaz
-        Dim klientTable As New System.Data.DataTable
+        Dim menaTable As New System.Data.DataTable
 
-        myDao.Fill(klientTable)
-        O.SS.html.ConvertTableHTML_back(klientTable, True)
+        myDao.Fill(menaTable)
+        O.SS.html.ConvertTableHTML_back(menaTable, True)
 
 
         Dim arr As New ArrayList
-        For i As Integer = 0 To klientTable.Rows.Count - 1
-            arr.Add(klientTable.Rows(i).Item("NAZOV").ToString)
+        For i As Integer = 0 To menaTable.Rows.Count - 1
+            arr.Add(menaTable.Rows(i).Item("NAZOV").ToString)
 
         Next
         arr.Sort()

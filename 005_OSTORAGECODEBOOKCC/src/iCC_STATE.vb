@@ -14,13 +14,13 @@ Public Class iCC_STATE : Inherits CC_STATE
         strSQL = "SELECT * FROM C_STATE"
         prikaz.CommandText = strSQL
         myDao.SelectCommand = prikaz
-        Dim klientTable As New System.Data.DataTable
+        Dim stateTable As New System.Data.DataTable
 
-        myDao.Fill(klientTable)
-        O.SS.html.ConvertTableHTML_back(klientTable, True)
+        myDao.Fill(stateTable)
+        O.SS.html.ConvertTableHTML_back(stateTable, True)
 
 
-        Return klientTable
+        Return stateTable
 
     End Function
 

@@ -15,15 +15,15 @@ Public Class iCC_TITUL : Inherits CC_TITUL
         strSQL = "SELECT * FROM C_TITUL"
         prikaz.CommandText = strSQL
         myDao.SelectCommand = prikaz
-        Dim klientTable As New System.Data.DataTable
+        Dim titulTable As New System.Data.DataTable
 
-        myDao.Fill(klientTable)
-        O.SS.html.ConvertTableHTML_back(klientTable, True)
+        myDao.Fill(titulTable)
+        O.SS.html.ConvertTableHTML_back(titulTable, True)
 
 
         Dim arr As New ArrayList
-        For i As Integer = 0 To klientTable.Rows.Count - 1
-            arr.Add(klientTable.Rows(i).Item("SKR_TITUL").ToString)
+        For i As Integer = 0 To titulTable.Rows.Count - 1
+            arr.Add(titulTable.Rows(i).Item("SKR_TITUL").ToString)
 
         Next
         arr.Sort()
