@@ -179,15 +179,12 @@ Public Class DatabaseSynchron
                 aArr = CType(LocHash(TableName.ToUpper), ArrayList)
                 varchartype = False
                 For i = 0 To pArr.Count - 1
-                    Remcol = New cTableCheck
-                    Loccol = New cTableCheck
                     Remcol = CType(pArr(i), cTableCheck)
                     ' A linear search by column name. The first local match wins, and -1 means the
                     ' column is missing locally.
                     pudid = -1
                     'pomucka nutna !!!!!
                     For a = 0 To aArr.Count - 1
-                        Loccol = New cTableCheck
                         Loccol = CType(aArr(a), cTableCheck)
                         If Remcol.ColumnName = Loccol.ColumnName Then
                             pudid = a
@@ -235,7 +232,6 @@ Public Class DatabaseSynchron
                 ' VARCHAR (50 ))".
                 pr = "CREATE TABLE " + TableName + "("
                 For i = 0 To pArr.Count - 1
-                    Remcol = New cTableCheck
                     Remcol = CType(pArr(i), cTableCheck)
                     pr = pr + Remcol.ColumnName
                     pr = pr + " "
@@ -287,13 +283,10 @@ Public Class DatabaseSynchron
                 aArr = CType(LocHash(indexname.ToUpper), ArrayList)
                 varchartype = False
                 For i = 0 To pArr.Count - 1
-                    Remcol = New cTableCheck
-                    Loccol = New cTableCheck
                     Remcol = CType(pArr(i), cTableCheck)
                     pudid = -1
                     'pomucka nutna !!!!!
                     For a = 0 To aArr.Count - 1
-                        Loccol = New cTableCheck
                         Loccol = CType(aArr(a), cTableCheck)
                         If Remcol.ColumnName = Loccol.ColumnName Then
                             pudid = a
