@@ -76,7 +76,6 @@ Public Class cLoadConnString
     End Property
     'load the connection String from db file
     Public Function LoadConnectionString(ByVal FileName As String) As String
-        Dim ConnString As String = ""
         Dim Loaded As Boolean = False
         Dim dataRow As DataRow
         Dim type As String = ""
@@ -112,8 +111,6 @@ Public Class cLoadConnString
         End If
 
         ' For example: DRIVER=d;SERVER=s;DATABASE=db;UID=u;PASSWORD=p;OPTION=3
-        ConnString = "DRIVER=" & driver & ";SERVER=" & server & ";DATABASE=" & database & ";UID=" & user & ";PASSWORD=" & passwd & ";OPTION=" & options.ToString
-
-        Return ConnString
+        Return "DRIVER=" & driver & ";SERVER=" & server & ";DATABASE=" & database & ";UID=" & user & ";PASSWORD=" & passwd & ";OPTION=" & options.ToString
     End Function
 End Class

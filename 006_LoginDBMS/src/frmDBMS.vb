@@ -106,9 +106,7 @@ Public Class frmDBMS : Inherits MAIN.UI.frmUI
     End With
 
     Try
-      Dim Table As New DataTable
-      Table = New DataTable
-      Table = myTable.Copy
+      Dim Table As DataTable = myTable.Copy
       html.ConvertTableHTML(Table, True)
       Table.TableName = "Connection"
       Ds.DataSetName = "Configuration"
