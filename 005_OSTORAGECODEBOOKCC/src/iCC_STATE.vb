@@ -49,8 +49,7 @@ Public Class iCC_STATE : Inherits CC_STATE
             Info.LastWriteTime = Now
             ' FromFile keeps the file open until the image is disposed. Dispose it before
             ' calling again with the same file name.
-            Dim img As Image = Image.FromFile(FileName)
-            Return img
+            Return Image.FromFile(FileName)
         Catch
             MsgBox(Err.Description)
             Return Nothing
