@@ -53,7 +53,6 @@ Public Class frmOptionXMLTransmitter
     ''' </summary>
     Private Sub LoadOptions()
         Dim optionDataset As DataSet = options.GetTable(Nothing)
-        Dim myDt As DataTable = optionDataset.Tables(0)
         Dim drResult As DataRow = optionDataset.Tables(0).Rows(0)
 
 
@@ -98,7 +97,6 @@ Public Class frmOptionXMLTransmitter
                 End If
             Next
         Next
-        myDt = Nothing
 
     End Sub
 
@@ -142,7 +140,6 @@ Public Class frmOptionXMLTransmitter
     ''' </summary>
     Private Sub SaveConfig()
         Dim optionDataset As DataSet = options.GetTable(Nothing)
-        Dim objColumn As DataColumnCollection
         Dim boolToSave As Boolean = False
         Dim myValueToSave As String = Nothing
         Dim myDt As DataTable = optionDataset.Tables(0)
@@ -172,8 +169,7 @@ Public Class frmOptionXMLTransmitter
 
                 If Not myValueToSave Is Nothing Then
                     If Not myDt.Columns.Contains(myControl.name) Then
-                        objColumn = myDt.Columns
-                        objColumn.Add(myControl.name)
+                        myDt.Columns.Add(myControl.name)
                         myDt.Rows(0).Item(myControl.name) = myValueToSave
                         boolToSave = True
                     Else

@@ -41,7 +41,6 @@ Partial Public Class frmOptionsXMLTransmitterPRO
     Private Sub SaveConfig()
         Dim objDs As DataSet = options.GetTable(Nothing)
         Dim allToSave As Boolean = False
-        Dim obj As Object
         Dim objctl As Object
         Dim objField As String = Nothing
         Dim objTable As DataTable

@@ -23,7 +23,6 @@ Public Class options
     Public Shared Function returnValue(ByVal nSave As String, ByVal file As String) As String
         If file = "" Then file = ApplicationDir & "config\options.xml"
         Dim dSet As DataSet = GetTable(file)
-        Dim __options As DataTable = dSet.Tables(0)
         ' Every setting is a column of the first row of the first table, so the file must hold
         ' exactly that one record.
         Dim row As DataRow = dSet.Tables(0).Rows(0)
