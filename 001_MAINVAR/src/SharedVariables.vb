@@ -129,7 +129,6 @@ Public Class SharedVariables
             ' Only the first row of the first table in the file is used.
             If System.IO.File.Exists(ApplicationDir & "config\registration.xml") = True Then
                 ds.ReadXml(ApplicationDir & "config\registration.xml")
-                Dim dt As DataTable = ds.Tables.Item(0)
                 dr = ds.Tables.Item(0).Rows(0)
                 Try
                     ' Only the column read is inside the Try. A file with no table or no row
@@ -140,7 +139,6 @@ Public Class SharedVariables
                     MsgBox("Couldn't read email field " & Err.Description, MsgBoxStyle.Exclamation, Nothing)
                 End Try
 
-                dt = Nothing
             End If
             ds.Clear()
             ds.Dispose()
@@ -275,7 +273,6 @@ Public Class SharedVariables
             Dim ds As New DataSet
             If System.IO.File.Exists(ApplicationDir & "config\registration.xml") = True Then
                 ds.ReadXml(ApplicationDir & "config\registration.xml")
-                Dim dt As DataTable = ds.Tables.Item(0)
                 dr = ds.Tables.Item(0).Rows(0)
                 Try
                     customerEMAIL = dr(UCase("txtemail"))
