@@ -160,7 +160,7 @@ Public Class DatabaseSynchron
         Dim LocHash, RemHash As Hashtable
         Dim pArr, aArr As ArrayList
         Dim Remcol, Loccol As cTableCheck
-        Dim pudid As Integer
+        Dim matchIndex As Integer
         Dim i, a As Integer
         Dim TableName As String
         Dim CR As New CreateVyvojMirror
@@ -168,7 +168,7 @@ Public Class DatabaseSynchron
         aArr = New ArrayList
         Dim varchartype As Boolean = False
         Dim pr As String
-        pudid = -1
+        matchIndex = -1
         RemHash = CR.Check
         LocHash = CreateAktualHashTable()
         prikaz.CanStop = False
@@ -182,17 +182,17 @@ Public Class DatabaseSynchron
                     Remcol = CType(pArr(i), cTableCheck)
                     ' A linear search by column name. The first local match wins, and -1 means the
                     ' column is missing locally.
-                    pudid = -1
+                    matchIndex = -1
                     'pomucka nutna !!!!!
                     For a = 0 To aArr.Count - 1
                         Loccol = CType(aArr(a), cTableCheck)
                         If Remcol.ColumnName = Loccol.ColumnName Then
-                            pudid = a
+                            matchIndex = a
                             Exit For
                         End If
                     Next a
-                    If Not pudid = -1 Then
-                        Loccol = CType(aArr(pudid), cTableCheck)
+                    If Not matchIndex = -1 Then
+                        Loccol = CType(aArr(matchIndex), cTableCheck)
                     Else
                         Loccol = Nothing
                     End If
@@ -264,7 +264,7 @@ Public Class DatabaseSynchron
         Dim LocHash, RemHash As Hashtable
         Dim pArr, aArr As ArrayList
         Dim Remcol, Loccol As cTableCheck
-        Dim pudid As Integer
+        Dim matchIndex As Integer
         Dim i, a As Integer
         Dim indexname As String
         Dim CR As New CreateVyvojMirror
@@ -272,7 +272,7 @@ Public Class DatabaseSynchron
         aArr = New ArrayList
         Dim varchartype As Boolean = False
         Dim pr As String
-        pudid = -1
+        matchIndex = -1
         RemHash = CR.CheckIndexes  'CheckIndexes
         LocHash = CreateAktualHashTableIndex() 'CreateAktualHashTableIndex
         prikaz.CanStop = False
@@ -284,20 +284,20 @@ Public Class DatabaseSynchron
                 varchartype = False
                 For i = 0 To pArr.Count - 1
                     Remcol = CType(pArr(i), cTableCheck)
-                    pudid = -1
+                    matchIndex = -1
                     'pomucka nutna !!!!!
                     For a = 0 To aArr.Count - 1
                         Loccol = CType(aArr(a), cTableCheck)
                         If Remcol.ColumnName = Loccol.ColumnName Then
-                            pudid = a
+                            matchIndex = a
                             Exit For
                         End If
                     Next a
 
                     ' Any local index on the same column counts as a match, whatever its name or
                     ' type.
-                    If Not pudid = -1 Then
-                        Loccol = CType(aArr(pudid), cTableCheck)
+                    If Not matchIndex = -1 Then
+                        Loccol = CType(aArr(matchIndex), cTableCheck)
                     Else
                         Loccol = Nothing
                     End If
