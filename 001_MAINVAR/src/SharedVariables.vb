@@ -309,17 +309,17 @@ Public Class SharedVariables
     ''' </summary>
     Private Shared Function Parse() As Boolean
         Dim pLen As Integer
-        Dim pLenZUF As Integer
+        Dim groupCount As Integer
         Dim pText As String = ""
         Dim ind As Boolean = False
-        pLenZUF = 0
+        groupCount = 0
         pLen = pArgument.Length - 1
         For i As Integer = 0 To pLen
             ' Each '[' opens a group and raises the group count. The '[' itself is added to
             ' pText, and the property setters strip it again.
             If pArgument(i) = "[" Then
                 ind = True
-                pLenZUF = pLenZUF + 1
+                groupCount = groupCount + 1
             End If
             If pArgument(i) = "]" Then
                 ind = False
@@ -329,15 +329,15 @@ Public Class SharedVariables
             End If
             ' A group is assigned once its ']' is reached. Because pText already holds the
             ' '[', an empty group "[]" still counts and sets the field to "".
-            If ind = False And pLenZUF = 1 And pText <> "" Then
+            If ind = False And groupCount = 1 And pText <> "" Then
                 StartParameter = pText
                 pText = ""
             End If
-            If ind = False And pLenZUF = 2 And pText <> "" Then
+            If ind = False And groupCount = 2 And pText <> "" Then
                 SendFileOriginal = pText
                 pText = ""
             End If
-            If ind = False And pLenZUF = 3 And pText <> "" Then
+            If ind = False And groupCount = 3 And pText <> "" Then
                 SendFile = pText
                 pText = ""
                 ' Parsing stops after the third group, so any later brackets are never read.
