@@ -235,7 +235,7 @@ Public Class frmOptionXMLTransmitter
 
         Dim FolderBrowserDialog1 As New FolderBrowserDialog
 
-        ' Do not allow the user to create new files via the FolderBrowserDialog1.
+        ' Do not allow the user to create new folders via the FolderBrowserDialog1.
         FolderBrowserDialog1.ShowNewFolderButton = False
 
         ' Show the FolderBrowserDialog1.
@@ -250,7 +250,7 @@ Public Class frmOptionXMLTransmitter
 
         Dim FolderBrowserDialog1 As New FolderBrowserDialog
 
-        ' Do not allow the user to create new files via the FolderBrowserDialog1.
+        ' Do not allow the user to create new folders via the FolderBrowserDialog1.
         FolderBrowserDialog1.ShowNewFolderButton = False
 
         ' Show the FolderBrowserDialog1.
