@@ -80,7 +80,7 @@ Public Class cFavorities
         Try
             Dim objDs As New DataSet
             Dim objRow As DataRow
-            Dim objTable As New DataTable
+            Dim objTable As DataTable
             objDs.ReadXml(fileXML)
 
             objTable = objDs.Tables.Item("Favorities")
@@ -111,7 +111,7 @@ Public Class cFavorities
         Try
             Dim objDs As New DataSet
             Dim objRow As DataRow
-            Dim objTable As New DataTable
+            Dim objTable As DataTable
             objDs.ReadXml(fileXML)
 
             objTable = objDs.Tables.Item("Favorities")
