@@ -103,7 +103,6 @@ Public Class DatabaseSynchron
         Dim dtrsSubTables As New DataTable
         Dim p As String
         dtrs = New DataTable
-        dtrsTables = New DataTable
         p = "SELECT DISTINCT UPPER(TABLE_NAME)as TABLE_NAME"
         p = p & " FROM information_schema.tables a"
         p = p & " WHERE UPPER(table_schema) = '" & prikaz.ConnectionServer.Database.ToUpper.Replace("'", "''") & "'"
