@@ -421,7 +421,7 @@ Public Class Utils
         For i = 0 To returnTable.Rows.Count - 1
             ' META_OBJECT, META_OBJECT_PRINT and every table whose name starts with W are never
             ' copied or synchronized.
-            If returnTable.Rows(i)(0).ToString.ToUpper <> "META_OBJECT" And returnTable.Rows(i)(0).ToString.ToUpper <> "META_OBJECT_PRINT" And Not CStr(returnTable.Rows(i)(0).ToString.ToUpper).StartsWith("W") Then
+            If returnTable.Rows(i)(0).ToString.ToUpper <> "META_OBJECT" And returnTable.Rows(i)(0).ToString.ToUpper <> "META_OBJECT_PRINT" And Not returnTable.Rows(i)(0).ToString.ToUpper.StartsWith("W") Then
                 aTab.Add(returnTable.Rows(i)(0))
                 aInd.Add(returnTable.Rows(i)(1))
             End If
@@ -439,7 +439,7 @@ Public Class Utils
         CisloPartnera = String.Empty
         pListData = New ArrayList
         Dim returnTable As DataTable
-        sSql = "SELECT * FROM " + TableName.ToString
+        sSql = "SELECT * FROM " + TableName
         PrikladClon.CommandText = sSql
         SpojenieClon.ConnectionString = _ConnectionString
 
@@ -827,7 +827,7 @@ Public Class Utils
                 value2 = "(%" + name2 + "%)"
                 content = content.Replace(value2, value)
 
-                Zobrazene = Zobrazene + value2 + CStr(vbCrLf)
+                Zobrazene = Zobrazene + value2 + vbCrLf
 
                 If name2 = "X1_PRIEZVISKO" Then Last_Name = value
                 If name2 = "X1_MENO" Then First_Name = value
@@ -855,7 +855,7 @@ Public Class Utils
                     value2 = "(%" + name2 + "%)"
                     content = content.Replace(value2, value)
 
-                    Zobrazene = Zobrazene + value2 + CStr(vbCrLf)
+                    Zobrazene = Zobrazene + value2 + vbCrLf
 
                     ' A name or id from a later table overrides the earlier one: X3 over X2 over
                     ' X1.
@@ -884,7 +884,7 @@ Public Class Utils
                     value2 = "(%" + name2 + "%)"
                     content = content.Replace(value2, value)
 
-                    Zobrazene = Zobrazene + value2 + CStr(vbCrLf)
+                    Zobrazene = Zobrazene + value2 + vbCrLf
 
                     If name2 = "X3_PRIEZVISKO" Then Last_Name = value
                     If name2 = "X3_MENO" Then First_Name = value
@@ -897,13 +897,13 @@ Public Class Utils
             ' form_tmp.rtf. The template itself is never overwritten.
             Dim fileNameTmp As String = Path.GetFileNameWithoutExtension(fileRTF) + "_tmp.rtf"
 
-            fileNameTmp = fileRTF.ToString.Replace(Path.GetFileName(fileRTF), fileNameTmp)
+            fileNameTmp = fileRTF.Replace(Path.GetFileName(fileRTF), fileNameTmp)
 
             ' Encoding 0 is the system's default ANSI code page.
             Dim streamWrite As StreamWriter = New StreamWriter(fileNameTmp, False, System.Text.Encoding.GetEncoding(0))
 
             Dim lineSeparators As System.Text.RegularExpressions.Regex = New System.Text.RegularExpressions.Regex("\n")
-            Dim lines() As String = lineSeparators.Split(CStr(content))
+            Dim lines() As String = lineSeparators.Split(content)
             Try
                 Dim line As String
                 For Each line In lines
@@ -916,7 +916,7 @@ Public Class Utils
 
 
             ' If neither name was found this is a single space.
-            PriezviskoMeno = (Last_Name + " " + First_Name).ToString
+            PriezviskoMeno = Last_Name + " " + First_Name
             Return fileNameTmp
 
         Catch ex As Exception
