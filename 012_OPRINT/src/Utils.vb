@@ -194,7 +194,7 @@ Public Class Utils
     ''' row is kept.
     ''' </summary>
     Public Function SaveTableMDB(ByVal inputTable As DataTable, ByVal inputName As String, ByVal InputIndexName As String, ByVal InputIndexValue As String, ByVal PrintAll As Boolean, ByVal DropTable As Boolean, ByVal DeteteFromTable As Boolean) As Boolean
-        Dim xTable As New DataTable
+        Dim xTable As DataTable
         Dim xRow As DataRow
 
 
@@ -220,8 +220,8 @@ Public Class Utils
     ''' duplicate column names.
     ''' </summary>
     Public Function SaveTableMDB2(ByVal inputTable1 As DataTable, ByVal inputTable2 As DataTable, ByVal inputValue1 As String, ByVal inputValue2 As String, ByVal inputName As String)
-        Dim xTable1 As New DataTable
-        Dim xTable2 As New DataTable
+        Dim xTable1 As DataTable
+        Dim xTable2 As DataTable
         Dim xRow As DataRow
         Dim xRow2 As DataRow
         Dim xColName As String
@@ -733,7 +733,7 @@ Public Class Utils
     ''' Keeps the rows whose first column, read as a string, equals InputValue.
     ''' </summary>
     Public Function RedukujTabulku(ByVal InputTable As DataTable, ByVal InputValue As String) As DataTable
-        Dim xTable As New DataTable
+        Dim xTable As DataTable
         Dim xRow As DataRow
         xTable = InputTable.Copy()
         xTable.Clear()
@@ -753,7 +753,7 @@ Public Class Utils
     ''' of 2 give 5. An empty input gives Nothing, and a count of 0 gives a plain copy.
     ''' </summary>
     Public Function PridajPrazdneZaznamy(ByVal InputTable As DataTable, ByVal PocetPrazdnych As Integer) As DataTable
-        Dim xTable As New DataTable
+        Dim xTable As DataTable
         Dim xRow As DataRow
         xTable = InputTable.Copy()
         xTable.Clear()
@@ -784,7 +784,7 @@ Public Class Utils
     ''' matches, Rows(0) throws, and the method shows the message and returns Nothing.
     ''' </summary>
     Public Function ReplaceRtfValues(ByVal fileRTF As String, ByVal tableName As String, ByVal InputTable As DataTable, ByVal InputValue As String, ByRef Zobrazene As String, ByRef PriezviskoMeno As String, ByRef IdOsoba As Integer, Optional ByVal table2 As DataTable = Nothing, Optional ByVal table3 As DataTable = Nothing) As String
-        Dim xTable As New DataTable
+        Dim xTable As DataTable
         Dim Last_Name As String = ""
         Dim First_Name As String = ""
         Try
