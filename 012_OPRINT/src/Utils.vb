@@ -193,7 +193,7 @@ Public Class Utils
     ''' read as a string, equals InputIndexValue. For example, 42 matches "42". With PrintAll every
     ''' row is kept.
     ''' </summary>
-    Public Function SaveTableMDB(ByVal inputTable As DataTable, ByVal inputName As String, ByVal InputIndexName As String, ByVal InputIndexValue As String, ByVal PrintAll As Boolean, ByVal DropTable As Boolean, ByVal DeteteFromTable As Boolean) As Boolean
+    Public Function SaveTableMDB(ByVal inputTable As DataTable, ByVal inputName As String, ByVal InputIndexName As String, ByVal InputIndexValue As String, ByVal PrintAll As Boolean, ByVal DropTable As Boolean, ByVal DeleteFromTable As Boolean) As Boolean
         Dim xTable As DataTable
         Dim xRow As DataRow
 
@@ -210,7 +210,7 @@ Public Class Utils
                 End If
             Next
         End If
-        Return SaveTable(xTable, inputName, DropTable, DeteteFromTable)
+        Return SaveTable(xTable, inputName, DropTable, DeleteFromTable)
 
 
     End Function
