@@ -23,7 +23,7 @@ Public Class connect
             ' The connection opens on first use. If opening fails, this stays Nothing, so the next
             ' access tries again and shows the message again.
             If pOledbConnPrint Is Nothing Then
-                OpenPrint() 'create all connection object
+                OpenPrint() 'create the print connection object
             End If
             Return pOledbConnPrint
         End Get
@@ -32,7 +32,7 @@ Public Class connect
     Public Shared ReadOnly Property OledbConnOA() As OleDbConnection
         Get
             If pOledbConnOA Is Nothing Then
-                OpenOA() 'create all connection object
+                OpenOA() 'create the OA connection object
             End If
             Return pOledbConnOA
         End Get
