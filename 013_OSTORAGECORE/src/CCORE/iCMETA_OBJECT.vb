@@ -195,19 +195,19 @@ Public Class iCMETA_OBJECT
         meta.FLUSH = False
         LastID = meta.maxID_META + 1
         meta.ID_META = LastID
-        meta.METACREATEDATE = Convert.ToDateTime(infi.CreationTime)
+        meta.METACREATEDATE = infi.CreationTime
         meta.METADATETIME = Date.Now
         meta.METAEDITOR = SharedVariables.UserName
-        meta.METAFILE = FileName.ToString
+        meta.METAFILE = FileName
 
-        meta.METAUPDATEDATE = Convert.ToDateTime(infi.LastWriteTime)
+        meta.METAUPDATEDATE = infi.LastWriteTime
         meta.METACREATOR = VAR.SharedVariables.UserName
         ' Ticks are kept as a Double. Near 6.4e17 ticks the Double spacing is 128, so times within
         ' about 12.8 µs of each other may store as the same value.
         meta.METATICKS = Convert.ToDouble(infi.LastWriteTime.Ticks)
         meta.METADIR = Environment.CurrentDirectory
         meta.ADD()
-        meta.UpdateFile(LastID, FileName.ToString)
+        meta.UpdateFile(LastID, FileName)
     End Function
     ''' <summary>
     ''' Download fetches records that are missing or newer locally into DownloadFolder, or into
@@ -278,11 +278,11 @@ Public Class iCMETA_OBJECT
                             Dim LastID As Integer
                             LastID = meta.maxID_META + 1
                             meta.ID_META = LastID
-                            meta.METACREATEDATE = Convert.ToDateTime(infi.CreationTime)
+                            meta.METACREATEDATE = infi.CreationTime
                             meta.METADATETIME = Date.Now
                             meta.METAEDITOR = SharedVariables.UserName
                             meta.METAFILE = SendFiles(i).ToString
-                            meta.METAUPDATEDATE = Convert.ToDateTime(infi.LastWriteTime)
+                            meta.METAUPDATEDATE = infi.LastWriteTime
                             meta.METACREATOR = VAR.SharedVariables.UserName
                             meta.METATICKS = Convert.ToDouble(infi.LastWriteTime.Ticks)
                             meta.METADIR = Environment.CurrentDirectory

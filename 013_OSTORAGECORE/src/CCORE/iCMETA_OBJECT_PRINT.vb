@@ -214,11 +214,11 @@ Namespace CCORE
             ' written by UpdateFile.
             Dim idMeta As Integer = ocMeta.maxID_META + 1
             ocMeta.ID_META = idMeta
-            ocMeta.METACREATEDATE = Convert.ToDateTime(oFileInfo.CreationTime)
+            ocMeta.METACREATEDATE = oFileInfo.CreationTime
             ocMeta.METADATETIME = Date.Now
             ocMeta.METAEDITOR = SharedVariables.UserName
-            ocMeta.METAFILE = FileName.ToString
-            ocMeta.METAUPDATEDATE = Convert.ToDateTime(oFileInfo.LastWriteTime)
+            ocMeta.METAFILE = FileName
+            ocMeta.METAUPDATEDATE = oFileInfo.LastWriteTime
             ocMeta.METACREATOR = SharedVariables.UserName
             ocMeta.METAWINPC = System.Windows.Forms.SystemInformation.ComputerName
             ocMeta.METAWINUSER = System.Windows.Forms.SystemInformation.UserName
@@ -245,7 +245,7 @@ Namespace CCORE
             ocMeta.METANAME = System.IO.Path.GetFileNameWithoutExtension(FileName)
             ocMeta.ADD()
             ' Uploads are always zipped.
-            UpdateFile(idMeta, FileName.ToString, True)
+            UpdateFile(idMeta, FileName, True)
             Return idMeta
         End Function
         Private Function GetFile(ByVal strStatement As String, ByVal FilePath As String, ByVal ZipFile As String, ByVal UseZip As Boolean, ByVal DateWrite As Date) As Boolean
