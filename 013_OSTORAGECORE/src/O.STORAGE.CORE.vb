@@ -274,12 +274,8 @@ Public Class connect
    ''' ----------------------------------------------------------------------------
    Public Shared ReadOnly Property XMLFolder() As String
      Get
-       Dim val As String
-
        ' The folder is not created or checked here. The result has no trailing backslash.
-       val = Environment.CurrentDirectory & "\" & "config"
-
-       Return val
+       Return Environment.CurrentDirectory & "\" & "config"
      End Get
    End Property
 

@@ -63,7 +63,6 @@ Public Class iCZB_LIBARY_MONEY
     ''' </summary>
     Public Function DownloadFile(ByVal FileName As String, ByVal IdMoney As Integer, ByVal Column As String) As Image
         Dim ImageBits() As Byte
-        Dim Img As Image
         If System.IO.File.Exists(FileName) Then
             Kill(FileName)
         End If
@@ -85,8 +84,7 @@ Public Class iCZB_LIBARY_MONEY
             Dim info As New System.IO.FileInfo(FileName)
             info.LastWriteTime = Now
             ' Image.FromFile keeps the file locked until the returned Image is disposed.
-            Img = Image.FromFile(FileName)
-            Return Img
+            Return Image.FromFile(FileName)
         Catch
             MsgBox(Err.Description)
             Return Nothing

@@ -11,7 +11,6 @@ Public Class iCMETA_OBJECT_DATAGRID
     ''' Names are matched as given, with no offline encryption. Any exception returns -1.
     ''' </summary>
     Public Function FindColumn(ByVal FormName As String, ByVal GridName As String, ByVal IdPerson As Int32, ByVal ColumnName As String) As Int32
-        Dim aID_META As Int32
         Try
             strSQL = "SELECT ID_META_DATAGRID FROM " & " META_OBJECT_DATAGRID"
             ' Quotes are doubled so that names containing apostrophes stay inside the SQL string
@@ -20,8 +19,7 @@ Public Class iCMETA_OBJECT_DATAGRID
             strSQL = strSQL & " ID_PERSON=" & IdPerson.ToString()
             strSQL = strSQL & " AND NAMEGRIDCOLUMN='" & Replace(ColumnName, "'", "''") & "'"
             prikaz.CommandText = strSQL
-            aID_META = CInt(prikaz.ExecuteScalar())
-            Return aID_META
+            Return CInt(prikaz.ExecuteScalar())
         Catch ex As Exception
             Return -1
         End Try
@@ -143,7 +141,6 @@ Public Class iCMETA_OBJECT_DATAGRID
             ColName = EncryptEngine.ConvertToEncrypted(ColName)
             GridName = EncryptEngine.ConvertToEncrypted(GridName)
         End If
-        Dim aID_META As Int32
         Try
             strSQL = "SELECT ID_META_DATAGRID FROM " & "META_OBJECT_DATAGRID"
             strSQL = strSQL & " WHERE NAMEFORM='" & Replace(FormName, "'", "''") & "'"
@@ -151,8 +148,7 @@ Public Class iCMETA_OBJECT_DATAGRID
             strSQL = strSQL & " AND NAMEGRIDCOLUMN='" & Replace(ColName, "'", "''") & "'"
             strSQL = strSQL & " AND ID_PERSON=" & O.VAR.SharedVariables.UserID.ToString()
             prikaz.CommandText = strSQL
-            aID_META = CInt(prikaz.ExecuteScalar())
-            Return aID_META
+            Return CInt(prikaz.ExecuteScalar())
         Catch ex As Exception
             Return -1
         End Try

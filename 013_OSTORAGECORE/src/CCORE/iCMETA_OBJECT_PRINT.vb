@@ -195,8 +195,7 @@ Namespace CCORE
                 prikaz.CommandText = strSQL
                 ' max(ID_META) picks the newest row for that name. With no match the scalar is
                 ' DBNull, the conversion throws, and -1 is returned.
-                Dim id As Integer = prikaz.ExecuteScalar()
-                Return id
+                Return prikaz.ExecuteScalar()
             Catch
                 Return -1
             End Try
