@@ -66,7 +66,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETAOBJECT.Value = CType(value, String)
+                    parMETAOBJECT.Value = value
                 Else
                     parMETAOBJECT.Value = DBNull.Value
                 End If
@@ -79,7 +79,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETAOBJECT = Nothing
                 Else
-                    sMETAOBJECT = CType(value, String)
+                    sMETAOBJECT = value
                 End If
             End If
         End Set
@@ -123,7 +123,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETANAME.Value = CType(value, String)
+                    parMETANAME.Value = value
                 Else
                     parMETANAME.Value = DBNull.Value
                 End If
@@ -136,7 +136,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETANAME = Nothing
                 Else
-                    sMETANAME = CType(value, String)
+                    sMETANAME = value
                 End If
             End If
         End Set
@@ -180,7 +180,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETAFILE.Value = CType(value, String)
+                    parMETAFILE.Value = value
                 Else
                     parMETAFILE.Value = DBNull.Value
                 End If
@@ -193,7 +193,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETAFILE = Nothing
                 Else
-                    sMETAFILE = CType(value, String)
+                    sMETAFILE = value
                 End If
             End If
         End Set
@@ -237,7 +237,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETATYPE.Value = CType(value, String)
+                    parMETATYPE.Value = value
                 Else
                     parMETATYPE.Value = DBNull.Value
                 End If
@@ -250,7 +250,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETATYPE = Nothing
                 Else
-                    sMETATYPE = CType(value, String)
+                    sMETATYPE = value
                 End If
             End If
         End Set
@@ -294,7 +294,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETAVERSION.Value = CType(value, String)
+                    parMETAVERSION.Value = value
                 Else
                     parMETAVERSION.Value = DBNull.Value
                 End If
@@ -307,7 +307,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETAVERSION = Nothing
                 Else
-                    sMETAVERSION = CType(value, String)
+                    sMETAVERSION = value
                 End If
             End If
         End Set
@@ -346,14 +346,14 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " WHERE "
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
-                parMETADATETIME.Value = CType(value, Date)
+                parMETADATETIME.Value = value
                 parSTAMP_TICKS.Value = DateTime.Now.Ticks
                 prikaz.Parameters.Add(parMETADATETIME)
                 prikaz.Parameters.Add(parSTAMP_TICKS)
 
                 prikaz.ExecuteNonQuery()
             Else
-                sMETADATETIME = CType(value, Date)
+                sMETADATETIME = value
             End If
         End Set
     End Property
@@ -396,7 +396,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETACREATOR.Value = CType(value, String)
+                    parMETACREATOR.Value = value
                 Else
                     parMETACREATOR.Value = DBNull.Value
                 End If
@@ -409,7 +409,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETACREATOR = Nothing
                 Else
-                    sMETACREATOR = CType(value, String)
+                    sMETACREATOR = value
                 End If
             End If
         End Set
@@ -453,7 +453,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETAEDITOR.Value = CType(value, String)
+                    parMETAEDITOR.Value = value
                 Else
                     parMETAEDITOR.Value = DBNull.Value
                 End If
@@ -466,7 +466,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETAEDITOR = Nothing
                 Else
-                    sMETAEDITOR = CType(value, String)
+                    sMETAEDITOR = value
                 End If
             End If
         End Set
@@ -510,7 +510,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETANOTE1.Value = CType(value, String)
+                    parMETANOTE1.Value = value
                 Else
                     parMETANOTE1.Value = DBNull.Value
                 End If
@@ -523,7 +523,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETANOTE1 = Nothing
                 Else
-                    sMETANOTE1 = CType(value, String)
+                    sMETANOTE1 = value
                 End If
             End If
         End Set
@@ -567,7 +567,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETANOTE2.Value = CType(value, String)
+                    parMETANOTE2.Value = value
                 Else
                     parMETANOTE2.Value = DBNull.Value
                 End If
@@ -580,7 +580,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETANOTE2 = Nothing
                 Else
-                    sMETANOTE2 = CType(value, String)
+                    sMETANOTE2 = value
                 End If
             End If
         End Set
@@ -624,7 +624,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETANOTE3.Value = CType(value, String)
+                    parMETANOTE3.Value = value
                 Else
                     parMETANOTE3.Value = DBNull.Value
                 End If
@@ -637,7 +637,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETANOTE3 = Nothing
                 Else
-                    sMETANOTE3 = CType(value, String)
+                    sMETANOTE3 = value
                 End If
             End If
         End Set
@@ -681,7 +681,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETANOTE4.Value = CType(value, String)
+                    parMETANOTE4.Value = value
                 Else
                     parMETANOTE4.Value = DBNull.Value
                 End If
@@ -694,7 +694,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETANOTE4 = Nothing
                 Else
-                    sMETANOTE4 = CType(value, String)
+                    sMETANOTE4 = value
                 End If
             End If
         End Set
@@ -738,7 +738,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETADELETE.Value = CType(value, String)
+                    parMETADELETE.Value = value
                 Else
                     parMETADELETE.Value = DBNull.Value
                 End If
@@ -751,7 +751,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETADELETE = Nothing
                 Else
-                    sMETADELETE = CType(value, String)
+                    sMETADELETE = value
                 End If
             End If
         End Set
@@ -790,14 +790,14 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " WHERE "
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
-                parMETACREATEDATE.Value = CType(value, Date)
+                parMETACREATEDATE.Value = value
                 parSTAMP_TICKS.Value = DateTime.Now.Ticks
                 prikaz.Parameters.Add(parMETACREATEDATE)
                 prikaz.Parameters.Add(parSTAMP_TICKS)
 
                 prikaz.ExecuteNonQuery()
             Else
-                sMETACREATEDATE = CType(value, Date)
+                sMETACREATEDATE = value
             End If
         End Set
     End Property
@@ -835,14 +835,14 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " WHERE "
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
-                parMETAUPDATEDATE.Value = CType(value, Date)
+                parMETAUPDATEDATE.Value = value
                 parSTAMP_TICKS.Value = DateTime.Now.Ticks
                 prikaz.Parameters.Add(parMETAUPDATEDATE)
                 prikaz.Parameters.Add(parSTAMP_TICKS)
 
                 prikaz.ExecuteNonQuery()
             Else
-                sMETAUPDATEDATE = CType(value, Date)
+                sMETAUPDATEDATE = value
             End If
         End Set
     End Property
@@ -880,14 +880,14 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " WHERE "
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
-                parMETATICKS.Value = CType(value, Long)
+                parMETATICKS.Value = value
                 parSTAMP_TICKS.Value = DateTime.Now.Ticks
                 prikaz.Parameters.Add(parMETATICKS)
                 prikaz.Parameters.Add(parSTAMP_TICKS)
 
                 prikaz.ExecuteNonQuery()
             Else
-                sMETATICKS = CType(value, Long)
+                sMETATICKS = value
             End If
         End Set
     End Property
@@ -930,7 +930,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETADIR.Value = CType(value, String)
+                    parMETADIR.Value = value
                 Else
                     parMETADIR.Value = DBNull.Value
                 End If
@@ -943,7 +943,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETADIR = Nothing
                 Else
-                    sMETADIR = CType(value, String)
+                    sMETADIR = value
                 End If
             End If
         End Set
@@ -987,7 +987,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETAWINPC.Value = CType(value, String)
+                    parMETAWINPC.Value = value
                 Else
                     parMETAWINPC.Value = DBNull.Value
                 End If
@@ -1000,7 +1000,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETAWINPC = Nothing
                 Else
-                    sMETAWINPC = CType(value, String)
+                    sMETAWINPC = value
                 End If
             End If
         End Set
@@ -1044,7 +1044,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETAWINOS.Value = CType(value, String)
+                    parMETAWINOS.Value = value
                 Else
                     parMETAWINOS.Value = DBNull.Value
                 End If
@@ -1057,7 +1057,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETAWINOS = Nothing
                 Else
-                    sMETAWINOS = CType(value, String)
+                    sMETAWINOS = value
                 End If
             End If
         End Set
@@ -1101,7 +1101,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETAWINUSER.Value = CType(value, String)
+                    parMETAWINUSER.Value = value
                 Else
                     parMETAWINUSER.Value = DBNull.Value
                 End If
@@ -1114,7 +1114,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETAWINUSER = Nothing
                 Else
-                    sMETAWINUSER = CType(value, String)
+                    sMETAWINUSER = value
                 End If
             End If
         End Set
@@ -1158,7 +1158,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETAFILEORIG.Value = CType(value, String)
+                    parMETAFILEORIG.Value = value
                 Else
                     parMETAFILEORIG.Value = DBNull.Value
                 End If
@@ -1171,7 +1171,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETAFILEORIG = Nothing
                 Else
-                    sMETAFILEORIG = CType(value, String)
+                    sMETAFILEORIG = value
                 End If
             End If
         End Set
@@ -1215,7 +1215,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETADIRORIG.Value = CType(value, String)
+                    parMETADIRORIG.Value = value
                 Else
                     parMETADIRORIG.Value = DBNull.Value
                 End If
@@ -1228,7 +1228,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETADIRORIG = Nothing
                 Else
-                    sMETADIRORIG = CType(value, String)
+                    sMETADIRORIG = value
                 End If
             End If
         End Set
@@ -1267,14 +1267,14 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " WHERE "
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
-                parID_PERSON.Value = CType(value, Integer)
+                parID_PERSON.Value = value
                 parSTAMP_TICKS.Value = DateTime.Now.Ticks
                 prikaz.Parameters.Add(parID_PERSON)
                 prikaz.Parameters.Add(parSTAMP_TICKS)
 
                 prikaz.ExecuteNonQuery()
             Else
-                sID_PERSON = CType(value, Integer)
+                sID_PERSON = value
             End If
         End Set
     End Property
@@ -1317,7 +1317,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 strSQL &= " ID_META =" & ID_META & ""
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    parMETA_SPECIAL_FOLDER.Value = CType(value, String)
+                    parMETA_SPECIAL_FOLDER.Value = value
                 Else
                     parMETA_SPECIAL_FOLDER.Value = DBNull.Value
                 End If
@@ -1330,7 +1330,7 @@ Partial Public Class CMETA_OBJECT_PRINT
                 If value Is Nothing Then
                     sMETA_SPECIAL_FOLDER = Nothing
                 Else
-                    sMETA_SPECIAL_FOLDER = CType(value, String)
+                    sMETA_SPECIAL_FOLDER = value
                 End If
             End If
         End Set
