@@ -440,20 +440,20 @@ Public Class iCMETA_OBJECT
     Public Function CompareFile(ByVal FileName As String) As enmFileAnswer
         Dim meta As CMETA_OBJECT
         Dim Fi As New FileInfo(FileName)
-        Dim Tic As Double
-        Dim Tics As Double
+        Dim RecordTicks As Double
+        Dim FileTicks As Double
         Dim IDMeta As Integer = GetIDbyFileName(FileName, True)
         If IDMeta < 0 Then Return enmFileAnswer.None
         meta = New CMETA_OBJECT(CStr(IDMeta))
         meta.FLUSH = True
-        Tic = meta.METATICKS
-        Tics = Fi.LastWriteTime.Ticks
+        RecordTicks = meta.METATICKS
+        FileTicks = Fi.LastWriteTime.Ticks
 
-        If Tics > Tic Then
+        If FileTicks > RecordTicks Then
             Return enmFileAnswer.NewerFile
-        ElseIf Tics = Tic Then
+        ElseIf FileTicks = RecordTicks Then
             Return enmFileAnswer.Same
-        ElseIf Tics < Tic Then
+        ElseIf FileTicks < RecordTicks Then
             Return enmFileAnswer.NewerDatabase
         End If
         ' Reached only when one value is NaN, since the branches above cover every other case.
