@@ -117,10 +117,10 @@ Namespace CCORE
             ' Both tick counts are rounded to whole seconds (10,000,000 ticks per second), so a
             ' database copy newer by under half a second does not trigger a download;
             ' 12,345,678,901 ticks becomes 1235.
-            Dim n_ticks As Double = Math.Round(CDbl(tb.Rows(0).Item("METATICKS")) / TimeSpan.TicksPerSecond)
-            Dim m_ticks As Double = Math.Round(fi.LastWriteTime.Ticks / TimeSpan.TicksPerSecond)
+            Dim dbSeconds As Double = Math.Round(CDbl(tb.Rows(0).Item("METATICKS")) / TimeSpan.TicksPerSecond)
+            Dim fileSeconds As Double = Math.Round(fi.LastWriteTime.Ticks / TimeSpan.TicksPerSecond)
 
-            If n_ticks > m_ticks Then
+            If dbSeconds > fileSeconds Then
                 If IO.File.Exists(DestinationFile) Then
 
                     If Ask = True Then
