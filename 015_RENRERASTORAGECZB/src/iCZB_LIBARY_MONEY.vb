@@ -108,9 +108,9 @@ Public Class iCZB_LIBARY_MONEY
         prikaz.CommandText = strSQL
         prikaz.Parameters.Clear()
         Dim oledbParam As New System.Data.OleDb.OleDbParameter("@DATA", OleDbType.Binary, mydata.Length - 1)
-        '--- Crates Image 
+        '--- Sets the image bytes as the parameter value 
         oledbParam.Value = mydata
-        '--- Insert Image into Datatable
+        '--- Adds the parameter to the command
         prikaz.Parameters.Add(oledbParam)
         '--preved v textu do oledbconnection
         Try
@@ -142,15 +142,15 @@ Public Class iCZB_LIBARY_MONEY
         reader.Read(imageData, 0, fStream.Length)
         newImage = Image.FromStream(fStream)
         reader.Close()
-        '--- Sets the Update Datacommand Connection 
+        '--- Sets the update command text 
         prikaz.CommandText = strSQL
         '--- Clears the Parameter 
         prikaz.Parameters.Clear()
         '--- Creates OledbParameter 
         oleParam = New System.Data.OleDb.OleDbParameter("@DATA", OleDbType.Binary, imageData.Length)
-        '--- Crates Image 
+        '--- Sets the image bytes as the parameter value 
         oleParam.Value = imageData
-        '--- Insert Image into Datatable
+        '--- Adds the parameter to the command
         prikaz.Parameters.Add(oleParam)
         '--preved v textu do oledbconnection
         Try
