@@ -109,7 +109,7 @@ Public Class iCMETA_OBJECT_DATAGRID
                     aCaptionLang.Add(aHashCaption)
                     ' A colour is built only when R is non-empty and the three values are not all
                     ' "255". For example, 255,255,255 gives no colour, while 255,0,0 gives red.
-                    If ((xRED.ToString = "") Or ((xRED <> "255") Or (xGR <> "255") Or (xBLUE <> "255")) = 0) = False Then
+                    If ((xRED = "") Or ((xRED <> "255") Or (xGR <> "255") Or (xBLUE <> "255")) = 0) = False Then
                         Try
                             myColor = Color.FromArgb(xRED, xGR, xBLUE)
                         Catch ex As Exception
