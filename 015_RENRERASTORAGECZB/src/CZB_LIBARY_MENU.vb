@@ -52,7 +52,7 @@ Public Property TREE_NAME() As String
                 strSQL = strSQL & " ID_MENU = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    P.Value = Convert.ToString(value)
+                    P.Value = value
                 Else
                     P.Value = System.DBNull.Value
                 End If
@@ -65,7 +65,7 @@ Public Property TREE_NAME() As String
                 If value Is Nothing Then
                     sTREE_NAME = Nothing
                 Else
-                    sTREE_NAME = Convert.ToString(value)
+                    sTREE_NAME = value
                 End If
             End If
     End Set
@@ -101,7 +101,7 @@ Public Property TREE_CAPTION() As String
                 strSQL = strSQL & " ID_MENU = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    P.Value = Convert.ToString(value)
+                    P.Value = value
                 Else
                     P.Value = System.DBNull.Value
                 End If
@@ -114,7 +114,7 @@ Public Property TREE_CAPTION() As String
                 If value Is Nothing Then
                     sTREE_CAPTION = Nothing
                 Else
-                    sTREE_CAPTION = Convert.ToString(value)
+                    sTREE_CAPTION = value
                 End If
             End If
     End Set
@@ -150,7 +150,7 @@ Public Property TREE_TAG() As String
                 strSQL = strSQL & " ID_MENU = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    P.Value = Convert.ToString(value)
+                    P.Value = value
                 Else
                     P.Value = System.DBNull.Value
                 End If
@@ -163,7 +163,7 @@ Public Property TREE_TAG() As String
                 If value Is Nothing Then
                     sTREE_TAG = Nothing
                 Else
-                    sTREE_TAG = Convert.ToString(value)
+                    sTREE_TAG = value
                 End If
             End If
     End Set
@@ -199,7 +199,7 @@ Public Property TREE_NOTE1() As String
                 strSQL = strSQL & " ID_MENU = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    P.Value = Convert.ToString(value)
+                    P.Value = value
                 Else
                     P.Value = System.DBNull.Value
                 End If
@@ -212,7 +212,7 @@ Public Property TREE_NOTE1() As String
                 If value Is Nothing Then
                     sTREE_NOTE1 = Nothing
                 Else
-                    sTREE_NOTE1 = Convert.ToString(value)
+                    sTREE_NOTE1 = value
                 End If
             End If
     End Set
@@ -248,7 +248,7 @@ Public Property TREE_NOTE2() As String
                 strSQL = strSQL & " ID_MENU = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    P.Value = Convert.ToString(value)
+                    P.Value = value
                 Else
                     P.Value = System.DBNull.Value
                 End If
@@ -261,7 +261,7 @@ Public Property TREE_NOTE2() As String
                 If value Is Nothing Then
                     sTREE_NOTE2 = Nothing
                 Else
-                    sTREE_NOTE2 = Convert.ToString(value)
+                    sTREE_NOTE2 = value
                 End If
             End If
     End Set
@@ -297,7 +297,7 @@ Public Property TREE_NOTE3() As String
                 strSQL = strSQL & " ID_MENU = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    P.Value = Convert.ToString(value)
+                    P.Value = value
                 Else
                     P.Value = System.DBNull.Value
                 End If
@@ -310,7 +310,7 @@ Public Property TREE_NOTE3() As String
                 If value Is Nothing Then
                     sTREE_NOTE3 = Nothing
                 Else
-                    sTREE_NOTE3 = Convert.ToString(value)
+                    sTREE_NOTE3 = value
                 End If
             End If
     End Set
@@ -346,7 +346,7 @@ Public Property TREE_NOTE4() As String
                 strSQL = strSQL & " ID_MENU = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    P.Value = Convert.ToString(value)
+                    P.Value = value
                 Else
                     P.Value = System.DBNull.Value
                 End If
@@ -359,7 +359,7 @@ Public Property TREE_NOTE4() As String
                 If value Is Nothing Then
                     sTREE_NOTE4 = Nothing
                 Else
-                    sTREE_NOTE4 = Convert.ToString(value)
+                    sTREE_NOTE4 = value
                 End If
             End If
     End Set
@@ -394,7 +394,7 @@ Public Property ID_MENU_ROOT() As Int32
                 strSQL = strSQL & " ID_MENU = ?"
                 prikaz.CommandText = strSQL
                 If True Then
-                    P.Value = Convert.ToInt32(value)
+                    P.Value = value
                 Else
                     P.Value = System.DBNull.Value
                 End If
@@ -407,7 +407,7 @@ Public Property ID_MENU_ROOT() As Int32
                 If False Then
                     sID_MENU_ROOT = Nothing
                 Else
-                    sID_MENU_ROOT = Convert.ToInt32(value)
+                    sID_MENU_ROOT = value
                 End If
             End If
     End Set
@@ -449,7 +449,7 @@ Public Property ID_PERSON() As Int32
                 strSQL = strSQL & " ID_MENU = ?"
                 prikaz.CommandText = strSQL
                 If True Then
-                    P.Value = Convert.ToInt32(value)
+                    P.Value = value
                 Else
                     P.Value = System.DBNull.Value
                 End If
@@ -462,7 +462,7 @@ Public Property ID_PERSON() As Int32
                 If False Then
                     sID_PERSON = Nothing
                 Else
-                    sID_PERSON = Convert.ToInt32(value)
+                    sID_PERSON = value
                 End If
             End If
     End Set
@@ -497,7 +497,7 @@ Public Property RANK() As Int32
                 strSQL = strSQL & " ID_MENU = ?"
                 prikaz.CommandText = strSQL
                 If True Then
-                    P.Value = Convert.ToInt32(value)
+                    P.Value = value
                 Else
                     P.Value = System.DBNull.Value
                 End If
@@ -510,7 +510,7 @@ Public Property RANK() As Int32
                 If False Then
                     sRANK = Nothing
                 Else
-                    sRANK = Convert.ToInt32(value)
+                    sRANK = value
                 End If
             End If
     End Set

@@ -94,7 +94,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             strSQL &= " ID_MENU_MONEY = ?"
             prikaz.CommandText = strSQL
             If Not IsNothing(value) Then
-               Paramater.Value = Convert.ToInt32(value)
+               Paramater.Value = value
             Else
                Paramater.Value = DBNull.Value
             End If
@@ -106,7 +106,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             prikaz.ExecuteNonQuery()
          Else
             If Not IsNothing(value) Then
-               sID_MONEY = Convert.ToInt32(value)
+               sID_MONEY = value
             Else
                sID_MONEY = Nothing
             End If
@@ -150,7 +150,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             strSQL &= " ID_MENU_MONEY = ?"
             prikaz.CommandText = strSQL
             If Not IsNothing(value) Then
-               Paramater.Value = Convert.ToInt32(value)
+               Paramater.Value = value
             Else
                Paramater.Value = DBNull.Value
             End If
@@ -161,7 +161,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             prikaz.ExecuteNonQuery()
          Else
             If Not IsNothing(value) Then
-               sID_MENU = Convert.ToInt32(value)
+               sID_MENU = value
             Else
                sID_MENU = Nothing
             End If
@@ -214,7 +214,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             If IsNothing(value) OrElse IsDBNull(value) Then
                Paramater.Value = DBNull.Value
             Else
-               Paramater.Value = Convert.ToString(value)
+               Paramater.Value = value
             End If
             ParamaterSTAMP_TICKS.Value = DateTime.Now.Ticks
             prikaz.Parameters.Add(Paramater)
@@ -225,7 +225,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             If value Is Nothing Then
                sNOTE1 = Nothing
             Else
-               sNOTE1 = Convert.ToString(value)
+               sNOTE1 = value
             End If
          End If
       End Set
@@ -272,7 +272,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             If IsNothing(value) OrElse IsDBNull(value) Then
                Paramater.Value = DBNull.Value
             Else
-               Paramater.Value = Convert.ToString(value)
+               Paramater.Value = value
             End If
             ParamaterSTAMP_TICKS.Value = DateTime.Now.Ticks
             prikaz.Parameters.Add(Paramater)
@@ -283,7 +283,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             If value Is Nothing Then
                sNOTE2 = Nothing
             Else
-               sNOTE2 = Convert.ToString(value)
+               sNOTE2 = value
             End If
          End If
       End Set
@@ -330,7 +330,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             If IsNothing(value) OrElse IsDBNull(value) Then
                Paramater.Value = DBNull.Value
             Else
-               Paramater.Value = Convert.ToString(value)
+               Paramater.Value = value
             End If
             ParamaterSTAMP_TICKS.Value = DateTime.Now.Ticks
             prikaz.Parameters.Add(Paramater)
@@ -341,7 +341,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             If value Is Nothing Then
                sNOTE3 = Nothing
             Else
-               sNOTE3 = Convert.ToString(value)
+               sNOTE3 = value
             End If
          End If
       End Set
@@ -388,7 +388,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             If IsNothing(value) OrElse IsDBNull(value) Then
                Paramater.Value = DBNull.Value
             Else
-               Paramater.Value = Convert.ToString(value)
+               Paramater.Value = value
             End If
             ParamaterSTAMP_TICKS.Value = DateTime.Now.Ticks
             prikaz.Parameters.Add(Paramater)
@@ -399,7 +399,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             If value Is Nothing Then
                sNOTE4 = Nothing
             Else
-               sNOTE4 = Convert.ToString(value)
+               sNOTE4 = value
             End If
          End If
       End Set
@@ -454,7 +454,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             strSQL &= " ID_MENU_MONEY = ?"
             prikaz.CommandText = strSQL
             If Not IsNothing(value) Then
-               Paramater.Value = Convert.ToInt32(value)
+               Paramater.Value = value
             Else
                Paramater.Value = DBNull.Value
             End If
@@ -465,7 +465,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             prikaz.ExecuteNonQuery()
          Else
             If Not IsNothing(value) Then
-               sID_PERSON = Convert.ToInt32(value)
+               sID_PERSON = value
             Else
                sID_PERSON = Nothing
             End If
@@ -508,7 +508,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             strSQL &= " ID_MENU_MONEY = ?"
             prikaz.CommandText = strSQL
             If Not IsNothing(value) Then
-               Paramater.Value = Convert.ToInt32(value)
+               Paramater.Value = value
             Else
                Paramater.Value = DBNull.Value
             End If
@@ -519,7 +519,7 @@ Public Class CZB_LIBARY_MENU_MONEY
             prikaz.ExecuteNonQuery()
          Else
             If Not IsNothing(value) Then
-               sRANK = Convert.ToInt32(value)
+               sRANK = value
             Else
                sRANK = Nothing
             End If

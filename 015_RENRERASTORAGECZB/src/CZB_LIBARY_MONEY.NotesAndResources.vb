@@ -66,7 +66,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 ' so it is stored as an empty string.
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
 
-                    myParm.Value = System.Convert.ToString(value)
+                    myParm.Value = value
                 Else
                     myParm.Value = DBNull.Value
                 End If
@@ -91,7 +91,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sNOTE2 = Nothing
                 Else
-                    sNOTE2 = Convert.ToString(value)
+                    sNOTE2 = value
                 End If
             End If
         End Set
@@ -146,7 +146,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
 
-                    myParm.Value = System.Convert.ToString(value)
+                    myParm.Value = value
                 Else
                     myParm.Value = DBNull.Value
                 End If
@@ -162,7 +162,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sNOTE3 = Nothing
                 Else
-                    sNOTE3 = Convert.ToString(value)
+                    sNOTE3 = value
                 End If
             End If
         End Set
@@ -217,7 +217,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
 
-                    myParm.Value = System.Convert.ToString(value)
+                    myParm.Value = value
                 Else
                     myParm.Value = DBNull.Value
                 End If
@@ -233,7 +233,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sNOTE4 = Nothing
                 Else
-                    sNOTE4 = Convert.ToString(value)
+                    sNOTE4 = value
                 End If
             End If
         End Set
@@ -298,7 +298,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 ' stores NULL, and 0 is stored as 0.
                 If 1 = 1 Then
 
-                    myParm.Value = System.Convert.ToInt32(value)
+                    myParm.Value = value
                 Else
                     myParm.Value = DBNull.Value
                 End If
@@ -315,7 +315,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If 1 = 0 Then
                     sID_PERSON = Nothing
                 Else
-                    sID_PERSON = Convert.ToInt32(value)
+                    sID_PERSON = value
                 End If
             End If
         End Set
@@ -373,7 +373,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
 
-                    myParm.Value = System.Convert.ToString(value)
+                    myParm.Value = value
                 Else
                     myParm.Value = DBNull.Value
                 End If
@@ -389,7 +389,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sRESOURCE_FILE1 = Nothing
                 Else
-                    sRESOURCE_FILE1 = Convert.ToString(value)
+                    sRESOURCE_FILE1 = value
                 End If
             End If
         End Set
@@ -446,7 +446,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
 
-                    myParm.Value = System.Convert.ToString(value)
+                    myParm.Value = value
                 Else
                     myParm.Value = DBNull.Value
                 End If
@@ -462,7 +462,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sQUALITY = Nothing
                 Else
-                    sQUALITY = Convert.ToString(value)
+                    sQUALITY = value
                 End If
             End If
         End Set
@@ -517,7 +517,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
 
-                    myParm.Value = System.Convert.ToString(value)
+                    myParm.Value = value
                 Else
                     myParm.Value = DBNull.Value
                 End If
@@ -533,7 +533,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sRESOURCE_FILE2 = Nothing
                 Else
-                    sRESOURCE_FILE2 = Convert.ToString(value)
+                    sRESOURCE_FILE2 = value
                 End If
             End If
         End Set
@@ -588,7 +588,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
 
-                    myParm.Value = System.Convert.ToString(value)
+                    myParm.Value = value
                 Else
                     myParm.Value = DBNull.Value
                 End If
@@ -604,7 +604,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sRESOURCE_FILE3 = Nothing
                 Else
-                    sRESOURCE_FILE3 = Convert.ToString(value)
+                    sRESOURCE_FILE3 = value
                 End If
             End If
         End Set
@@ -659,7 +659,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
 
-                    myParm.Value = System.Convert.ToString(value)
+                    myParm.Value = value
                 Else
                     myParm.Value = DBNull.Value
                 End If
@@ -675,7 +675,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sRESOURCE_FILE4 = Nothing
                 Else
-                    sRESOURCE_FILE4 = Convert.ToString(value)
+                    sRESOURCE_FILE4 = value
                 End If
             End If
         End Set

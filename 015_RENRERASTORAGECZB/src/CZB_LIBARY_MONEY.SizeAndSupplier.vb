@@ -66,7 +66,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 prikaz.CommandText = strSQL
                 If True Then
-                    p1.Value = Convert.ToInt32(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -92,7 +92,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 sCOUNT_MONEY = Nothing
             Else
 
-                sCOUNT_MONEY = Convert.ToInt32(value)
+                sCOUNT_MONEY = value
             End If
 
 
@@ -145,7 +145,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 prikaz.CommandText = strSQL
                 If True Then
-                    p1.Value = Convert.ToInt32(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -164,7 +164,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 sISPICTURE1 = Nothing
             Else
 
-                sISPICTURE1 = Convert.ToInt32(value)
+                sISPICTURE1 = value
             End If
 
 
@@ -216,7 +216,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 prikaz.CommandText = strSQL
                 If True Then
-                    p1.Value = Convert.ToInt32(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -235,7 +235,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 sISPICTURE2 = Nothing
             Else
 
-                sISPICTURE2 = Convert.ToInt32(value)
+                sISPICTURE2 = value
             End If
 
 
@@ -292,7 +292,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 ' STAMP_TICKS is written alongside the date, so every write changes the stamp even
                 ' when the date is unchanged.
-                p1.Value = Convert.ToDateTime(value)
+                p1.Value = value
 
                 p2.Value = DateTime.Now.Ticks
                 p3.Value = ID_MONEY
@@ -303,7 +303,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 prikaz.ExecuteNonQuery()
             Else
-                sDATE_INCOMING = Convert.ToDateTime(value)
+                sDATE_INCOMING = value
             End If
 
 
@@ -358,7 +358,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 ' The value is bound as a Double, and the column type decides any rounding on
                 ' storage.
-                p1.Value = Convert.ToDouble(value)
+                p1.Value = value
 
                 p2.Value = DateTime.Now.Ticks
                 p3.Value = ID_MONEY
@@ -369,7 +369,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 prikaz.ExecuteNonQuery()
             Else
-                sM_WIDTH = Convert.ToDouble(value)
+                sM_WIDTH = value
             End If
 
 
@@ -418,7 +418,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 prikaz.CommandText = strSQL
 
-                p1.Value = Convert.ToDouble(value)
+                p1.Value = value
 
                 p2.Value = DateTime.Now.Ticks
                 p3.Value = ID_MONEY
@@ -429,7 +429,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 prikaz.ExecuteNonQuery()
             Else
-                sM_HEIGHT = Convert.ToDouble(value)
+                sM_HEIGHT = value
             End If
 
 
@@ -478,7 +478,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 prikaz.CommandText = strSQL
 
-                p1.Value = Convert.ToDouble(value)
+                p1.Value = value
 
                 p2.Value = DateTime.Now.Ticks
                 p3.Value = ID_MONEY
@@ -489,7 +489,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 prikaz.ExecuteNonQuery()
             Else
-                sM_WEIGHT = Convert.ToDouble(value)
+                sM_WEIGHT = value
             End If
 
 
@@ -543,7 +543,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 ' Nothing is written as NULL. An empty string is not Nothing, so it is stored as
                 ' an empty string rather than NULL.
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -564,7 +564,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 sM_COMPOSITION = Nothing
             Else
 
-                sM_COMPOSITION = Convert.ToString(value)
+                sM_COMPOSITION = value
             End If
 
 
@@ -618,7 +618,7 @@ Partial Public Class CZB_LIBARY_MONEY
 
                 prikaz.CommandText = strSQL
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -637,7 +637,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 sSUPPLIER = Nothing
             Else
 
-                sSUPPLIER = Convert.ToString(value)
+                sSUPPLIER = value
             End If
 
 
@@ -692,7 +692,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 ' Nothing becomes NULL in the table. Any other string, empty ones included, is
                 ' stored as given.
                 If value IsNot Nothing OrElse IsDBNull(value) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -711,7 +711,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 sSUPPLIER_CONTACT = Nothing
             Else
 
-                sSUPPLIER_CONTACT = Convert.ToString(value)
+                sSUPPLIER_CONTACT = value
             End If
 
 

@@ -67,7 +67,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 strSQL += " WHERE "
                 strSQL += " ID_MONEY = ?"
                 prikaz.CommandText = strSQL
-                p1.Value = Convert.ToInt32(value)
+                p1.Value = value
                 ' STAMP_TICKS gets local Date.Now ticks in 100 ns units counted from
                 ' Date.MinValue, so two writes one second apart differ by 10,000,000. Every
                 ' flushed write of any column refreshes it.
@@ -84,7 +84,7 @@ Partial Public Class CZB_LIBARY_MONEY
             Else
                 ' Kept in memory only. A read taken while FLUSH is on overwrites the field with
                 ' the table value and drops this one.
-                sPOCET_KUSOV = Convert.ToInt32(value)
+                sPOCET_KUSOV = value
             End If
         End Set
     End Property
@@ -136,7 +136,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 ' value IsNot Nothing. Nothing is written as NULL, while an empty string is stored
                 ' as an empty string.
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -152,7 +152,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sOBSERVE = Nothing
                 Else
-                    sOBSERVE = Convert.ToString(value)
+                    sOBSERVE = value
                 End If
             End If
         End Set
@@ -196,7 +196,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 strSQL += " ID_MONEY = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -210,7 +210,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sRESERVE = Nothing
                 Else
-                    sRESERVE = Convert.ToString(value)
+                    sRESERVE = value
                 End If
             End If
         End Set
@@ -254,7 +254,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 strSQL += " ID_MONEY = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -268,7 +268,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sSTATUS = Nothing
                 Else
-                    sSTATUS = Convert.ToString(value)
+                    sSTATUS = value
                 End If
             End If
         End Set
@@ -314,7 +314,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 strSQL += " ID_MONEY = ?"
                 prikaz.CommandText = strSQL
                 ' Doubles are stored as given, so NaN or infinity passes through unchecked.
-                p1.Value = Convert.ToDouble(value)
+                p1.Value = value
                 p2.Value = Date.Now.Ticks
                 p3.Value = ID_MONEY
                 prikaz.Parameters.Add(p1)
@@ -322,7 +322,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.Parameters.Add(p3)
                 prikaz.ExecuteNonQuery()
             Else
-                sDIAMETER = Convert.ToDouble(value)
+                sDIAMETER = value
             End If
         End Set
     End Property
@@ -368,7 +368,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
                 ' Date.Now ticks are local time, and the sale date is written as the caller gives
                 ' it, without conversion.
-                p1.Value = Convert.ToDateTime(value)
+                p1.Value = value
                 p2.Value = Date.Now.Ticks
                 p3.Value = ID_MONEY
                 prikaz.Parameters.Add(p1)
@@ -376,7 +376,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.Parameters.Add(p3)
                 prikaz.ExecuteNonQuery()
             Else
-                sSELL_DATE = Convert.ToDateTime(value)
+                sSELL_DATE = value
             End If
         End Set
     End Property
@@ -415,7 +415,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 strSQL += " WHERE "
                 strSQL += " ID_MONEY = ?"
                 prikaz.CommandText = strSQL
-                p1.Value = Convert.ToDouble(value)
+                p1.Value = value
                 p2.Value = Date.Now.Ticks
                 p3.Value = ID_MONEY
                 prikaz.Parameters.Add(p1)
@@ -423,7 +423,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.Parameters.Add(p3)
                 prikaz.ExecuteNonQuery()
             Else
-                sSELL_PRIZE = Convert.ToDouble(value)
+                sSELL_PRIZE = value
             End If
         End Set
     End Property
@@ -466,7 +466,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 strSQL += " WHERE "
                 strSQL += " ID_MONEY = ?"
                 prikaz.CommandText = strSQL
-                p1.Value = Convert.ToInt32(value)
+                p1.Value = value
                 p2.Value = Date.Now.Ticks
                 p3.Value = ID_MONEY
                 prikaz.Parameters.Add(p1)
@@ -474,7 +474,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.Parameters.Add(p3)
                 prikaz.ExecuteNonQuery()
             Else
-                sSELL_NAME = Convert.ToInt32(value)
+                sSELL_NAME = value
             End If
         End Set
     End Property
@@ -517,7 +517,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 strSQL += " ID_MONEY = ?"
                 prikaz.CommandText = strSQL
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    p1.Value = Convert.ToString(value)
+                    p1.Value = value
                 Else
                     p1.Value = DBNull.Value
                 End If
@@ -531,7 +531,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sSELL_CONTACT = Nothing
                 Else
-                    sSELL_CONTACT = Convert.ToString(value)
+                    sSELL_CONTACT = value
                 End If
             End If
         End Set
@@ -576,7 +576,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 strSQL += " WHERE "
                 strSQL += " ID_MONEY = ?"
                 prikaz.CommandText = strSQL
-                p1.Value = Convert.ToInt32(value)
+                p1.Value = value
                 p2.Value = Date.Now.Ticks
                 p3.Value = ID_MONEY
                 prikaz.Parameters.Add(p1)
@@ -584,7 +584,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.Parameters.Add(p3)
                 prikaz.ExecuteNonQuery()
             Else
-                sRANK = Convert.ToInt32(value)
+                sRANK = value
             End If
         End Set
     End Property

@@ -80,7 +80,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 ' Nothing. Nothing is written as DBNull.Value; any other string, including "", is
                 ' written as given.
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    UPDATE_NOMINAL.Value = Convert.ToString(value)
+                    UPDATE_NOMINAL.Value = value
                 Else
                     UPDATE_NOMINAL.Value = DBNull.Value
                 End If
@@ -108,7 +108,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sNOMINAL = Nothing
                 Else
-                    sNOMINAL = Convert.ToString(value)
+                    sNOMINAL = value
                 End If
             End If
         End Set
@@ -158,7 +158,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
 
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    UPDATE_CREATOR.Value = Convert.ToString(value)
+                    UPDATE_CREATOR.Value = value
                 Else
                     UPDATE_CREATOR.Value = DBNull.Value
                 End If
@@ -175,7 +175,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sCREATOR = Nothing
                 Else
-                    sCREATOR = Convert.ToString(value)
+                    sCREATOR = value
                 End If
             End If
         End Set
@@ -218,7 +218,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
 
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    UPDATE_DESIGN.Value = Convert.ToString(value)
+                    UPDATE_DESIGN.Value = value
                 Else
                     UPDATE_DESIGN.Value = DBNull.Value
                 End If
@@ -235,7 +235,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sDESIGN = Nothing
                 Else
-                    sDESIGN = Convert.ToString(value)
+                    sDESIGN = value
                 End If
             End If
         End Set
@@ -278,7 +278,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
 
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    UPDATE_COUNTRY.Value = Convert.ToString(value)
+                    UPDATE_COUNTRY.Value = value
                 Else
                     UPDATE_COUNTRY.Value = DBNull.Value
                 End If
@@ -295,7 +295,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sCOUNTRY = Nothing
                 Else
-                    sCOUNTRY = Convert.ToString(value)
+                    sCOUNTRY = value
                 End If
             End If
         End Set
@@ -338,7 +338,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
 
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    UPDATE_VALID.Value = Convert.ToString(value)
+                    UPDATE_VALID.Value = value
                 Else
                     UPDATE_VALID.Value = DBNull.Value
                 End If
@@ -355,7 +355,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sVALID = Nothing
                 Else
-                    sVALID = Convert.ToString(value)
+                    sVALID = value
                 End If
             End If
         End Set
@@ -398,7 +398,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
 
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    UPDATE_CODE.Value = Convert.ToString(value)
+                    UPDATE_CODE.Value = value
                 Else
                     UPDATE_CODE.Value = DBNull.Value
                 End If
@@ -415,7 +415,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sCODE = Nothing
                 Else
-                    sCODE = Convert.ToString(value)
+                    sCODE = value
                 End If
             End If
         End Set
@@ -462,7 +462,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
 
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    UPDATE_AKTUAL_PRICE.Value = Convert.ToString(value)
+                    UPDATE_AKTUAL_PRICE.Value = value
                 Else
                     UPDATE_AKTUAL_PRICE.Value = DBNull.Value
                 End If
@@ -479,7 +479,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sAKTUAL_PRICE = Nothing
                 Else
-                    sAKTUAL_PRICE = Convert.ToString(value)
+                    sAKTUAL_PRICE = value
                 End If
             End If
         End Set
@@ -522,7 +522,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
 
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    UPDATE_PURCHASE_PRICE.Value = Convert.ToString(value)
+                    UPDATE_PURCHASE_PRICE.Value = value
                 Else
                     UPDATE_PURCHASE_PRICE.Value = DBNull.Value
                 End If
@@ -539,7 +539,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sPURCHASE_PRICE = Nothing
                 Else
-                    sPURCHASE_PRICE = Convert.ToString(value)
+                    sPURCHASE_PRICE = value
                 End If
             End If
         End Set
@@ -582,7 +582,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 prikaz.CommandText = strSQL
 
                 If Not (value Is Nothing AndAlso Not IsDBNull(value)) Then
-                    UPDATE_NOTE1.Value = Convert.ToString(value)
+                    UPDATE_NOTE1.Value = value
                 Else
                     UPDATE_NOTE1.Value = DBNull.Value
                 End If
@@ -599,7 +599,7 @@ Partial Public Class CZB_LIBARY_MONEY
                 If value Is Nothing Then
                     sNOTE1 = Nothing
                 Else
-                    sNOTE1 = Convert.ToString(value)
+                    sNOTE1 = value
                 End If
             End If
         End Set
