@@ -517,7 +517,7 @@ namespace Office.UI
             this.Controls.Add(this.controlF1);
             this.Name = "controlC_META_OBJECT_PRINT";
             this.Size = new System.Drawing.Size(1065, 424);
-            this.Load += new System.EventHandler(this.controlC_TITUL_Load);
+            this.Load += new System.EventHandler(this.controlC_META_OBJECT_PRINT_Load);
             ((System.ComponentModel.ISupportInitialize)(this.epOgrid1)).EndInit();
             this.ResumeLayout(false);
         }

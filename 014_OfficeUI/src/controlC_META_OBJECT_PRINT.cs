@@ -156,7 +156,7 @@ namespace Office.UI
             }
         }
 
-        private void controlC_TITUL_Load(object sender, EventArgs e)
+        private void controlC_META_OBJECT_PRINT_Load(object sender, EventArgs e)
         {
             LoadData();
         }

@@ -473,7 +473,7 @@ namespace Office.UI
             this.Controls.Add(this.epOgrid1);
             this.Name = "controlC_META_OBJECT_PRINTmini";
             this.Size = new System.Drawing.Size(369, 395);
-            this.Load += new System.EventHandler(this.controlC_TITUL_Load);
+            this.Load += new System.EventHandler(this.controlC_META_OBJECT_PRINTmini_Load);
             ((System.ComponentModel.ISupportInitialize)(this.epOgrid1)).EndInit();
             this.panel1.ResumeLayout(false);
             this.ResumeLayout(false);

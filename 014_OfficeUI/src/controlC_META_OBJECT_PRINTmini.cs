@@ -149,7 +149,7 @@ namespace Office.UI
 
 
 
-        private void controlC_TITUL_Load(object sender, EventArgs e)
+        private void controlC_META_OBJECT_PRINTmini_Load(object sender, EventArgs e)
         {
             LoadData();
         }

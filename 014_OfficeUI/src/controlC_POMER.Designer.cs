@@ -210,7 +210,7 @@ namespace Office.UI
             this.Controls.Add(this.controlDatabase1);
             this.Name = "controlC_POMER";
             this.Size = new System.Drawing.Size(843, 461);
-            this.Load += new System.EventHandler(this.controlC_TITUL_Load);
+            this.Load += new System.EventHandler(this.controlC_POMER_Load);
             ((System.ComponentModel.ISupportInitialize)(this.epOgrid1)).EndInit();
             this.ResumeLayout(false);
 

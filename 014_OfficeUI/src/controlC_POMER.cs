@@ -116,7 +116,7 @@ namespace Office.UI
             }
         }
 
-        private void controlC_TITUL_Load(object sender, EventArgs e)
+        private void controlC_POMER_Load(object sender, EventArgs e)
         {
             LoadData();
         }

@@ -245,7 +245,7 @@ namespace Office.UI
       this.Controls.Add(this.epOgrid1);
       this.Name = "controlC_SPOSOB_PLATBA";
       this.Size = new System.Drawing.Size(828, 371);
-      this.Load += new System.EventHandler(this.controlC_TITUL_Load);
+      this.Load += new System.EventHandler(this.controlC_SPOSOB_PLATBA_Load);
       ((System.ComponentModel.ISupportInitialize)(this.epOgrid1)).EndInit();
       this.ResumeLayout(false);
 

@@ -96,7 +96,7 @@ namespace Office.UI
       }
     }
 
-    private void controlC_TITUL_Load(object sender, EventArgs e)
+    private void controlC_SPOSOB_PLATBA_Load(object sender, EventArgs e)
     {
       LoadData();
     }

@@ -125,7 +125,7 @@ namespace Office.UI
             catch { }
         }
 
-        private void controlC_TITUL_Load(object sender, EventArgs e)
+        private void controlKS_Load(object sender, EventArgs e)
         {
             LoadData();
         }
@@ -364,7 +364,7 @@ namespace Office.UI
             this.Controls.Add(this.epOgrid1);
             this.Name = "controlKS";
             this.Size = new Size(826, 355);
-            this.Load += new EventHandler(this.controlC_TITUL_Load);
+            this.Load += new EventHandler(this.controlKS_Load);
             ((ISupportInitialize)(this.epOgrid1)).EndInit();
             this.ResumeLayout(false);
         }

@@ -137,7 +137,7 @@ namespace Office.UI
             }
         }
 
-        private void controlC_TITUL_Load(object sender, EventArgs e)
+        private void controlTlac_Load(object sender, EventArgs e)
         {
         }
 
@@ -268,7 +268,7 @@ namespace Office.UI
             base.Controls.Add(this.epOgrid1);
             base.Name = "controlTlac";
             base.Size = new Size(0x1b6, 0xce);
-            base.Load += new EventHandler(this.controlC_TITUL_Load);
+            base.Load += new EventHandler(this.controlTlac_Load);
             ((System.ComponentModel.ISupportInitialize)(this.epOgrid1)).EndInit();
             base.ResumeLayout(false);
         }
