@@ -93,7 +93,7 @@ namespace Office.UI
     /// <summary>
     /// Saves every listed column before the window closes with OK.
     /// </summary>
-    private void btnZavriet_myClick(object sender, EventArgs e)
+    private void btnSave_myClick(object sender, EventArgs e)
     {
       Save();
       DialogResult = DialogResult.OK;
@@ -189,7 +189,7 @@ namespace Office.UI
     /// <summary>
     /// Closes without saving; any check changes already raised through the event stay in effect.
     /// </summary>
-    private void epObutton1_myClick(object sender, EventArgs e)
+    private void btnCancel_myClick(object sender, EventArgs e)
     {
       DialogResult = DialogResult.OK;
       this.Close();
@@ -254,7 +254,7 @@ namespace Office.UI
         this.btnSave.UseBackColorSame = false;
         this.btnSave.UseRectangle = true;
         this.btnSave.useResolution = false;
-        this.btnSave.myClick += new MAIN.UI.EPObutton.myClickEventHandler(this.btnZavriet_myClick);
+        this.btnSave.myClick += new MAIN.UI.EPObutton.myClickEventHandler(this.btnSave_myClick);
         // treeViewColumns
         this.treeViewColumns.Anchor = ((System.Windows.Forms.AnchorStyles)((((System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom)
                     | System.Windows.Forms.AnchorStyles.Left)
@@ -301,7 +301,7 @@ namespace Office.UI
         this.btnCancel.UseBackColorSame = false;
         this.btnCancel.UseRectangle = true;
         this.btnCancel.useResolution = false;
-        this.btnCancel.myClick += new MAIN.UI.EPObutton.myClickEventHandler(this.epObutton1_myClick);
+        this.btnCancel.myClick += new MAIN.UI.EPObutton.myClickEventHandler(this.btnCancel_myClick);
         // lblOdznacit
         this.lblOdznacit.AutoSize = true;
         this.lblOdznacit.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(215)))), ((int)(((byte)(215)))), ((int)(((byte)(215)))));

@@ -49,13 +49,13 @@ namespace Office.UI
             base.Dispose(disposing);
         }
 
-        private void btnClose_myClick(object sender, EventArgs e)
+        private void btnSave_myClick(object sender, EventArgs e)
         {
             base.DialogResult = DialogResult.OK;
             base.Close();
         }
 
-        private void epObutton1_myClick(object sender, EventArgs e)
+        private void btnCancel_myClick(object sender, EventArgs e)
         {
             base.DialogResult = DialogResult.Cancel;
             base.Close();
@@ -67,7 +67,7 @@ namespace Office.UI
             // before the grid does.
             if (((e.Modifiers == Keys.Control) & (e.KeyCode == Keys.S)))
             {
-                this.btnClose_myClick(null, null);
+                this.btnSave_myClick(null, null);
             }
         }
 
@@ -162,7 +162,7 @@ namespace Office.UI
             this.btnSave.UseBackColorSame = false;
             this.btnSave.UseRectangle = true;
             this.btnSave.useResolution = false;
-            this.btnSave.myClick += new MAIN.UI.EPObutton.myClickEventHandler(this.btnClose_myClick);
+            this.btnSave.myClick += new MAIN.UI.EPObutton.myClickEventHandler(this.btnSave_myClick);
             this.btnCancel.Anchor = AnchorStyles.Right | AnchorStyles.Bottom;
             this.btnCancel.BackColor = Color.FromArgb(0xd7, 0xd7, 0xd7);
             this.btnCancel.Caption = "Zavrieť";
@@ -183,7 +183,7 @@ namespace Office.UI
             this.btnCancel.UseBackColorSame = false;
             this.btnCancel.UseRectangle = true;
             this.btnCancel.useResolution = false;
-            this.btnCancel.myClick += new MAIN.UI.EPObutton.myClickEventHandler(this.epObutton1_myClick);
+            this.btnCancel.myClick += new MAIN.UI.EPObutton.myClickEventHandler(this.btnCancel_myClick);
             this.linkSave.AutoSize = true;
             this.linkSave.Location = new Point(12, 0x17d);
             this.linkSave.Name = "linkSave";
@@ -265,7 +265,7 @@ namespace Office.UI
 
         private void linkSave_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
         {
-            this.btnClose_myClick(null, null);
+            this.btnSave_myClick(null, null);
         }
     }
 }

@@ -235,7 +235,7 @@ public class OfficeUITests : IDisposable
                 {
                     foreach (TreeNode n in F<TreeView>(fc, "treeViewColumns").Nodes)
                         if ((int)n.Tag == g.Columns["KOD_KS"].Index) n.Checked = false;
-                    Call(fc, "btnZavriet_myClick", null, EventArgs.Empty);
+                    Call(fc, "btnSave_myClick", null, EventArgs.Empty);
                 });
                 Call(g, "pEditVisible_click", null, EventArgs.Empty);
                 Assert.False(g.Columns["KOD_KS"].Visible);
@@ -275,7 +275,7 @@ public class OfficeUITests : IDisposable
             {
                 foreach (TreeNode n in F<TreeView>(fc, "treeViewColumns").Nodes)
                     if ((int)n.Tag == g.Columns["POZN1"].Index) n.Checked = false;
-                Call(fc, "btnZavriet_myClick", null, EventArgs.Empty);
+                Call(fc, "btnSave_myClick", null, EventArgs.Empty);
             });
             Call(g, "pEditVisible_click", null, EventArgs.Empty);
             Assert.False(NewPomerGrid(out c).Columns["POZN1"].Visible);
