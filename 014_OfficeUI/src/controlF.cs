@@ -265,7 +265,7 @@ namespace Office.UI
                     // "ID" + "=" + "5" gives "ID=5".
                     if (ac.Count == 0)
                     {
-                        _Condition = Convert.ToString(_ValueMember).ToUpper() + comOperator.Text + Convert.ToString(comHodnota.SelectedValue).Trim();
+                        _Condition = _ValueMember.ToUpper() + comOperator.Text + Convert.ToString(comHodnota.SelectedValue).Trim();
                         return;
                     }
 
@@ -278,32 +278,32 @@ namespace Office.UI
                     // operator as typed, for example "PRICE>100".
                     if (myC.Format.StartsWith("C") | myC.Format.StartsWith("N") | myC.ValueType.ToUpper() == "BOOLEAN")
                     {
-                        _Condition = Convert.ToString(myC.ColumnName).Trim() + comOperator.Text + Convert.ToString(comHodnota.Text).Trim();
+                        _Condition = myC.ColumnName.Trim() + comOperator.Text + comHodnota.Text.Trim();
                     }
                     else
                     {
                         // Single quotes are doubled so the value stays inside the quoted literal,
                         // for example O'Neil becomes O''Neil.
-                        string sHodnota = Convert.ToString(comHodnota.Text).Trim().Replace("'", "''");
+                        string sHodnota = comHodnota.Text.Trim().Replace("'", "''");
                         if (comOperator.Text == rm.GetString("comContains", MAIN.VAR.SharedVariables.Culture))
                         {
                             // Contains: NAME LIKE '%abc%'.
-                            _Condition = Convert.ToString(myC.ColumnName).Trim() + " LIKE '%" + sHodnota + "%'";
+                            _Condition = myC.ColumnName.Trim() + " LIKE '%" + sHodnota + "%'";
                         }
                         else if (comOperator.Text == rm.GetString("comStopWith", MAIN.VAR.SharedVariables.Culture))
                         {
                             // Ends with: NAME LIKE '%abc'.
-                            _Condition = Convert.ToString(myC.ColumnName).Trim() + " LIKE '%" + sHodnota + "'";
+                            _Condition = myC.ColumnName.Trim() + " LIKE '%" + sHodnota + "'";
                         }
                         else if (comOperator.Text == rm.GetString("comStartWith", MAIN.VAR.SharedVariables.Culture))
                         {
                             // Starts with: NAME LIKE 'abc%'.
-                            _Condition = Convert.ToString(myC.ColumnName).Trim() + " LIKE '" + sHodnota + "%'";
+                            _Condition = myC.ColumnName.Trim() + " LIKE '" + sHodnota + "%'";
                         }
                         else
                         {
                             // On text columns "=", "<" and ">" also produce a starts-with match.
-                            _Condition = Convert.ToString(myC.ColumnName).Trim() + " LIKE '" + sHodnota + "%'";
+                            _Condition = myC.ColumnName.Trim() + " LIKE '" + sHodnota + "%'";
 
                         }
                     }

@@ -120,7 +120,7 @@ namespace Office.UI
 
                // Convert.ToInt32 matches the range of pID. If the read fails, the catch swallows
                // it, so pID keeps the previous row's ID.
-               pID = Convert.ToInt32(epOgrid1["ID_KS", (int)(epOgrid1.CurrentRow.Index)].Value);
+               pID = Convert.ToInt32(epOgrid1["ID_KS", epOgrid1.CurrentRow.Index].Value);
             }
             catch { }
         }

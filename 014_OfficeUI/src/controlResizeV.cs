@@ -117,7 +117,7 @@ namespace Office.UI
             Point point = new Point();
             // Puts the caption's left edge at half the width, e.g. 310 for the default width of
             // 620, so the caption itself starts right of center.
-            point.X = Convert.ToInt16((int) (base.Width / 2));
+            point.X = Convert.ToInt16(base.Width / 2);
             point.Y = 0;
             this.label1.Location = point;
             this.Change();

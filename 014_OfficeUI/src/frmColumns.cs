@@ -55,7 +55,7 @@ namespace Office.UI
           
           // A column with a blank header is listed by its data property name, so no check box
           // appears without a label.
-          if (dg.Columns[i].HeaderText.ToString().Trim().Length == 0)
+          if (dg.Columns[i].HeaderText.Trim().Length == 0)
           {
             tnX.Text = dg.Columns[i].DataPropertyName;
           }
