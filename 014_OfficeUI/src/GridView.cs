@@ -943,8 +943,7 @@ namespace Office.UI
                                     newColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
                                 }
                                  
-                                Hashtable ht = new Hashtable();
-                                ht = (Hashtable)aCaptionLang[savei];
+                                Hashtable ht = (Hashtable)aCaptionLang[savei];
 
                                 // For sk-SK the stored caption is used, and an empty caption
                                 // leaves the header blank. Every other culture reads the language

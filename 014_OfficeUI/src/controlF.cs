@@ -269,8 +269,7 @@ namespace Office.UI
                         return;
                     }
 
-                    myColumns myC = new myColumns();
-                    myC = (myColumns)comPole.SelectedItem;
+                    myColumns myC = (myColumns)comPole.SelectedItem;
 
 
 
@@ -367,8 +366,7 @@ namespace Office.UI
                 // cleared.
                 for (int i = 0; i <= ac.Count - 1; i++)
                 {
-                    myColumns myC = new myColumns();
-                    myC = (myColumns)ac[i];
+                    myColumns myC = (myColumns)ac[i];
                     if (myC.Header.ToUpper() == _DefaultValue.ToUpper())
                     {
                         comPole.SelectedItem = myC;
@@ -389,8 +387,7 @@ namespace Office.UI
         {
             try
             {
-                myColumns myC = new myColumns();
-                myC = (myColumns)comPole.SelectedItem;
+                myColumns myC = (myColumns)comPole.SelectedItem;
 
                 comHodnota.DisplayMember = myC.ColumnName;
                 comHodnota.ValueMember = myC.ColumnName;
@@ -561,18 +558,15 @@ namespace Office.UI
 
             for (int i = 0; i <= ac.Count - 1; i++)
             {
-                myColumns mc1 = new myColumns();
-                mc1 = (myColumns)ac[i];
+                myColumns mc1 = (myColumns)ac[i];
                 a = mc1.Header;
                 for (int j = i + 1; j <= ac.Count - 1; j++)
                 {
-                    myColumns mc2 = new myColumns();
-                    mc2 = (myColumns)ac[j];
+                    myColumns mc2 = (myColumns)ac[j];
                     b = mc2.Header;
                     if (string.Compare(a, b) == 1)
                     {
-                        myColumns mc3 = new myColumns();
-                        mc3 = (myColumns)ac[i];
+                        myColumns mc3 = (myColumns)ac[i];
 
                         ac[i] = ac[j];
                         ac[j] = mc3;

@@ -117,7 +117,6 @@ namespace Office.UI
       CTreeNode nodeZOZ;
       for (int i = 0; i <= treeViewColumns.Nodes.Count - 1; i++)
       {
-        nodeZOZ = new CTreeNode();
         // Node i in the tree and entry i in pNodeXList describe the same column, because the
         // constructor adds both in the same iteration; removing or reordering tree nodes without
         // the list breaks this pairing.

@@ -54,8 +54,7 @@ namespace Office.Utils
         {
             FileOutputStream fos = new FileOutputStream(zipFileName);
             ZipOutputStream zos = new ZipOutputStream(fos);
-            FileInputStream sourceFileStream = null;
-            sourceFileStream = new FileInputStream(sourceFile);
+            FileInputStream sourceFileStream = new FileInputStream(sourceFile);
             ZipEntry zipEntry = new ZipEntry(Path.GetFileName(sourceFile));
             zos.putNextEntry(zipEntry);
             sbyte[] buffer = new sbyte[1024];
