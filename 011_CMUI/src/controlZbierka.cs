@@ -440,7 +440,7 @@ namespace CM.UI
         }
         /// <summary>
         /// The id is stored before InitializeComponent. LoadData and the save button both read it
-        /// to find the note in the store.
+        /// to find the record in the store.
         /// </summary>
         public controlZbierka(int IdMoney1)
         {

@@ -11,8 +11,8 @@ namespace Office.UI
     using System.Windows.Forms;
 
     /// <summary>
-    /// Lists the visible columns of one row of another grid as name/caption/value rows; OK or
-    /// Cancel is the only result returned.
+    /// Lists the visible columns of one row of another grid as name/caption/value rows; after OK
+    /// the caller reads the edited values through g.
     /// </summary>
     public class frmTestGrid : MAIN.UI.frmUI
     {
@@ -91,8 +91,8 @@ namespace Office.UI
                     row = table.NewRow();
                     row["NAME"] = this.pG.Columns[num].Name;
                     row["CAPTION"] = this.pG.Columns[num].HeaderText;
-                    // Values are copied into the local table; edits in this dialog do not reach
-                    // the source grid.
+                    // Values are copied into the local table; edits reach the source grid only
+                    // when the caller (GridView.ShowDetailRow) writes them back after OK.
                     row["VALUE"] = this.pG.Rows[this.pCurrentRowIndex].Cells[num].Value;
                     table.Rows.Add(row);
                 }
