@@ -213,14 +213,14 @@ namespace Office.UI
                 return;
             }
 
-            DialogResult OKCancel = MessageBox.Show("Chcete zmazať záznam?", msgboxLORVATRO.dlg.YesNo);
+            DialogResult result = MessageBox.Show("Chcete zmazať záznam?", msgboxLORVATRO.dlg.YesNo);
             // A Cancel result does nothing here and falls out of the method the same way as No.
             // Only Yes reaches the delete.
-            if (OKCancel == DialogResult.Cancel)
+            if (result == DialogResult.Cancel)
             {
 
             }
-            else if (OKCancel == DialogResult.No)
+            else if (result == DialogResult.No)
             {
                 return;
             }

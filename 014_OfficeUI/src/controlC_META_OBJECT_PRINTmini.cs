@@ -35,9 +35,9 @@ namespace Office.UI
 
                 try
                 {
-                    O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT V_Table = new O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT();
+                    O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT cmetaObj = new O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT();
 
-                    myTable = V_Table.SELECTDATA();
+                    myTable = cmetaObj.SELECTDATA();
                     myView = myTable.DefaultView;
 
                     epOgrid1.DataSource = myView;
@@ -90,34 +90,34 @@ namespace Office.UI
         {
             // The record object is built from pID, which CurrentCellChanged sets. The edit is
             // written to whichever row was current when that event last ran.
-            O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT V_Table = new O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT(pID.ToString());
-            V_Table.FLUSH = true;
+            O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT cmetaObj = new O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT(pID.ToString());
+            cmetaObj.FLUSH = true;
 
             try
             {
                 // Dispatches on DataPropertyName, so the visible column order does not matter. A
                 // null cell value throws on ToString, and the empty catch drops that edit.
                 if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METAOBJECT")
-                    V_Table.METAOBJECT = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+                    cmetaObj.METAOBJECT = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
                 else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METANAME")
-                    V_Table.METANAME = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+                    cmetaObj.METANAME = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
                 else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METAFILE")
-                    V_Table.METAFILE = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+                    cmetaObj.METAFILE = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
                 else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METATYPE")
-                    V_Table.METATYPE = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+                    cmetaObj.METATYPE = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
                 else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METAVERSION")
-                    V_Table.METAVERSION = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+                    cmetaObj.METAVERSION = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
 
                 else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METADATETIME")
-                    V_Table.METADATETIME = Convert.ToDateTime(epOgrid1[e.ColumnIndex, e.RowIndex].Value);
+                    cmetaObj.METADATETIME = Convert.ToDateTime(epOgrid1[e.ColumnIndex, e.RowIndex].Value);
                 else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METANOTE1")
-                    V_Table.METANOTE1 = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+                    cmetaObj.METANOTE1 = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
                 else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METANOTE2")
-                    V_Table.METANOTE2 = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+                    cmetaObj.METANOTE2 = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
                 else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METANOTE3")
-                    V_Table.METANOTE3 = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+                    cmetaObj.METANOTE3 = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
                 else if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "METANOTE4")
-                    V_Table.METANOTE4 = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+                    cmetaObj.METANOTE4 = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
             }
             catch
             { }
@@ -172,12 +172,12 @@ namespace Office.UI
 
         private void AddRecord()
         {
-            O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT V_Table = new O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT();
+            O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT cmetaObj = new O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT();
 
             // The new ID is the current maximum plus one. Two clients adding at the same time can
             // compute the same ID.
-            V_Table.ID_META = V_Table.maxID_META + 1;
-            V_Table.ADD();
+            cmetaObj.ID_META = cmetaObj.maxID_META + 1;
+            cmetaObj.ADD();
 
             LoadData();
 
@@ -201,11 +201,11 @@ namespace Office.UI
             if (result == DialogResult.No)
                 return;
 
-            O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT V_Table = new O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT(Convert.ToString(pID));
+            O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT cmetaObj = new O.STORAGE.CORE.CCORE.CMETA_OBJECT_PRINT(Convert.ToString(pID));
 
             // The grid row is removed only when the store reports success, so on failure the grid
             // and the store stay in step.
-            if (V_Table.DELETE())
+            if (cmetaObj.DELETE())
             {
                 epOgrid1.Rows.RemoveAt(epOgrid1.CurrentRow.Index);
             }
@@ -273,10 +273,10 @@ namespace Office.UI
             {
                 fileName = this.openFileDialog1.FileName;
 
-                O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT _O = new O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT();
+                O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT icmeta = new O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT();
                 // The empty second argument differs from the drag-and-drop upload, which passes
                 // "MiniDiar".
-                _O.UploadFile(fileName, "", this.Name);
+                icmeta.UploadFile(fileName, "", this.Name);
 
                 LoadData();
 
@@ -311,9 +311,9 @@ namespace Office.UI
                 return;
             }
 
-            O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT _O = new O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT();
+            O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT icmeta = new O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT();
 
-            Boolean b = _O.DownloadFile(fileName,ref sSourse, DateTime.Now);
+            Boolean b = icmeta.DownloadFile(fileName,ref sSourse, DateTime.Now);
 
 
             if (b)
@@ -350,9 +350,9 @@ namespace Office.UI
         }
         private void Synchronize()
         {
-            O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT _O = new O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT();
+            O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT icmeta = new O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT();
 
-            _O.SynchronizeFile(pID, ref pFileNanme, true, true);
+            icmeta.SynchronizeFile(pID, ref pFileNanme, true, true);
 
         }
 
@@ -380,7 +380,7 @@ namespace Office.UI
 
         private void epOgrid1_DragDrop(object sender, DragEventArgs e)
         {
-            O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT _O = new O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT();
+            O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT icmeta = new O.STORAGE.CORE.CCORE.iCMETA_OBJECT_PRINT();
 
             if (!e.Data.GetDataPresent(DataFormats.FileDrop))
             {
@@ -408,7 +408,7 @@ namespace Office.UI
                     if (e.Effect == DragDropEffects.Link)
                     {
 
-                        _O.UploadFile(fileLocation, "MiniDiar", this.Name);
+                        icmeta.UploadFile(fileLocation, "MiniDiar", this.Name);
                     }
                 }
                 catch (IOException)

@@ -68,16 +68,16 @@ namespace Office.UI
 
       // The record is looked up by pID, so this relies on CurrentCellChanged having already set
       // pID for the edited row. FLUSH is set before a column is assigned.
-      CC_SPOSOB_PLATBA frm = new CC_SPOSOB_PLATBA(pID.ToString());
-      frm.FLUSH = true;
+      CC_SPOSOB_PLATBA cc = new CC_SPOSOB_PLATBA(pID.ToString());
+      cc.FLUSH = true;
       if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "N_SPOSOB_PLATBA")
       {
-        frm.N_SPOSOB_PLATBA = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+        cc.N_SPOSOB_PLATBA = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
       }
       else
         if (epOgrid1.Columns[e.ColumnIndex].DataPropertyName == "POZN")
         {
-          frm.POZN = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
+          cc.POZN = epOgrid1[e.ColumnIndex, e.RowIndex].Value.ToString();
         }
 
     }
