@@ -381,7 +381,7 @@ Partial Public Class EPOnumbox
     Private Sub ZeroValidate()
         ' Val reads only the leading number with "." as separator. Empty text counts as 0, so it
         ' fails here when zero is not allowed.
-        If Not m_ZeroAllowed And Convert.ToDouble(Val(TextBox.Text)) = 0 Then
+        If Not m_ZeroAllowed And Val(TextBox.Text) = 0 Then
             Throw New System.Exception("Can Not Be Zero")
         End If
     End Sub

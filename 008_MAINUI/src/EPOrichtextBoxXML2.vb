@@ -686,7 +686,7 @@ Public Class EPOrichtextBoxXML2
         Dep = (Me.Height * depression) / 100
 
 
-        myHandle = CType(Me.Handle, IntPtr)
+        myHandle = Me.Handle
 
         Dim g As Drawing.Graphics
         g = Drawing.Graphics.FromHwnd(myHandle)
@@ -752,7 +752,7 @@ Public Class EPOrichtextBoxXML2
 
 
         Dim c As Char = text.Substring(text.Length - 1, 1)
-        Dim i As Integer = CInt(c.GetHashCode)
+        Dim i As Integer = c.GetHashCode
 
         If i = 655370 Then Return True Else Return False
     End Function

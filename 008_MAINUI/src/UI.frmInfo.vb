@@ -58,26 +58,26 @@ Public Class frmInfo
 
         ' For the 144x96 note at ratio 40 the corner circle diameter is 38.4, w = 105.6 and h =
         ' 57.6. Rectangle narrows these to Integer.
-        w = Me.Width - CDbl(Me.Height * ratio / 100)
-        h = Me.Height - CDbl(Me.Height * ratio / 100)
-        d = CDbl(Me.Height * depression / 100)
+        w = Me.Width - Me.Height * ratio / 100
+        h = Me.Height - Me.Height * ratio / 100
+        d = Me.Height * depression / 100
 
         myHandle = Me.Handle
         Dim myGraphics As Graphics = Graphics.FromHwnd(myHandle)
-        Dim Rectangle1 As New Rectangle(0 + d, 0 + d, CDbl(Me.Height * ratio / 100), CDbl(Me.Height * ratio / 100))
+        Dim Rectangle1 As New Rectangle(0 + d, 0 + d, Me.Height * ratio / 100, Me.Height * ratio / 100)
         myGraphics.FillPie(myBrush, Rectangle1, 0, 360)
-        Dim Rectangle2 As New Rectangle(w - d, 0 + d, CDbl(Me.Height * ratio / 100), CDbl(Me.Height * ratio / 100))
+        Dim Rectangle2 As New Rectangle(w - d, 0 + d, Me.Height * ratio / 100, Me.Height * ratio / 100)
         myGraphics.FillPie(myBrush, Rectangle2, 0, 360)
-        Dim Rectangle3 As New Rectangle(0 + d, h - d, CDbl(Me.Height * ratio / 100), CDbl(Me.Height * ratio / 100))
+        Dim Rectangle3 As New Rectangle(0 + d, h - d, Me.Height * ratio / 100, Me.Height * ratio / 100)
         myGraphics.FillPie(myBrush, Rectangle3, 0, 360)
-        Dim Rectangle4 As New Rectangle(w - d, h - d, CDbl(Me.Height * ratio / 100), CDbl(Me.Height * ratio / 100))
+        Dim Rectangle4 As New Rectangle(w - d, h - d, Me.Height * ratio / 100, Me.Height * ratio / 100)
         myGraphics.FillPie(myBrush, Rectangle4, 0, 360)
 
-        Dim Rectangle5 As New Rectangle(0 + d, (CDbl(Me.Height * ratio / 100)) / 2 + d, w + CDbl(Me.Height * ratio / 100) - 2 * d, h - 2 * d)
+        Dim Rectangle5 As New Rectangle(0 + d, (Me.Height * ratio / 100) / 2 + d, w + Me.Height * ratio / 100 - 2 * d, h - 2 * d)
         myGraphics.FillRectangle(myBrush, Rectangle5)
-        Dim Rectangle6 As New Rectangle(CDbl(Me.Height * ratio / 100) / 2 + d, 0 + d, w - 2 * d, CDbl(Me.Height * ratio / 100) / 2)
+        Dim Rectangle6 As New Rectangle((Me.Height * ratio / 100) / 2 + d, 0 + d, w - 2 * d, (Me.Height * ratio / 100) / 2)
         myGraphics.FillRectangle(myBrush, Rectangle6)
-        Dim Rectangle7 As New Rectangle(CDbl(Me.Height * ratio / 100) / 2 + d, h + CDbl(Me.Height * ratio / 100) / 2 - d, w - 2 * d, CDbl(Me.Height * ratio / 100) / 2)
+        Dim Rectangle7 As New Rectangle((Me.Height * ratio / 100) / 2 + d, h + (Me.Height * ratio / 100) / 2 - d, w - 2 * d, (Me.Height * ratio / 100) / 2)
         myGraphics.FillRectangle(myBrush, Rectangle7)
     End Sub
 
