@@ -291,7 +291,6 @@ Public Class EPOfolder
         Dim i As Integer = 0
         Dim oDir As myDir
         For i = 0 To a.Count - 1
-            oDir = New myDir
             oDir = CType(a(i), myDir)
             If oDir.FullPath = str Then Return True
         Next
@@ -869,7 +868,6 @@ Public Class EPOfolder
         Dim nod As LORVATROTreeConfig
         Dim i As Integer
         For i = 0 To aEPOtreeConfig.Count - 1
-            nod = New LORVATROTreeConfig
             nod = CType(aEPOtreeConfig(i), LORVATROTreeConfig)
             If nod.Path = myNode.Tag Then
                 If nod.Expand Then

@@ -293,7 +293,6 @@ Public Class LORVATROBrowser
         Dim i As Integer
         Dim d As myDir
         For i = 0 To a.Count - 1
-            d = New myDir
             d = a.Item(i)
             If d.FullPath = str Then Return True
         Next
@@ -580,8 +579,7 @@ Public Class LORVATROBrowser
                     Return aListLocals
                 Else
                     Dim aListRemots As New ArrayList
-                    Dim aTemp As New ArrayList
-                    aTemp = CheckedNodes
+                    Dim aTemp As ArrayList = CheckedNodes
                     For i = 0 To aTemp.Count - 1
                         ScanFolder(aTemp.Item(i), aListRemots)
                     Next
@@ -807,7 +805,6 @@ Public Class LORVATROBrowser
                     aFolderOrFiles = SelectedFiles
                     Dim ii As Integer
                     For ii = 0 To aFolderOrFiles.Count - 1
-                        aDir = New myDir
                         aDir = aFolderOrFiles.Item(ii)
                         If IO.File.Exists(aDir.FullPath) Then
                             Try
@@ -987,8 +984,7 @@ Public Class LORVATROBrowser
     Private Sub scanLoadTree(ByRef myNode As TreeNode, ByRef nSel As TreeNode)
         Dim i As Integer
         For i = 0 To aEPOtreeConfig.Count - 1
-            Dim config As New LORVATROTreeConfig
-            config = aEPOtreeConfig.Item(i)
+            Dim config As LORVATROTreeConfig = aEPOtreeConfig.Item(i)
             If config.Path = myNode.Tag Then
                 ' On a single-line If, every statement after a colon belongs to the condition, so
                 ' selecting the node and loading its children happen only for nodes saved as

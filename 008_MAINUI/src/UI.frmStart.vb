@@ -17,8 +17,7 @@ Public Class frmStart
         Call DrawCustomShape(30, 0, Me.Width - 31, 30, EPOcolors.backColorControls)
     End Sub
     Private Sub DrawCustomShape(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal mycolor As Color)
-        Dim myHandle As New IntPtr
-        myHandle = Me.Handle
+        Dim myHandle As IntPtr = Me.Handle
         Dim myGraphics As Graphics = Graphics.FromHwnd(myHandle)
 
         Dim myBrush As New SolidBrush(mycolor)

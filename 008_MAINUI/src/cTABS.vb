@@ -18,7 +18,6 @@ Partial Public Class LORVATROTabControl
         ' Drop this page's old entry first, because Hashtable.Add throws if the key already
         ' exists. Exit For is required because the enumerator is invalid after Remove.
         For Each key As Object In HashTab.Keys
-            cTab = New cTab
             cTab = CType(HashTab.Item(key), cTab)
             If Me.TabPages(e.Index).Name = cTab.TabName Then
                 HashTab.Remove(key)
@@ -92,8 +91,7 @@ Partial Public Class LORVATROTabControl
         Dim SelectedIndex As Integer = -1
         Dim strtab As String = ""
         For Each key As Object In HashTab.Keys
-            Dim foundTab As cTab = New cTab
-            foundTab = CType(HashTab.Item(key), cTab)
+            Dim foundTab As cTab = CType(HashTab.Item(key), cTab)
             If foundTab.IsTabIndex(e.X, e.Y) Then
                 SelectedIndex = foundTab.TabInd
                 strtab = foundTab.TabName
@@ -107,8 +105,7 @@ Partial Public Class LORVATROTabControl
             ElseIf e.Button = MouseButtons.Middle Then
                 ' Raised before removal, so handlers still see the page.
                 RaiseEvent OnMidleMouseButton(sender, e, strtab)
-                Dim tpg As New TabPage
-                tpg = Me.TabPages(strtab)
+                Dim tpg As TabPage = Me.TabPages(strtab)
                 ' No page has that name, so drop any stale entry.
                 If tpg Is Nothing Then
                     If tabKey IsNot Nothing Then HashTab.Remove(tabKey)

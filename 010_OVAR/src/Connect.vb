@@ -218,9 +218,7 @@ Public Class Connect
     Public Shared ReadOnly Property XMLFolder() As String
         Get
             ' Read from the working directory on every call, unlike the database paths.
-            Dim Result As String = CurrentDirectory & "\" & "config"
-         
-            Return Result
+            Return CurrentDirectory & "\" & "config"
         End Get
     End Property
 End Class  
