@@ -163,7 +163,7 @@ Public Class Connect
         Else
             Try
                 Dim oledbConn As New OleDbConnection
-                If oledbConn.State = 0 Then
+                If oledbConn.State = ConnectionState.Closed Then
                     Dim ConnString As String = "Provider=" + provider
                     ConnString = ConnString + ";Password=" + password
                     ' Share Deny None lets other processes open the same file at the same time.
@@ -195,7 +195,7 @@ Public Class Connect
             Dim DataLocal As String = DataCiselnik
 
             Dim oledbConn As New OleDbConnection
-            If oledbConn.State = 0 Then
+            If oledbConn.State = ConnectionState.Closed Then
                 Dim ConnString As String = "Provider=" + provider
                 ConnString = ConnString + ";Data Source=" + DataLocal
                 ConnString = ConnString + ";Persist Security Info=True"
