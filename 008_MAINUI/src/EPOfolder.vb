@@ -186,7 +186,7 @@ Public Class EPOfolder
         Me.Text = Directory.GetCurrentDirectory
     End Sub
 
-    Private Sub LORVATROBrowser_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub EPOfolder_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         AfterLoad()
 

@@ -308,7 +308,7 @@ Partial Public Class EPOnumbox
     ''' Insets the box by paT percent on each side and centres it vertically. With Width 112, X is 8
     ''' and the width is 96.
     ''' </summary>
-    Private Sub EPOtextbox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub EPOnumbox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         TextBox.Text = Text
         TextBox.BackColor = pColor
         Dim p1 As Point

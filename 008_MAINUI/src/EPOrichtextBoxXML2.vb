@@ -718,7 +718,7 @@ Public Class EPOrichtextBoxXML2
 
     End Sub
 
-    Private Sub EPOrichtextBox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub EPOrichtextBoxXML2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.BackColor = EPOcolors.backColorControls
 
     End Sub

@@ -151,7 +151,7 @@ Public Class LORVATROMaskedTextBoxRC
     End Sub
 
 
-    Private Sub EPOtextbox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LORVATROMaskedTextBoxRC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         TextBox.Text = Me.Text
         TextBox.BackColor = Me.pColor
         Dim locationPoint As New Point

@@ -150,7 +150,7 @@ Public Class LORVATROMaskedTextBoxSuma
     End Sub
 
 
-    Private Sub EPOtextbox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LORVATROMaskedTextBoxSuma_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         TextBox.Text = Me.Text
         TextBox.BackColor = Me.pColor
         Dim locationPoint As New Point

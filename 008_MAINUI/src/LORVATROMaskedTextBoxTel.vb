@@ -149,7 +149,7 @@ Public Class LORVATROMaskedTextBoxTel
     End Sub
 
 
-    Private Sub EPOtextbox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LORVATROMaskedTextBoxTel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         TextBox.Text = Me.Text
         TextBox.BackColor = Me.pColor
         Dim locationPoint As New Point

@@ -136,7 +136,7 @@ Public Class LORVATROMaskedTime
         RaiseEvent OnTextChangedLORVATRO(Nothing, e)
     End Sub
 
-    Private Sub EPOtextbox_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LORVATROMaskedTime_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.TextBox.Text = Me.Text
         Me.TextBox.BackColor = pColor
         Dim aux As New Point

@@ -44,7 +44,7 @@ Public Class frmStart
     End Sub
 #End Region
 
-    Private Sub frmUI_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmStart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.BackColor = EPOcolors.backColorControls
     End Sub
 End Class
