@@ -51,7 +51,7 @@ Public Class EPOtextbox
     ''' does not fit the Byte parameter and throws.
     ''' </summary>
     Private Sub DrawElipse(ByVal myColor As Drawing.Color, Optional ByVal ratio As Byte = 90, Optional ByVal depression As Byte = 0)
-        Dim hraph As IntPtr = Nothing
+        Dim hwnd As IntPtr = Nothing
         Dim myBrush As Drawing.SolidBrush
         Dim kEl As Double
         myBrush = New Drawing.SolidBrush(myColor)
@@ -61,8 +61,8 @@ Public Class EPOtextbox
         Height = Me.Height - kEl
         ' depression shrinks every shape inward by that many pixels.
         inc = depression
-        hraph = Me.Handle
-        Dim graph As Drawing.Graphics = Drawing.Graphics.FromHwnd(hraph)
+        hwnd = Me.Handle
+        Dim graph As Drawing.Graphics = Drawing.Graphics.FromHwnd(hwnd)
         Dim p1 As New Rectangle(0 + inc, 0 + inc, kEl, kEl)
         graph.FillPie(myBrush, p1, 0, 360)
         Dim p2 As New Rectangle(Width - inc - 1, 0 + inc, kEl, kEl)
@@ -82,7 +82,7 @@ Public Class EPOtextbox
         TextBox.BackColor = myColor
     End Sub
     Private Sub DrawElipseBlank(ByVal myColor As Drawing.Color, Optional ByVal ratio As Byte = 90)
-        Dim hraph As IntPtr = Nothing
+        Dim hwnd As IntPtr = Nothing
         Dim myPen As Drawing.Pen
         Dim kEl As Integer
         myPen = New Drawing.Pen(myColor, 1)
@@ -90,8 +90,8 @@ Public Class EPOtextbox
         Dim Width As Integer, Height As Integer
         Width = Me.Width - kEl
         Height = Me.Height - kEl
-        hraph = Me.Handle
-        Dim graph As Drawing.Graphics = Drawing.Graphics.FromHwnd(hraph)
+        hwnd = Me.Handle
+        Dim graph As Drawing.Graphics = Drawing.Graphics.FromHwnd(hwnd)
         Dim p1 As New Rectangle(0, 0, kEl, kEl)
         graph.DrawPie(myPen, p1, 180, 90)
         Dim p2 As New Rectangle(Width - 1, 0, kEl, kEl)

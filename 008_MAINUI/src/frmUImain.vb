@@ -6,7 +6,7 @@ Public Class frmUImain
                            Optional ByVal xratio As Byte = 90, _
                            Optional ByVal depression As Byte = 0, _
                            Optional ByVal ABSdepression As Byte = 0)
-        Dim IR As New IntPtr(),
+        Dim hwnd As New IntPtr(),
             Mypen As SolidBrush = New SolidBrush(myColor),
             MyBrush As SolidBrush = New SolidBrush(Color.White),
             fillBrush As SolidBrush = New SolidBrush(Color.Black)
@@ -25,8 +25,8 @@ Public Class frmUImain
             d = ABSdepression
         End If
         ' create a graphics object
-        IR = Me.Handle
-        Dim graph As Graphics = Graphics.FromHwnd(IR)
+        hwnd = Me.Handle
+        Dim graph As Graphics = Graphics.FromHwnd(hwnd)
         ' A zero diameter, from xratio 0 or zero height, leaves nothing to draw.
         If ratio = 0 Then
             Exit Sub
