@@ -160,7 +160,7 @@ Public Class frmUI
     ''' 418.95.
     ''' </summary>
     Private Sub DrawElipse(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal myColor As Color, Optional ByVal xratio As Byte = 90, Optional ByVal depression As Byte = 0, Optional ByVal ABSdepression As Byte = 0)
-        Dim ear As New SolidBrush(myColor)
+        Dim colorBrush As New SolidBrush(myColor)
         Dim whiteb As New SolidBrush(Color.White)
         Dim Blackb As New SolidBrush(Color.Black)
         Dim offset As Double
@@ -182,17 +182,17 @@ Public Class frmUI
             Exit Sub
         Else
             Dim myElip As Rectangle = New Rectangle(0 + offset, myHeight - offset, h, h)
-            e.Graphics.FillPie(ear, myElip, 0, 360)
+            e.Graphics.FillPie(colorBrush, myElip, 0, 360)
 
             myElip = New Rectangle(myWidth - offset, myHeight - offset, h, h)
-            e.Graphics.FillPie(ear, myElip, 0, 360)
+            e.Graphics.FillPie(colorBrush, myElip, 0, 360)
 
             rect = New Rectangle(0 + offset, 0 + offset, (Me.Width) - (2 * offset), myHeight + (h / 2) - (2 * offset))
-            e.Graphics.FillRectangle(ear, rect)
+            e.Graphics.FillRectangle(colorBrush, rect)
 
             ' This strip between the two circles fills the bottom edge below the body.
             rect = New Rectangle((h / 2) + offset, (myHeight + (h / 2)) - offset, (myWidth) - (2 * offset), h / 2)
-            e.Graphics.FillRectangle(ear, rect)
+            e.Graphics.FillRectangle(colorBrush, rect)
         End If
 
     End Sub

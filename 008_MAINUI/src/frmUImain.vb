@@ -7,7 +7,7 @@ Public Class frmUImain
                            Optional ByVal depression As Byte = 0, _
                            Optional ByVal ABSdepression As Byte = 0)
         Dim hwnd As New IntPtr(),
-            Mypen As SolidBrush = New SolidBrush(myColor),
+            colorBrush As SolidBrush = New SolidBrush(myColor),
             MyBrush As SolidBrush = New SolidBrush(Color.White),
             fillBrush As SolidBrush = New SolidBrush(Color.Black)
 
@@ -33,13 +33,13 @@ Public Class frmUImain
         End If
         ' draw an ellipse
         Dim leftCornerR As New System.Drawing.Rectangle(0 + d, ch - d, ratio, ratio)
-        graph.FillPie(Mypen, leftCornerR, 0, 360)
+        graph.FillPie(colorBrush, leftCornerR, 0, 360)
         Dim rightCornerR As New System.Drawing.Rectangle(cw - d, ch - d, ratio, ratio)
-        graph.FillPie(Mypen, rightCornerR, 0, 360)
+        graph.FillPie(colorBrush, rightCornerR, 0, 360)
         Dim centerR As New System.Drawing.Rectangle(0 + d, 0 + d, Me.Width - 2 * d, ch + ratio / 2 - 2 * d)
-        graph.FillRectangle(Mypen, centerR)
+        graph.FillRectangle(colorBrush, centerR)
         Dim centerD As New System.Drawing.Rectangle(ratio / 2 + d, ch + ratio / 2 - d, cw - 2 * d, ratio / 2)
-        graph.FillRectangle(Mypen, centerD)
+        graph.FillRectangle(colorBrush, centerD)
     End Sub
     Property Color() As Drawing.Color
         Get
