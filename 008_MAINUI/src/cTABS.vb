@@ -49,8 +49,8 @@ Partial Public Class LORVATROTabControl
             gLeft.FillRectangle(sb, bounds2)
         End If
         Dim cf As Color = EPOcolors.foreColorControls
-        Dim tabFont As String
-        tabFont = Me.TabPages(e.Index).Text
+        Dim tabText As String
+        tabText = Me.TabPages(e.Index).Text
         Dim sf As System.Drawing.StringFormat
         Dim fn As System.Drawing.Font
         Dim sb2 As Brush
@@ -70,7 +70,7 @@ Partial Public Class LORVATROTabControl
         e.Graphics.FillRectangle(b, e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height)
         ' The text sits 4 px below the tab's top, and its box is 4 px shorter.
         Dim r As New RectangleF(e.Bounds.X, e.Bounds.Y + 4, e.Bounds.Width, e.Bounds.Height - 4)
-        e.Graphics.DrawString(tabFont, fn, sb2, r, sf)
+        e.Graphics.DrawString(tabText, fn, sb2, r, sf)
         sf.Dispose()
         ' Dispose only what this call created. Brushes.Black is shared, and e.Font belongs to the
         ' event.
