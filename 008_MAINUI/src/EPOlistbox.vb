@@ -70,10 +70,10 @@ Public Class EPOlistbox
         ' Corner diameter is ratio percent of height: 224 high at 40 gives 89.6. It is rounded
         ' when building each Rectangle.
         Dim squareSize As Double = Me.Height * ratio / 100
-        ' lenghtY is the horizontal offset of the right corners and lenghtX the vertical offset of
-        ' the bottom corners. At 664x224 these are 574.4 and 134.4.
-        Dim lenghtY As Double = Me.Width - squareSize
-        Dim lenghtX As Double = Me.Height - squareSize
+        ' rightCornerX is the horizontal offset of the right corners and bottomCornerY the vertical
+        ' offset of the bottom corners. At 664x224 these are 574.4 and 134.4.
+        Dim rightCornerX As Double = Me.Width - squareSize
+        Dim bottomCornerY As Double = Me.Height - squareSize
         ' depression insets every shape by this percent of height on each side.
         Dim depressionFactor As Double = Me.Height * depression / 100
 
@@ -86,28 +86,28 @@ Public Class EPOlistbox
         Dim f0 As New System.Drawing.Rectangle(0 + depressionFactor, 0 + depressionFactor, squareSize, squareSize)
         g.FillPie(myBrush, f0, 0, 360)
         'up right
-        Dim f1 As New System.Drawing.Rectangle(lenghtY - depressionFactor, 0 + depressionFactor, squareSize, squareSize)
+        Dim f1 As New System.Drawing.Rectangle(rightCornerX - depressionFactor, 0 + depressionFactor, squareSize, squareSize)
         g.FillPie(myBrush, f1, 0, 360)
         'down left
-        Dim f2 As New System.Drawing.Rectangle(0 + depressionFactor, lenghtX - depressionFactor, squareSize, squareSize)
+        Dim f2 As New System.Drawing.Rectangle(0 + depressionFactor, bottomCornerY - depressionFactor, squareSize, squareSize)
         g.FillPie(myBrush, f2, 0, 360)
         'down right
-        Dim f3 As New System.Drawing.Rectangle(lenghtY - depressionFactor, lenghtX - depressionFactor, squareSize, squareSize)
+        Dim f3 As New System.Drawing.Rectangle(rightCornerX - depressionFactor, bottomCornerY - depressionFactor, squareSize, squareSize)
         g.FillPie(myBrush, f3, 0, 360)
 
         'center vert
-        Dim f4 As New System.Drawing.Rectangle(0 + depressionFactor, squareSize / 2 + depressionFactor, lenghtY + squareSize - (2 * depressionFactor), lenghtX - (2 * depressionFactor))
+        Dim f4 As New System.Drawing.Rectangle(0 + depressionFactor, squareSize / 2 + depressionFactor, rightCornerX + squareSize - (2 * depressionFactor), bottomCornerY - (2 * depressionFactor))
         ' Full-width band from the top circle centres down to the bottom circle centres.
         g.FillRectangle(myBrush, f4)
 
         'center horiz up
-        Dim f5 As New System.Drawing.Rectangle(squareSize / 2 + depressionFactor, 0 + depressionFactor, lenghtY - (2 * depressionFactor), squareSize / 2)
+        Dim f5 As New System.Drawing.Rectangle(squareSize / 2 + depressionFactor, 0 + depressionFactor, rightCornerX - (2 * depressionFactor), squareSize / 2)
         ' Top and bottom bands, each half a diameter tall, fill between the corner circles
         ' horizontally.
         g.FillRectangle(myBrush, f5)
 
         'center horiz down
-        Dim f6 As New System.Drawing.Rectangle(squareSize / 2 + depressionFactor, lenghtX + (squareSize / 2) - depressionFactor, lenghtY - (2 * depressionFactor), squareSize / 2)
+        Dim f6 As New System.Drawing.Rectangle(squareSize / 2 + depressionFactor, bottomCornerY + (squareSize / 2) - depressionFactor, rightCornerX - (2 * depressionFactor), squareSize / 2)
         g.FillRectangle(myBrush, f6)
 
 
