@@ -12,7 +12,7 @@ Public Class EPObutton
     ''' Horizontal margin of the label, in percent of the control width. Load places Label1 at this
     ''' margin on each side.
     ''' </summary>
-    Private pAT As Integer = 10
+    Private insetPercent As Integer = 10
 
     ''' <summary>
     ''' Corner diameter in percent of the control height. It is passed to DrawElipse as Byte, so it
@@ -380,11 +380,11 @@ Public Class EPObutton
         newPoint = New Point
         ' Centres the label. Width 75 and height 24 with an 18-pixel label give x = 8 (7.5 rounded
         ' to even) and y = 3.
-        newPoint.X = Math.Round(Me.Width * pAT / 100, 0)
+        newPoint.X = Math.Round(Me.Width * insetPercent / 100, 0)
         newPoint.Y = Math.Round((Me.Height / 2) - (Label1.Height / 2), 0)
         Label1.Location = newPoint
         ' Leaves the same margin on the right: 75 minus 20 percent of 75 gives 60.
-        Label1.Width = Me.Width - ((2 * pAT / 100) * Me.Width)
+        Label1.Width = Me.Width - ((2 * insetPercent / 100) * Me.Width)
     End Sub
     Dim pForeColor As Color
     Private Sub EPObutton_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove

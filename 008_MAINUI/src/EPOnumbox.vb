@@ -6,7 +6,7 @@ Partial Public Class EPOnumbox
     Private pRatio As Integer = 50
     Private pChar As Char
     Private pColor As Color = Color.White
-    Private paT As Integer = 7
+    Private insetPercent As Integer = 7
     Public Event OnTextChangedLORVATRO(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
     Dim lnOldVal As Double
     Dim m_Text As String
@@ -305,7 +305,7 @@ Partial Public Class EPOnumbox
     End Property
 
     ''' <summary>
-    ''' Insets the box by paT percent on each side and centres it vertically. With Width 112, X is 8
+    ''' Insets the box by insetPercent percent on each side and centres it vertically. With Width 112, X is 8
     ''' and the width is 96.
     ''' </summary>
     Private Sub EPOnumbox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -313,10 +313,10 @@ Partial Public Class EPOnumbox
         TextBox.BackColor = pColor
         Dim p1 As Point
         p1 = New Point
-        p1.X = Math.Round(Me.Width * paT / 100, 0)
+        p1.X = Math.Round(Me.Width * insetPercent / 100, 0)
         p1.Y = Math.Round(Me.Height / 2 - TextBox.Height / 2, 0)
         TextBox.Location = p1
-        TextBox.Width = Me.Width - (2 * paT / 100 * Me.Width)
+        TextBox.Width = Me.Width - (2 * insetPercent / 100 * Me.Width)
     End Sub
 
     Private Sub TextBox_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox.MouseClick

@@ -15,7 +15,7 @@ Public Class EPOtextbox
     ''' <summary>
     ''' Left and right inset of the inner box, as a percent of control width.
     ''' </summary>
-    Dim paT As Integer = 7
+    Dim insetPercent As Integer = 7
     Dim pCanBeBlank As Boolean = True
     Dim pIsEmail As Boolean = False
     Dim pColorStart As Drawing.Color = Drawing.Color.White
@@ -253,11 +253,11 @@ Public Class EPOtextbox
         TextBox.Text = Me.Text
         TextBox.BackColor = Me.pColor
         Dim pLocation As New Point
-        pLocation.X = Math.Round((Me.Width * paT / 100), 0)
+        pLocation.X = Math.Round((Me.Width * insetPercent / 100), 0)
         ' Vertically centred: (20 - 13) / 2 = 3.5, which rounds to 4.
         pLocation.Y = Me.Height / 2 - Me.TextBox.Height / 2
         Me.TextBox.Location = pLocation
-        Me.TextBox.Width = Me.Width - 2 * paT / 100 * Me.Width
+        Me.TextBox.Width = Me.Width - 2 * insetPercent / 100 * Me.Width
     End Sub
 
     Private Sub TextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox.TextChanged

@@ -11,7 +11,7 @@ Public Class LORVATROElypse
 
     Private pCaption As String
     Private pCaptionBoolean As Boolean = True
-    Private pAT As Integer = 10
+    Private insetPercent As Integer = 10
     Private pRatio As Integer = 10
     Private pFlatStyle As FlatStyle
     Private pUseResolution As Boolean

@@ -14,7 +14,7 @@ Public Class LORVATROMaskedTextBoxRC
     Private pRatio As Integer = 50
     Private pChar As Char
     Private pColor As System.Drawing.Color = System.Drawing.Color.White
-    Private paT As Integer = 7
+    Private insetPercent As Integer = 7
     Private pCanBeBlank As Boolean = True
     Private pIsEmail As Boolean = False
 
@@ -160,10 +160,10 @@ Public Class LORVATROMaskedTextBoxRC
         ' halves to even. The width is 112 - 15.68, stored as 96, leaving 8 pixels on each side.
         With TextBox
             ' Ubica el textbox en la parte izquierda y el alto centrado usando un 7% de la parte izquierda
-            locationPoint.X = Math.Round((Me.Width * Me.paT / 100), 0)
+            locationPoint.X = Math.Round((Me.Width * Me.insetPercent / 100), 0)
             locationPoint.Y = Math.Round((Me.Height / 2) - (TextBox.Height / 2), 0)
             .Location = locationPoint
-            .Width = Me.Width - (2 * Me.paT / 100) * Me.Width
+            .Width = Me.Width - (2 * Me.insetPercent / 100) * Me.Width
         End With
     End Sub
 

@@ -15,7 +15,7 @@ Public Class LORVATROMaskedTextBoxSuma
     Private pRatio As Integer = 50
     Private pChar As Char
     Private pColor As System.Drawing.Color = System.Drawing.Color.White
-    Private paT As Integer = 7
+    Private insetPercent As Integer = 7
     Private pCanBeBlank As Boolean = True
     Private pIsEmail As Boolean = False
 
@@ -158,10 +158,10 @@ Public Class LORVATROMaskedTextBoxSuma
         ' 8 and Y 4 (3.5 rounds to even) with width 96, leaving 8 pixels on each side.
         With TextBox
             ' Ubica el textbox en la parte izquierda y el alto centrado usando un 7% de la parte izquierda
-            locationPoint.X = Math.Round((Me.Width * Me.paT / 100), 0)
+            locationPoint.X = Math.Round((Me.Width * Me.insetPercent / 100), 0)
             locationPoint.Y = Math.Round((Me.Height / 2) - (TextBox.Height / 2), 0)
             .Location = locationPoint
-            .Width = Me.Width - (2 * Me.paT / 100) * Me.Width
+            .Width = Me.Width - (2 * Me.insetPercent / 100) * Me.Width
         End With
 
     End Sub

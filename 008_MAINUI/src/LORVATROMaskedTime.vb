@@ -9,7 +9,7 @@ Public Class LORVATROMaskedTime
     Dim pChar As Char
 
     Dim pColor As Color = Color.White
-    Private paT As Integer = 7
+    Private insetPercent As Integer = 7
     Dim pCanBeBlank As Boolean = True
     Dim pIsEmail As Boolean = False
     Event OnTextChangedLORVATRO(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -140,13 +140,13 @@ Public Class LORVATROMaskedTime
         Me.TextBox.Text = Me.Text
         Me.TextBox.BackColor = pColor
         Dim aux As New Point
-        ' This leaves a margin of paT percent on each side. Width 57 gives X = round(3.99) = 4 and
+        ' This leaves a margin of insetPercent percent on each side. Width 57 gives X = round(3.99) = 4 and
         ' a box width of 57 - 7.98, stored as 49.
-        aux.X = System.Math.Round(Width * paT / 100, 0)
+        aux.X = System.Math.Round(Width * insetPercent / 100, 0)
         ' With Height 20 and a 13-high box this is 3.5, stored as 4.
         aux.Y = (Height / 2) - (TextBox.Height / 2)
         TextBox.Location = aux
-        TextBox.Width = Width - (2 * paT / 100) * Width
+        TextBox.Width = Width - (2 * insetPercent / 100) * Width
     End Sub
     Public Property PasswordChar() As Char
         Get
