@@ -126,7 +126,7 @@ Public Class EPOcombobox
                     g.FillPie(myBrush, d, 0, 360)
 
 
-                    '  Right rectangle
+                    '  Middle rectangle
                     Dim b As Rectangle
                     b = New Rectangle(0 + Depression, ratio / 2 + Depression, hr + ratio - (2 * Depression), hv - (2 * Depression))
                     g.FillRectangle(myBrush, b)
@@ -175,7 +175,7 @@ Public Class EPOcombobox
                     '   bottom right 
                     Dim de As New Rectangle(hr - Depression - 1, hv - Depression - 1, ratio, ratio)
                     g.FillPie(myBrush, de, 0, 360)
-                    '  Right rectangle
+                    '  Middle rectangle
                     Dim q As Rectangle
                     q = New Rectangle(0 + Depression, ratio / 2 + Depression, hr + ratio - (2 * Depression) - 1, hv - (2 * Depression))
                     g.FillRectangle(myBrush, q)

@@ -92,7 +92,7 @@ Public Class LORVATROFind
         Dim d As New Rectangle(0 + offset, hv - offset - 1, taille, taille)
         g.FillPie(myBrush, d, 0, 360)
 
-        '  Right rectangle
+        '  Middle rectangle
         Dim b As Rectangle
         b = New Rectangle(0 + offset, taille / 2 + offset, hr - (2 * offset), hv - (2 * offset))
         g.FillRectangle(myBrush, b)
