@@ -56,7 +56,7 @@ Public Class Connect
 
                 ' A failed open shows a message box and returns Nothing. The next access tries
                 ' again.
-                If pConnLocal Is Nothing Then OpenConnecionLocal()
+                If pConnLocal Is Nothing Then OpenConnectionLocal()
                 Return pConnLocal
             Else
                 Return Nothing
@@ -101,7 +101,7 @@ Public Class Connect
             DataLocal = value
             ' Reopens at once so ConnectionLocal points to the new file. In Online mode nothing is
             ' opened.
-            OpenConnecionLocal()
+            OpenConnectionLocal()
 
         End Set
     End Property
@@ -156,7 +156,7 @@ Public Class Connect
         ' mode with Success True. Callers must check Success and Mode, not only the return value.
         Return Nothing
     End Function
-    Public Shared Function OpenConnecionLocal() As System.Data.OleDb.OleDbConnection
+    Public Shared Function OpenConnectionLocal() As System.Data.OleDb.OleDbConnection
         If SharedVariables.Mode = eMode.Online Then
 
             Return Nothing
