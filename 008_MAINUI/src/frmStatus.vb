@@ -13,7 +13,7 @@ Public Class frmStatus
     ''' Shared: handlers attach to the class and hear every status form; the argument is
     ''' TimeOutText.
     ''' </summary>
-    Public Shared Event StatusClosed(ByVal trust As String)
+    Public Shared Event StatusClosed(ByVal timeOutText As String)
 
 #End Region
 
