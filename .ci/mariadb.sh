@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Starts the project's own MariaDB as root on 127.0.0.1:3306 with a data folder of its own (default /tmp/oa-mariadb),
-# creates database OA and user office (password office, as in 017_Start/src/config/DBMSsettings.xml; all privileges,
-# so tests can make databases of their own) and loads the server schema 017_Start/src/DATA/server.sql.
+# creates database OA and user office (password office, as in Start/src/config/DBMSsettings.xml; all privileges,
+# so tests can make databases of their own) and loads the server schema Start/src/DATA/server.sql.
 # Running it again while the server is up only reloads the schema (IF NOT EXISTS).
 set -euo pipefail
 cd "$(dirname "$0")/.."
@@ -24,5 +24,5 @@ CREATE USER IF NOT EXISTS 'office'@'localhost' IDENTIFIED BY 'office';
 GRANT ALL PRIVILEGES ON *.* TO 'office'@'127.0.0.1';
 GRANT ALL PRIVILEGES ON *.* TO 'office'@'localhost';
 SQL
-mysql --socket="$SOCK" -uroot OA < 017_Start/src/DATA/server.sql
+mysql --socket="$SOCK" -uroot OA < Start/src/DATA/server.sql
 echo "MariaDB on 127.0.0.1:3306, database OA, user office"

@@ -1,5 +1,5 @@
 // Stand-in for J#'s vjslib: only the java.io, java.util and java.util.zip members that
-// 016_OfficeUtils/src/Zip.cs calls, handing on to System.IO and System.IO.Compression.
+// Office.Utils/src/Zip.cs calls, handing on to System.IO and System.IO.Compression.
 using System;
 using System.Collections.Generic;
 using System.IO.Compression;
