@@ -174,7 +174,7 @@ Public Class frmOptionXMLTransmitter
                         boolToSave = True
                     Else
                         ' The row is only written when the value differs from the stored one.
-                        If myDt.Rows(0).Item(myControl.name) <> myValueToSave Then
+                        If IsDBNull(myDt.Rows(0).Item(myControl.name)) OrElse myDt.Rows(0).Item(myControl.name) <> myValueToSave Then
                             myDt.Rows(0).Item(myControl.name) = myValueToSave
                             boolToSave = True
                         End If
@@ -203,7 +203,7 @@ Public Class frmOptionXMLTransmitter
             .CheckFileExists = True
             .CheckPathExists = True
             .AddExtension = True
-            .DefaultExt = "*.exe"
+            .DefaultExt = "exe"
             .Filter = "*.exe | *.exe"
             .ShowDialog()
             If System.IO.File.Exists(.FileName) = False Then
