@@ -74,7 +74,11 @@ Public Class frmXMLOfficeOption
                 ' designer values.
                 If obj.Name.StartsWith("save") Then
                     If TypeOf obj Is MAIN.UI.EPOtextbox Then
-                        obj.Text = CStr(row.Item(UCase(obj.name)))
+                        Try
+                            obj.Text = CStr(row.Item(UCase(obj.name)))
+                        Catch
+                            obj.Text = ""
+                        End Try
                     ElseIf TypeOf obj Is NumericUpDown Then
                         Try
                             obj.value = CDbl(row.Item(UCase(obj.name)))
