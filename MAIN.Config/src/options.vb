@@ -19,6 +19,7 @@ Public Class options
             txt.WriteLine("")
             txt.Close()
         End If
+        Return True
     End Function
     Public Shared Function returnValue(ByVal nSave As String, ByVal file As String) As String
         If file = "" Then file = ApplicationDir & "config\options.xml"
