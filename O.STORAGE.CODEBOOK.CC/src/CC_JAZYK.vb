@@ -637,10 +637,10 @@ Partial Public Class CC_JAZYK
             sZRUSParam.Value = System.DBNull.Value
         End If
         prikaz.Parameters.Add(sZRUSParam)
-        ' This reads through the STAMP_TIME property, not sSTAMP_TIME. With FLUSH set, the
-        ' value comes from the table for this id, and a missing row or value gives Date's
-        ' default. ADD never writes this column as NULL.
-        sSTAMP_TIMEParam.Value = STAMP_TIME
+        ' This reads the cached sSTAMP_TIME, whatever FLUSH is, and an empty cache gives
+        ' Date's default. ADD never writes this column as NULL.
+        If sSTAMP_TIME Is DBNull.Value Then sSTAMP_TIME = Nothing
+        sSTAMP_TIMEParam.Value = System.Convert.ToDateTime(sSTAMP_TIME)
         sSTAMP_TIMEParam.OleDbType = Data.OleDb.OleDbType.Date
         prikaz.Parameters.Add(sSTAMP_TIMEParam)
         If Not (sSTAMP_USER Is Nothing AndAlso Not IsDBNull(sSTAMP_USER)) Then
