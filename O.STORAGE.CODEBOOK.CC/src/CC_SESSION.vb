@@ -755,15 +755,15 @@ Public Class CC_SESSION
         End If
         prikaz.Parameters.Add(NOTE4_PARAM)
 
-        ' Read through the property, not the field. With FLUSH True this queries the database
-        ' for a row that ADD has not inserted yet, and with FLUSH False a Nothing field
-        ' becomes the default Date. Either way no DBNull reaches the DATE_START column here,
-        ' unlike UPDATE.
-        DATE_START_PARAM.Value = Me.DATE_START
+        ' Read from the fields, whatever FLUSH is: a Nothing field becomes the default Date,
+        ' so no DBNull reaches the DATE_START column here, unlike UPDATE.
+        If sDATE_START Is System.DBNull.Value Then sDATE_START = Nothing
+        DATE_START_PARAM.Value = CDate(sDATE_START)
         DATE_START_PARAM.OleDbType = OleDb.OleDbType.Date
         prikaz.Parameters.Add(DATE_START_PARAM)
 
-        DATE_STOP_PARAM.Value = Me.DATE_STOP
+        If sDATE_STOP Is System.DBNull.Value Then sDATE_STOP = Nothing
+        DATE_STOP_PARAM.Value = CDate(sDATE_STOP)
         DATE_STOP_PARAM.OleDbType = OleDb.OleDbType.Date
         prikaz.Parameters.Add(DATE_STOP_PARAM)
 
