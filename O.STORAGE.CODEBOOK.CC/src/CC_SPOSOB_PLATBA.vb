@@ -621,7 +621,7 @@ Partial Public Class CC_SPOSOB_PLATBA
         prikaz.Parameters.Add(paraZRUS)
 
 
-        paraSTAMP_TIME.Value = STAMP_TIME
+        paraSTAMP_TIME.Value = If(sSTAMP_TIME Is System.DBNull.Value, New DateTime, Convert.ToDateTime(sSTAMP_TIME))
         prikaz.Parameters.Add(paraSTAMP_TIME)
 
 
