@@ -78,8 +78,8 @@ Public Class TCC_BANKY
             tTableX = Me.tTable.Clone
             Dim RowX As DataRow
             For i As Integer = 0 To tTable.Rows.Count - 1
-                ' Convert.ToInt16 throws OverflowException for an ID outside -32768 to 32767.
-                refresh = Convert.ToInt16(Me.tTable.Rows(i).Item("ID_BANKY")) = xID_BANKY
+                ' Convert.ToInt32 throws OverflowException for an ID outside the Integer range.
+                refresh = Convert.ToInt32(Me.tTable.Rows(i).Item("ID_BANKY")) = xID_BANKY
                 If refresh Then
                     RowX = tTable.Rows(i)
                     tTableX.ImportRow(RowX)
@@ -93,7 +93,7 @@ Public Class TCC_BANKY
 
         Dim i As Integer
         For i = 0 To tTable.Rows.Count - 1
-            If Convert.ToInt16(tTable.Rows(i).Item("ID_BANKY")) = xID_BANKY Then
+            If Convert.ToInt32(tTable.Rows(i).Item("ID_BANKY")) = xID_BANKY Then
                 ' Exit For is needed here, because removing a row shifts the indexes of the rows
                 ' after it. Only the first matching row is removed.
                 tTable.Rows.RemoveAt(i)
@@ -132,10 +132,14 @@ Public Class TCC_BANKY
 
     Public Sub UpdateRow()
         Me.FillArrrayRow()
+        Dim idx As Integer = FindRowIndex()
+        If tTable.Rows.Count = 0 OrElse Not (tTable.Rows(idx).Item("ID_BANKY") = Me.ID_BANKY) Then
+            Exit Sub
+        End If
         For i As Integer = 0 To tTable.Columns.Count - 1
             ' Values are copied by column position, so the table's columns must be in the same
             ' order as the list FillArrrayRow builds, with at most eight columns.
-            Me.tTable.Rows(FindRowIndex).Item(tTable.Columns(i).ColumnName) = Me.arr_N_ALL(i)
+            Me.tTable.Rows(idx).Item(tTable.Columns(i).ColumnName) = Me.arr_N_ALL(i)
         Next
     End Sub
 
