@@ -76,7 +76,7 @@ Public Class TCC_JAZYK
             ' same columns.
             dtReturn = tTable.Clone
             For i As Integer = 0 To tTable.Rows.Count - 1
-                If Convert.ToInt16(tTable.Rows(i).Item("ID_JAZYK")) = xID_JAZYK Then
+                If Convert.ToInt32(tTable.Rows(i).Item("ID_JAZYK")) = xID_JAZYK Then
                     Dim lnReturn As DataRow = tTable.Rows(i)
                     dtReturn.ImportRow(lnReturn)
                 End If
@@ -86,7 +86,7 @@ Public Class TCC_JAZYK
     End Function
     Private Function DeleteLocalTable(ByVal xID_JAZYK As integer) As Boolean
         For i As Integer = 0 To tTable.Rows.Count - 1
-            If Convert.ToInt16(tTable.Rows(i).Item("ID_JAZYK")) = xID_JAZYK Then
+            If Convert.ToInt32(tTable.Rows(i).Item("ID_JAZYK")) = xID_JAZYK Then
                 ' Only the first matching row is removed, and True is returned even when none
                 ' matched.
                 tTable.Rows.RemoveAt(i)
@@ -119,8 +119,10 @@ Public Class TCC_JAZYK
         ' Values are copied by position: column i gets the i-th value added in FillArrrayRow. This
         ' needs C_JAZYK to have exactly these eight columns in this order.
         FillArrrayRow()
+        Dim rowIndex As Integer = FindRowIndex()
+        If rowIndex < 0 Then Exit Sub
         For i As Integer = 0 To tTable.Columns.Count - 1
-            tTable.Rows(FindRowIndex).Item(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
+            tTable.Rows(rowIndex).Item(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
         Next
     End Sub
     Public Function FindRowIndex() As Integer
@@ -129,6 +131,7 @@ Public Class TCC_JAZYK
                 Return i
             End If
         Next
+        Return -1
     End Function
     Public Sub FillArrrayRow()
         arr_N_ALL.Clear()
