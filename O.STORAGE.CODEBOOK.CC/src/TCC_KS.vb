@@ -81,8 +81,8 @@ Public Class TCC_KS
         Else
             tTable = Me.tTable.Clone
             For i_row = 0 To Me.tTable.Rows.Count - 1
-                ' IDs are compared as Int16, so a stored ID above 32767 throws OverflowException.
-                If Convert.ToInt16(Me.tTable.Rows(i_row).Item("ID_KS")) = xID_KS Then
+                ' IDs are compared as Int32.
+                If Convert.ToInt32(Me.tTable.Rows(i_row).Item("ID_KS")) = xID_KS Then
                     shadowRow = Me.tTable.Rows(i_row)
                     tTable.ImportRow(shadowRow)
                 End If
@@ -93,7 +93,7 @@ Public Class TCC_KS
     Private Function DeleteLocalTable(ByVal xID_KS As Integer) As Boolean
         Dim i_row As Integer
         For i_row = 0 To tTable.Rows.Count - 1
-            If Convert.ToInt16(tTable.Rows(i_row).Item("ID_KS")) = xID_KS Then
+            If Convert.ToInt32(tTable.Rows(i_row).Item("ID_KS")) = xID_KS Then
                 ' Removing shifts later rows up, so the loop stops at once; only the first match
                 ' is removed.
                 tTable.Rows.RemoveAt(i_row)
@@ -133,12 +133,14 @@ Public Class TCC_KS
         ' Values are copied by column index, so FillArrrayRow must add them in table column order.
         FillArrrayRow()
         Dim j_tabulka As Integer
+        Dim i_row As Integer = FindRowIndex()
+        If tTable.Rows.Count = 0 OrElse tTable.Rows(i_row).Item("ID_KS") <> ID_KS Then Exit Sub
         For j_tabulka = 0 To tTable.Columns.Count - 1
-            tTable.Rows(FindRowIndex()).Item(tTable.Columns(j_tabulka).ColumnName) = arr_N_ALL.Item(j_tabulka)
+            tTable.Rows(i_row).Item(tTable.Columns(j_tabulka).ColumnName) = arr_N_ALL.Item(j_tabulka)
         Next
     End Sub
     ''' <summary>
-    ''' When no row has this ID the function returns 0, so UpdateRow then writes into the first row.
+    ''' When no row has this ID the function returns 0, so UpdateRow checks the ID of that row first.
     ''' </summary>
     Public Function FindRowIndex() As Integer
         Dim i_tabulka As Integer
