@@ -135,15 +135,17 @@ Public Class TCC_MENA : Inherits CC_MENA
 
     Public Sub UpdateRow()
         FillArrrayRow()
+        Dim rowIndex As Integer = FindRowIndex()
+        If rowIndex < 0 Then Return
         For i As Integer = 0 To tTable.Columns.Count - 1
             ' Column i takes list item i, so the table must have exactly these four columns in
             ' this order.
-            tTable.Rows(FindRowIndex).Item(tTable.Columns.Item(i).ColumnName) = arr_N_ALL(i)
+            tTable.Rows(rowIndex).Item(tTable.Columns.Item(i).ColumnName) = arr_N_ALL(i)
         Next
     End Sub
 
     ''' <summary>
-    ''' With no matching row the function ends without a Return and yields 0, the first row's index.
+    ''' With no matching row the function returns -1.
     ''' </summary>
     Public Function FindRowIndex() As Integer
         For i As Integer = 0 To tTable.Rows.Count - 1
@@ -151,6 +153,7 @@ Public Class TCC_MENA : Inherits CC_MENA
                 Return i
             End If
         Next
+        Return -1
     End Function
 
     Public Sub FillArrrayRow()
