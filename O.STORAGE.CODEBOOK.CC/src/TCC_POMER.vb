@@ -175,7 +175,7 @@ Public Class TCC_POMER
             html.ConvertTableHTML_back(tmpTable, True)
             For ix As Integer = 0 To tmpTable.Rows.Count - 1
                 tmpRow = tmpTable.Rows(ix)
-                tmpTable.ImportRow(tmpRow)
+                tTable.ImportRow(tmpRow)
             Next
             Return tmpTable
 
@@ -238,8 +238,11 @@ Public Class TCC_POMER
         ' arr_N_ALL is Shared, so all instances use one buffer. Index i must match column i.
         FillArrrayRow()
 
+        Dim rowIndex As Integer = FindRowIndex()
+        If tTable.Rows.Count = 0 OrElse tTable.Rows(rowIndex)("ID_POMER") <> Me.ID_POMER Then Exit Sub
+
         For i As Integer = 0 To tTable.Columns.Count - 1
-            tTable.Rows(FindRowIndex())(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
+            tTable.Rows(rowIndex)(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
         Next
 
     End Sub
