@@ -96,8 +96,8 @@ Public Class TCC_SESSION : Inherits CC_SESSION
         Else
             Table = tTable.Clone
             For i As Integer = 0 To tTable.Rows.Count - 1
-                ' Convert.ToInt16 throws OverflowException for IDs above 32767.
-                If System.Convert.ToInt16(tTable.Rows(i)("ID_SESSION")) = xID_SESSION Then
+                ' IDs are compared as Int32 so values above 32767 do not overflow.
+                If System.Convert.ToInt32(tTable.Rows(i)("ID_SESSION")) = xID_SESSION Then
                     Dim row As DataRow = tTable.Rows(i)
                     Table.ImportRow(row)
                 End If
@@ -114,7 +114,7 @@ Public Class TCC_SESSION : Inherits CC_SESSION
     Private Function DeleteLocalTable(ByVal xID_SESSION As Integer) As Boolean
 
         For i As Integer = 0 To tTable.Rows.Count - 1
-            If System.Convert.ToInt16(tTable.Rows(i)("ID_SESSION")) = xID_SESSION Then
+            If System.Convert.ToInt32(tTable.Rows(i)("ID_SESSION")) = xID_SESSION Then
                 ' Only the first match is removed. Exit For is required because the loop bound
                 ' was fixed at the start, so going on after RemoveAt would index past the end.
                 tTable.Rows.RemoveAt(i)
@@ -154,6 +154,7 @@ Public Class TCC_SESSION : Inherits CC_SESSION
     End Sub
     Public Sub UpdateRow()
         FillArrrayRow()
+        If FindRowIndex() < 0 Then Exit Sub
         For j As Integer = 0 To arr_N_ALL.Count - 1
             ' FindRowIndex runs once per column. arr_N_ALL holds the leading columns' values, in
             ' column order.
@@ -165,8 +166,7 @@ Public Class TCC_SESSION : Inherits CC_SESSION
     End Sub
 
     ''' <summary>
-    ''' With no match the function ends without Return and yields 0, the same as a match on the
-    ''' first row.
+    ''' With no match the function returns -1.
     ''' </summary>
     Public Function FindRowIndex() As Integer
         For i As Integer = 0 To tTable.Rows.Count - 1
@@ -175,6 +175,7 @@ Public Class TCC_SESSION : Inherits CC_SESSION
             End If
 
         Next
+        Return -1
     End Function
     Public Sub FillArrrayRow()
         arr_N_ALL.Clear()
