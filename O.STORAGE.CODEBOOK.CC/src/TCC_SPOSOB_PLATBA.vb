@@ -157,9 +157,13 @@ Public Class TCC_SPOSOB_PLATBA
     Public Sub UpdateRow()
         FillArrrayRow()
         Dim i As Integer
+        Dim rowIndex As Integer = FindRowIndex()
+        If tTable.Rows.Count = 0 OrElse Not (tTable.Rows(rowIndex).Item("ID_SPOSOB_PLATBA") = ID_SPOSOB_PLATBA) Then
+            Exit Sub
+        End If
         For i = 0 To tTable.Columns.Count - 1
             ' Column i takes arr_N_ALL(i). For example, column 1 receives N_SPOSOB_PLATBA.
-            tTable.Rows(FindRowIndex).Item(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
+            tTable.Rows(rowIndex).Item(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
         Next
     End Sub
 
