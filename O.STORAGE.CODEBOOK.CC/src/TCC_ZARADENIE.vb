@@ -74,7 +74,7 @@ Public Class TCC_ZARADENIE
             Dim i As Integer
             For i = 0 To tableZARADENIE.Rows.Count - 1 Step 1
                 Dim rowCC_ZARADENIE As Data.DataRow = tableZARADENIE.Rows(i)
-                tableZARADENIE.ImportRow(rowCC_ZARADENIE)
+                tTable.ImportRow(rowCC_ZARADENIE)
             Next i
             Return tableZARADENIE
 
@@ -87,7 +87,7 @@ Public Class TCC_ZARADENIE
 
             For i = 0 To tTable.Rows.Count - 1 Step 1
 
-                If Convert.ToInt16(tTable.Rows(i).Item("ID_ZARADENIE")) = xID_ZARADENIE Then
+                If Convert.ToInt32(tTable.Rows(i).Item("ID_ZARADENIE")) = xID_ZARADENIE Then
                     Dim rowCC_ZARADENIE As Data.DataRow = tTable.Rows(i)
                     tableZARADENIE.ImportRow(rowCC_ZARADENIE)
 
@@ -100,8 +100,8 @@ Public Class TCC_ZARADENIE
     Private Function DeleteLocalTable(ByVal xID_ZARADENIE As Integer) As Boolean
         Dim i As Int32
         For i = 0 To tTable.Rows.Count - 1 Step 1
-            ' IDs above 32767 do not fit Int16, so Convert.ToInt16 throws OverflowException here.
-            If Convert.ToInt16(tTable.Rows(i).Item("ID_ZARADENIE")) = xID_ZARADENIE Then
+            ' The ID is read as Int32, the same type as the parameter.
+            If Convert.ToInt32(tTable.Rows(i).Item("ID_ZARADENIE")) = xID_ZARADENIE Then
                 ' Exit For is needed: RemoveAt shifts the later rows up while the loop bound stays
                 ' fixed, so going on would index past the end. Only the first match is removed.
                 tTable.Rows.RemoveAt(i)
@@ -133,6 +133,7 @@ Public Class TCC_ZARADENIE
     End Sub
     Public Sub UpdateRow()
         FillArrrayRow()
+        If FindRowIndex() < 0 Then Exit Sub
         Dim i As Int32
         For i = 0 To tTable.Columns.Count - 1 Step 1
             ' Values go in by position, so arr_N_ALL must follow the table's column order. A table
@@ -141,7 +142,7 @@ Public Class TCC_ZARADENIE
         Next
     End Sub
     ''' <summary>
-    ''' When no row matches, the function returns 0, the default Integer, and that is row index 0.
+    ''' When no row matches, the function returns -1.
     ''' </summary>
     Public Function FindRowIndex() As Integer
         Dim i As Int32
@@ -150,6 +151,7 @@ Public Class TCC_ZARADENIE
                 Return i
             End If
         Next i
+        Return -1
     End Function
     Public Sub FillArrrayRow()
         arr_N_ALL.Clear()
