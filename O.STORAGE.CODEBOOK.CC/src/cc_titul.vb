@@ -588,14 +588,14 @@ Public Class TCC_TITUL
     End Sub
 
     ''' <summary>
-    ''' UpdateRow reads the properties and STAMP_TICKS while UPDATE may already be running, so the
-    ''' database and the cache can hold different stamps.
+    ''' UpdateRow reads the properties and STAMP_TICKS before UPDATE starts, so the database and
+    ''' the cache get the same stamp.
     ''' </summary>
     Public Sub TUPDATE()
+        UpdateRow()
         Dim P As New System.Threading.Thread(AddressOf UPDATEOnThread)
         P.Name = "TUPDATE" & Me.ID_TITUL.ToString
         P.Start()
-        UpdateRow()
     End Sub
 
     Public Function LoadTable(ByVal refresh As Boolean) As DataTable
@@ -683,6 +683,8 @@ Public Class TCC_TITUL
 
     Public Sub UpdateRow()
         FillArrrayRow()
+        Dim r As Integer = FindRowIndex()
+        If r >= tTable.Rows.Count OrElse tTable.Rows(r).Item("ID_TITUL") <> ID_TITUL Then Exit Sub
         Dim i As Integer
         For i = 0 To tTable.Columns.Count - 1
             ' Column i takes arr_N_ALL(i), so the columns must follow the order of FillArrrayRow.
@@ -721,8 +723,8 @@ Public Class TCC_TITUL
         UpdateDataTable(ID_TITUL, "SKR_TITUL", SKR_TITUL)
         Dim P As New System.Threading.Thread(AddressOf SKR_TITULOnThread)
         P.Name = "TSKR_TITUL" & Me.ID_TITUL.ToString
-        P.Start()
         FLUSH = bu
+        P.Start()
     End Sub
 
     Public Sub TID_PERSON(ByVal ID_PERSON As Integer)
@@ -732,7 +734,7 @@ Public Class TCC_TITUL
         UpdateDataTable(ID_TITUL, "ID_PERSON", ID_PERSON)
         Dim P As New System.Threading.Thread(AddressOf ID_PERSONOnThread)
         P.Name = "TID_PERSON" & Me.ID_TITUL.ToString
-        P.Start()
         FLUSH = bu
+        P.Start()
     End Sub
 End Class
