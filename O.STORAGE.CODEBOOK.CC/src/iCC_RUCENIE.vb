@@ -11,7 +11,7 @@ Public Class iCC_RUCENIE : Inherits CC_RUCENIE
     Public Function LoadTable() As ArrayList
         ' Returns the NAZOV column as strings, sorted by the default comparer. Duplicates are
         ' kept, and a null becomes an empty string.
-        strSQL = "SELECT * FROM C_MENA"
+        strSQL = "SELECT * FROM C_RUCENIE"
         prikaz.CommandText = strSQL
         myDao.SelectCommand = prikaz
         Dim menaTable As New System.Data.DataTable
