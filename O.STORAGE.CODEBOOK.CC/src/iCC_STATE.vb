@@ -69,6 +69,7 @@ Public Class iCC_STATE : Inherits CC_STATE
 
         Dim fStream As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read, 8192)
         Dim br As New System.IO.BinaryReader(fStream)
+        Try
 
         ' ReDim takes an upper bound, so it makes Length + 1 elements. For a 500-byte file,
         ' data has 501 elements and the parameter size below is 500.
@@ -76,9 +77,11 @@ Public Class iCC_STATE : Inherits CC_STATE
         br.Read(data, 0, CInt(fStream.Length))
 
 
-        Img = Image.FromStream(fStream)
+        Img = Image.FromStream(New System.IO.MemoryStream(data, 0, CInt(fStream.Length)))
 
-        br.Close()
+        Finally
+            br.Close()
+        End Try
 
         prikaz.CommandText = strSQL
         prikaz.Parameters.Clear()
