@@ -80,6 +80,7 @@ Public Class cLoadConnString
         Dim dataRow As DataRow
         Dim type As String = ""
         'Read in the xml file
+        Ds = New DataSet
         Ds.ReadXml(FileName)
         ' The file must hold a table named Connection.
         myTable = Ds.Tables("Connection")
