@@ -95,7 +95,13 @@ Public Class frmDBMS : Inherits MAIN.UI.frmUI
       .Rows(IdRow - 1).Item("Database") = html.ConvertToHTML_(txtDatabase.Text)
 
       If Not .Columns.Contains("Option") Then .Columns.Add("Option")
-      .Rows(IdRow - 1).Item("Option") = CInt(txtOption.Text)
+      Try
+        .Rows(IdRow - 1).Item("Option") = CInt(txtOption.Text)
+      Catch
+        MsgBox(Err.Description)
+        bCanLoad = True
+        Exit Sub
+      End Try
 
       If Not .Columns.Contains("Description") Then .Columns.Add("Description")
       .Rows(IdRow - 1).Item("Description") = html.ConvertToHTML_(txtDescription.Text)
