@@ -153,6 +153,8 @@ Public Class EPObutton
             Dim rectangulo3 As Rectangle = New Rectangle(coord1 / 2 + shadoweffect, newstart2 + coord1 / 2 - shadoweffect, newstart1 - 2 * shadoweffect, coord1 / 2)
             g2.FillRectangle(pb, rectangulo3)
         End If
+        pb.Dispose()
+        g2.Dispose()
 
     End Sub
 
@@ -170,7 +172,7 @@ Public Class EPObutton
             Ratio = pRatio
         End Get
         Set(ByVal Value As Integer)
-            pRatio = 25
+            pRatio = Value
         End Set
     End Property
 
@@ -337,6 +339,7 @@ Public Class EPObutton
             pMouse.X = e.X
             pMouse.Y = e.Y
         End If
+        MyBase.OnMouseMove(e)
 
     End Sub
 
