@@ -49,6 +49,7 @@ Public Class EPOcheckbox
         newlocation.X += 1
         newlocation.Y += 1
         Me.CheckBox1.Location = newlocation
+        MyBase.OnMouseDown(e)
 
 
     End Sub
@@ -57,6 +58,7 @@ Public Class EPOcheckbox
         newlocation.X -= 1
         newlocation.Y -= 1
         Me.CheckBox1.Location = newlocation
+        MyBase.OnMouseUp(e)
 
     End Sub
 
@@ -104,6 +106,7 @@ Public Class EPOcheckbox
         ' Keeps the inner checkbox matching the control. Load repeats the copy after the host has
         ' applied its own BackColor.
         Me.CheckBox1.BackColor = Me.BackColor
+        MyBase.OnBackColorChanged(e)
     End Sub
 
     Private Sub EPOcheckbox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
