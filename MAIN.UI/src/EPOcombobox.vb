@@ -13,12 +13,12 @@ Imports System.Drawing.Imaging
 Public Class EPOcombobox
     Inherits ComboBox
 
+    Dim _colorBB As Color = color.FromArgb(203, 219, 234)
     Public BorderBrush As Brush = New SolidBrush(_colorBB)
     Dim ArrowBrush As Brush = New SolidBrush(color.Blue)
     Dim DropButtonBrush As Brush = New SolidBrush(color.FromArgb(165, 195, 231))
     Private _ButtonColor As Color = color.FromArgb(163, 193, 228)
     Dim _color As Color = color.White
-    Dim _colorBB As Color = color.FromArgb(203, 219, 234)
     Private pComboVisible As Boolean = True
     Private pmyName As String = "TEST"
     Public Property myName() As String
@@ -114,7 +114,9 @@ Public Class EPOcombobox
                 Dim ratio As Double = Me.Height * 50 / 100
                 ' The border colour fills the whole client area first, so it stays visible outside
                 ' the rounded shapes drawn on top.
-                g.FillRectangle(New SolidBrush(_colorBB), Me.ClientRectangle)
+                Using bbBrush As New SolidBrush(_colorBB)
+                    g.FillRectangle(bbBrush, Me.ClientRectangle)
+                End Using
                 Dim hr = Me.Width - ratio
                 Dim hv = Me.Height - ratio
                 If pComboVisible = True Then
@@ -156,6 +158,7 @@ Public Class EPOcombobox
                     gp.AddLine(myPoint2, myPoint3)
                     g.SmoothingMode = SmoothingMode.HighQuality
                     ' Arrow colour follows DroppedDown, and the brush is replaced on each paint.
+                    ArrowBrush.Dispose()
                     If Me.DroppedDown = True Then
                         ArrowBrush = New SolidBrush(System.Drawing.SystemColors.HighlightText)
                     Else
@@ -188,6 +191,9 @@ Public Class EPOcombobox
                     s = New Rectangle(ratio / 2 + Depression, hv + ratio / 2 - Depression - 1, hr - (2 * Depression), ratio / 2 + 1)
                     g.FillRectangle(myBrush, s)
                 End If
+                myBrush.Dispose()
+                If gp IsNot Nothing Then gp.Dispose()
+                g.Dispose()
         End Select
     End Sub
 #End Region
