@@ -18,6 +18,11 @@ Public Class EPOlabel
         Me.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         ' Every instance subscribes. Whether it reacts depends only on useResolution.
         AddHandler ClassSharedVariables.onChangeResolutionCons, AddressOf Me.onChangeResolutionCons
+        AddHandler Me.Disposed, AddressOf Me.releaseResolutionHandler
+    End Sub
+
+    Private Sub releaseResolutionHandler(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler ClassSharedVariables.onChangeResolutionCons, AddressOf Me.onChangeResolutionCons
     End Sub
 
     Private pUseResolution As Boolean
