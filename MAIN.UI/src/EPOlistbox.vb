@@ -110,6 +110,11 @@ Public Class EPOlistbox
         Dim f6 As New System.Drawing.Rectangle(squareSize / 2 + depressionFactor, bottomCornerY + (squareSize / 2) - depressionFactor, rightCornerX - (2 * depressionFactor), squareSize / 2)
         g.FillRectangle(myBrush, f6)
 
+        g.Dispose()
+        myBrush.Dispose()
+        myBrushB.Dispose()
+        myBrushN.Dispose()
+
 
     End Sub
 
