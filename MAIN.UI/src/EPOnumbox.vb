@@ -82,6 +82,8 @@ Partial Public Class EPOnumbox
         Dim rec7 As New Rectangle(d / 2 + r, hI + d / 2 - r, vI - 2 * r, d / 2)
         gfx.FillRectangle(b, rec7)
         TextBox.BackColor = myColor
+        b.Dispose()
+        gfx.Dispose()
     End Sub
     ''' <summary>
     ''' Draws only the outline: quarter arcs at the corners and four straight edges, rounded to
@@ -235,11 +237,11 @@ Partial Public Class EPOnumbox
         Set(ByVal Value As String)
             If Not Me.DesignMode Then
                 Try
-                    ' A value ending in a separator is stored as "0". While the box shows "5.",
-                    ' reading Text puts "0" back.
-                    If Value.EndsWith(".") Then Value = 0
+                    ' A value ending in a separator keeps its text, but its numeric value is
+                    ' stored as 0.
                     m_Text = Value
-                    m_Value = m_Text
+                    If Value.EndsWith(".") Then Value = 0
+                    m_Value = Value
                 Catch
                     ' Non-numeric text leaves m_Value at 0.
                     m_Value = "0"
@@ -253,6 +255,7 @@ Partial Public Class EPOnumbox
     Private Sub UnActive()
         If Not Me.DesignMode Then
             pActive = False
+            pColor = EPOcolors.background(EPOcolors.enm.unactive)
             TextBox.BackColor = EPOcolors.background(EPOcolors.enm.unactive)
             DrawElipse(EPOcolors.background(EPOcolors.enm.unactive), pRatio)
         End If
@@ -372,6 +375,7 @@ Partial Public Class EPOnumbox
     Public Sub NumTxt_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TextBox.Validating
         Try
             ZeroValidate()
+            Me.ErrorProvider1.SetError(Me, "")
         Catch ex As System.Exception
             e.Cancel = True
             Me.ErrorProvider1.SetError(Me, ex.Message)
