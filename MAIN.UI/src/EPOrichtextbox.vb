@@ -171,7 +171,7 @@ Public Class EPOrichtextBox
         rtx.Clear()
     End Sub
     ''' <summary>
-    ''' Returns the chosen path, or Nothing when the dialog is cancelled.
+    ''' Returns the chosen path, or Nothing when the dialog is cancelled or writing fails.
     ''' </summary>
     Public Function Save() As String
         Dim saveDlg As New SaveFileDialog
@@ -183,7 +183,7 @@ Public Class EPOrichtextBox
 
         If result = Windows.Forms.DialogResult.OK Then
 
-            SaveSTREAM(saveDlg.FileName)
+            If Not SaveSTREAM(saveDlg.FileName) Then Return Nothing
             Return saveDlg.FileName
         End If
         Return Nothing
@@ -198,7 +198,7 @@ Public Class EPOrichtextBox
 
         If result = Windows.Forms.DialogResult.OK Then
 
-            LoadSTREAM(loadDlg.FileName)
+            If Not LoadSTREAM(loadDlg.FileName) Then Return Nothing
             Return loadDlg.FileName
         End If
         Return Nothing
@@ -318,7 +318,7 @@ Public Class EPOrichtextBox
             If myBold Then
                 rtx.SelectionFont = New Font("Arial", 8, FontStyle.Bold)
             End If
-            i = i + (len + 1)
+            i = i + Math.Max(len, 1)
             If len > rtx.Text.Length Then i = -1
         End While
         Return
@@ -367,8 +367,7 @@ Public Class EPOrichtextBox
         Next
 
 
-        ' Every line, the last included, is followed by a line break.
-        rtx.SelectedText = rtx.SelectedText + Environment.NewLine
+        ' The line break between lines is inserted by HighLightSyntax.
     End Sub
     'Highlight all critical key words & sybols upon load
     'Calls some method or function to handle critical key words & symbols
@@ -380,10 +379,10 @@ Public Class EPOrichtextBox
         Dim lineBreak As New Regex("\n") 'vb.net
         Dim lines() As String = lineBreak.Split(input)
         ' Finds string counting for every "/n" found. sets each line jumbled to into array lines.
-        For Each line As String In lines
+        For lineIndex As Integer = 0 To lines.Length - 1
+            If lineIndex > 0 Then rtx.SelectedText = rtx.SelectedText + Environment.NewLine
 
-
-            ParseLine(line)
+            ParseLine(lines(lineIndex))
 
         Next
     End Sub
@@ -491,6 +490,10 @@ Public Class EPOrichtextBox
         myGraphics.FillRectangle(myBrush, New Rectangle(0 + drawWidth, (d / 2) + drawHeigh, newSizeW + d - (2 * drawWidth), newSizeH - (2 * drawHeigh)))
         myGraphics.FillRectangle(myBrush, New Rectangle(d / 2 + drawWidth, 0 + drawHeigh, newSizeW - (2 * drawWidth), d / 2))
         myGraphics.FillRectangle(myBrush, New Rectangle(d / 2 + drawWidth, newSizeH + (d / 2) - drawHeigh, newSizeW - (2 * drawWidth), d / 2))
+        myBrush.Dispose()
+        myBrushRect.Dispose()
+        myBrushFrame.Dispose()
+        myGraphics.Dispose()
 
 
     End Sub
