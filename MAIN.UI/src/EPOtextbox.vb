@@ -80,6 +80,8 @@ Public Class EPOtextbox
         Dim p7 As New Rectangle(kEl / 2 + inc, Height + kEl / 2 - inc, Width - 2 * inc, kEl / 2)
         graph.FillRectangle(myBrush, p7)
         TextBox.BackColor = myColor
+        graph.Dispose()
+        myBrush.Dispose()
     End Sub
     Private Sub DrawElipseBlank(ByVal myColor As Drawing.Color, Optional ByVal ratio As Byte = 90)
         Dim hwnd As IntPtr = Nothing
@@ -117,7 +119,7 @@ Public Class EPOtextbox
         End Set
     End Property
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-        DrawElipse(pColor, pRatio)
+        DrawElipse(If(pActive And Not Me.DesignMode, EPOcolors.background(EPOcolors.enm.active), pColor), pRatio)
     End Sub
 
     Private Sub TextBox1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox.MouseMove
@@ -136,8 +138,6 @@ Public Class EPOtextbox
             If Not Me.DesignMode And pActive Then
                 Me.TextBox.BackColor = EPOcolors.background(EPOcolors.enm.active)
                 DrawElipse(EPOcolors.background(EPOcolors.enm.active), pRatio)
-                ' Storing the active colour in Color makes later repaints keep it.
-                Me.Color = EPOcolors.background(EPOcolors.enm.active)
             End If
         End Set
     End Property
