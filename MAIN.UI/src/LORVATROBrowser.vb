@@ -42,13 +42,14 @@ Public Class LORVATROBrowser
 
     Public Property Drive() As String
         Get
-            ' The getter always reads the combo text, so a value given to the setter is only kept
-            ' until the next read.
+            ' The getter always reads the combo text, so the setter also puts the value into the
+            ' combo.
             pDrive = DrivesList1.Text
             Return pDrive
         End Get
         Set(ByVal Value As String)
             pDrive = Value
+            DrivesList1.Text = Value
         End Set
     End Property
     Public Property MODE() As eMODE
@@ -269,6 +270,7 @@ Public Class LORVATROBrowser
             Dim mySubFolders As String()
 
             For Each myStr In SubFolders
+                Try
                 mySubFolders = System.IO.Directory.GetFiles(myStr)
                 For Each subFolderSpec In mySubFolders
                     If array.IndexOf(subFolderSpec) = -1 Then
@@ -282,6 +284,9 @@ Public Class LORVATROBrowser
                     End If
                 Next
                 ScanFolder(myStr, array)
+                Catch
+                    Debug.WriteLine(Err.Description)
+                End Try
             Next
         End If
     End Sub
@@ -366,7 +371,7 @@ Public Class LORVATROBrowser
         End Try
 
     End Sub
-    Sub AddFile(ByVal name As String, ByVal size As Integer)
+    Sub AddFile(ByVal name As String, ByVal size As Long)
         Dim Item As New ListViewItem
         Dim tmp As Integer
         ' A name already in the list is not added again.
@@ -581,7 +586,11 @@ Public Class LORVATROBrowser
                     Dim aListRemots As New ArrayList
                     Dim aTemp As ArrayList = CheckedNodes
                     For i = 0 To aTemp.Count - 1
-                        ScanFolder(aTemp.Item(i), aListRemots)
+                        Try
+                            ScanFolder(aTemp.Item(i), aListRemots)
+                        Catch
+                            Debug.WriteLine(Err.Description)
+                        End Try
                     Next
                     Return aListRemots
                 End If
@@ -594,7 +603,8 @@ Public Class LORVATROBrowser
     Function deleteSubNodes() As Boolean
         Dim n As TreeNode = TreeView1.SelectedNode
         Dim nn As TreeNode
-        For Each nn In n.Nodes
+        For i As Integer = n.Nodes.Count - 1 To 0 Step -1
+            nn = n.Nodes.Item(i)
             nn.Remove()
         Next
     End Function
@@ -665,7 +675,7 @@ Public Class LORVATROBrowser
             For Each node In TreeView1.Nodes
                 If node.Checked = True Then
                     aList.Add(node.Tag)
-                    aD.Add(node.Tag)
+                    If aD.IndexOf(node.Tag) = -1 Then aD.Add(node.Tag)
                 End If
                 findCheckedNodes(node, aList)
             Next
@@ -707,7 +717,7 @@ Public Class LORVATROBrowser
             ' The node is collapsed and given a placeholder, and the host then refills it through
             ' the BeforeExpand event before it is expanded again.
             node.Collapse()
-            ScanFolderBlank(node.Tag, node)
+            node.Nodes.Add(New TreeNode(""))
             RaiseEvent LorvatroBrowserBeforeExpand(node.Text, node.Tag)
             RaiseEvent LORVATRORefresh()
             node.Expand()
@@ -962,6 +972,7 @@ Public Class LORVATROBrowser
         ' top-level folders exist before the saved state is matched to them.
         DrivesList1.Text = ds.Tables.Item("Drive").Rows(0).Item("Current")
         DrivesList_SelectedIndexChanged(Nothing, Nothing)
+        aEPOtreeConfig.Clear()
         For Each drow As DataRow In ds.Tables.Item("Configuration_TREE").Rows
             Dim configuration As New LORVATROTreeConfig
             configuration.Checked = drow.Item("Checked")
