@@ -122,6 +122,10 @@ Public Class LORVATROElypse
             myRectangle = New Rectangle(ratio1 / 2 + offset, hv + ratio1 / 2 - offset, hr - (2 * offset), ratio1 / 2)
             g.FillRectangle(bc, myRectangle)
         End If
+        If mbr IsNot Nothing Then mbr.Dispose()
+        wc.Dispose()
+        bc.Dispose()
+        g.Dispose()
     End Sub
 
     Public Property ColorBack() As Color
@@ -178,7 +182,7 @@ Public Class LORVATROElypse
             DrawElipse(EPOcolors.backColorControlsDarkPlus, pRatio, 0)
             DrawElipse(pColor, pRatio, 1)
         Else
-            If pRectangle Then
+            If pUseRectangle Then
                 DrawElipse(pColor2, pRatio, 0)
             End If
             DrawElipse(pColor, pRatio, 1)
