@@ -104,6 +104,10 @@ Public Class LORVATROFind
         Dim y As Rectangle
         y = New Rectangle(taille / 2 + offset, hv + taille / 2 - offset, hr - (2 * offset), taille / 2)
         g.FillRectangle(myBrush, y)
+        g.Dispose()
+        myBrush.Dispose()
+        bc.Dispose()
+        wc.Dispose()
 
     End Sub
 
@@ -122,10 +126,10 @@ Public Class LORVATROFind
     ''' </summary>
     Private Sub SaveFileDialog()
         Dim OpenFileDialog As New SaveFileDialog
-        OpenFileDialog.CheckFileExists = True
+        OpenFileDialog.CheckFileExists = False
         OpenFileDialog.CheckPathExists = True
         OpenFileDialog.AddExtension = True
-        OpenFileDialog.DefaultExt = Me.pDefaultExt
+        OpenFileDialog.DefaultExt = Me.pDefaultExt.TrimStart("*"c, "."c)
         OpenFileDialog.Filter = "files (" & Me.pDefaultExt & ")|" & Me.pDefaultExt & "|All files (*.*)|*.*"
         If Not Me.InitDir Is Nothing Then
             OpenFileDialog.InitialDirectory = Me.InitDir
