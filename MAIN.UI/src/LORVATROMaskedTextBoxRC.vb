@@ -87,6 +87,8 @@ Public Class LORVATROMaskedTextBoxRC
         graph.FillRectangle(brush, bounds)
         ' The inner box takes the same colour so it blends into the drawn shape.
         Me.TextBox.BackColor = myColor
+        brush.Dispose()
+        graph.Dispose()
     End Sub
 
     ''' <summary>
@@ -131,11 +133,12 @@ Public Class LORVATROMaskedTextBoxRC
         Me.UnActive()
     End Sub
     ''' <summary>
-    ''' pColor is not changed here, so a later OnPaint draws with whatever Color last held.
+    ''' pColor is set to the inactive colour here, so a later OnPaint keeps drawing it.
     ''' </summary>
     Private Sub UnActive()
         If Not Me.DesignMode Then
             Me.pActive = False
+            Me.pColor = EPOcolors.background(EPOcolors.enm.unactive)
             Me.TextBox.BackColor = EPOcolors.background(EPOcolors.enm.unactive)
             Me.DrawElipse(EPOcolors.background(EPOcolors.enm.unactive), Me.pRatio, 0)
         End If
