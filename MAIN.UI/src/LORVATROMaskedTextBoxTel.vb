@@ -85,6 +85,8 @@ Public Class LORVATROMaskedTextBoxTel
         bounds = New System.Drawing.Rectangle(ratio2 / 2 + damount, y + ratio2 / 2 - damount, x - (2 * damount), ratio2 / 2)
         graph.FillRectangle(brush, bounds)
         Me.TextBox.BackColor = myColor
+        brush.Dispose()
+        graph.Dispose()
     End Sub
 
     ''' <summary>
@@ -129,11 +131,12 @@ Public Class LORVATROMaskedTextBoxTel
         Me.UnActive()
     End Sub
     ''' <summary>
-    ''' pColor is not reset here, so a later OnPaint uses the value Color last held.
+    ''' pColor is set to the inactive colour here, so a later OnPaint keeps drawing it.
     ''' </summary>
     Private Sub UnActive()
         If Not Me.DesignMode Then
             Me.pActive = False
+            Me.pColor = EPOcolors.background(EPOcolors.enm.unactive)
             Me.TextBox.BackColor = EPOcolors.background(EPOcolors.enm.unactive)
             Me.DrawElipse(EPOcolors.background(EPOcolors.enm.unactive), Me.pRatio, 0)
         End If
