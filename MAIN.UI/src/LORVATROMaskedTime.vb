@@ -75,6 +75,9 @@ Public Class LORVATROMaskedTime
         Dim myRectangle7 As Rectangle = New Rectangle(cantidad / 2 + aux, Bottom + cantidad / 2 - aux, Right - (2 * aux), cantidad / 2)
         myGraphics.FillRectangle(myBrush, myRectangle7)
 
+        myBrush.Dispose()
+        myGraphics.Dispose()
+
         ' The inner box takes the fill colour so it blends into the rounded background.
         TextBox.BackColor = myColor
 
@@ -124,6 +127,7 @@ Public Class LORVATROMaskedTime
 
         If Not DesignMode Then
             pActive = False
+            pColor = EPOcolors.background(EPOcolors.enm.unactive)
             TextBox.BackColor = EPOcolors.background(EPOcolors.enm.unactive)
 
             DrawElipse(EPOcolors.background(EPOcolors.enm.unactive), pRatio)
