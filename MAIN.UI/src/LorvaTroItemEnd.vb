@@ -49,6 +49,7 @@ Public Class LorvaTroItemEnd
 
         Dim strSize As System.Drawing.SizeF
         strSize = e.Graphics.MeasureString(Me.Text, myFont)
+        myFont.Dispose()
         ' Width is always 25, whatever the text measures.
         e.ItemWidth = 25
         e.ItemHeight = 18 ' or whatever height you want...
@@ -66,6 +67,8 @@ Public Class LorvaTroItemEnd
         ' The 40x40 box is centred on (X+Width, Y+19). Sweeping -90 degrees from 0 fills the
         ' quarter above and right of that centre, radius 20.
         e.Graphics.FillPie(myBrush, e.Bounds.X + e.Bounds.Width - 20, e.Bounds.Y - 1, 40, 40, 0, -90)
+        myBrush.Dispose()
+        myFont.Dispose()
 
     End Sub
 
