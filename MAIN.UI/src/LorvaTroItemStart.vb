@@ -70,6 +70,8 @@ Public Class LorvatroItemStart
         ' The box centre is (X+20, Y+19). Sweeping -180 degrees from 0 fills the upper half-disc,
         ' 40 wide, beyond the 18-pixel item width.
         e.Graphics.FillPie(myBrush, e.Bounds.X, e.Bounds.Y - 1, 40, 40, 0, -180)
+        myBrush.Dispose()
+        myFont.Dispose()
 
     End Sub
 
