@@ -44,10 +44,10 @@ Public Class lorvatroItem1
 
         Dim strSize As System.Drawing.SizeF
 
-        strSize = e.Graphics.MeasureString(Me.Text, myFont)
+        strSize = e.Graphics.MeasureString("   " & Me.Text, myFont)
 
         ' Width is measured with Me.Text in the same 8pt font used for drawing. The three leading
-        ' spaces added when drawing are not measured.
+        ' spaces added when drawing are measured as well.
         e.ItemWidth = strSize.Width
 
         e.ItemHeight = 18 ' or whatever height you want...
@@ -62,9 +62,11 @@ Public Class lorvatroItem1
 
             ' The selection fill is drawn one line per pixel row, rows 0 to Height-1, so an
             ' 18-high item gets 18 lines.
+            Dim selPen As New Pen(Color.FromArgb(255, 153, 0))
             For i As Long = 0 To e.Bounds.Height - 1 Step 1
-                e.Graphics.DrawLine(New Pen(Color.FromArgb(255, 153, 0)), e.Bounds.X, e.Bounds.Y + i, e.Bounds.X + e.Bounds.Width, e.Bounds.Y + i)
+                e.Graphics.DrawLine(selPen, e.Bounds.X, e.Bounds.Y + i, e.Bounds.X + e.Bounds.Width, e.Bounds.Y + i)
             Next
+            selPen.Dispose()
             ' Text goes at Y+4 when selected and Y+3 otherwise, so the label moves down one pixel
             ' on hover.
             e.Graphics.DrawString("   " & Me.Text, newFont, Brushes.Black, e.Bounds.X, e.Bounds.Y + 4)
@@ -74,10 +76,12 @@ Public Class lorvatroItem1
             Dim myBrush As SolidBrush = New SolidBrush(backColorControls)
             ' The fill reaches one pixel past the right and bottom edges of the bounds.
             e.Graphics.FillRectangle(myBrush, e.Bounds.X, e.Bounds.Y, e.Bounds.Width + 1, e.Bounds.Height + 1)
+            myBrush.Dispose()
             e.Graphics.DrawString("   " & Me.Text, newFont, Brushes.Black, e.Bounds.X, e.Bounds.Y + 3)
 
         End If
 
+        newFont.Dispose()
 
     End Sub
 End Class
