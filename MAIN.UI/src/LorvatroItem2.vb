@@ -64,16 +64,18 @@ Public Class LorvatroItem2
 
             ' Runs Height+2 lines, offset two pixels up, so the orange band covers Y-2 through
             ' Y+Height-1.
-            For i As Long = 0 To e.Bounds.Height + 1 Step 1
-                e.Graphics.DrawLine(New Pen(Color.FromArgb(255, 153, 0)), e.Bounds.X, e.Bounds.Y + i - 2, e.Bounds.X + e.Bounds.Width, e.Bounds.Y + i - 2)
-            Next
+            Using orangePen As New Pen(Color.FromArgb(255, 153, 0))
+                For i As Long = 0 To e.Bounds.Height + 1 Step 1
+                    e.Graphics.DrawLine(orangePen, e.Bounds.X, e.Bounds.Y + i - 2, e.Bounds.X + e.Bounds.Width, e.Bounds.Y + i - 2)
+                Next
+            End Using
 
             ' A separator still gets the orange band underneath it when selected. Its line at Y+9
             ' sits mid-way in the 18-pixel height.
             select_ = (Me.Text = "-")
             If select_ Then
                 ' Draw a separator.
-                e.Graphics.DrawLine(New Pen(Color.Gray), e.Bounds.X, e.Bounds.Y + 9, e.Bounds.X + e.Bounds.Width, e.Bounds.Y + 9)
+                e.Graphics.DrawLine(Pens.Gray, e.Bounds.X, e.Bounds.Y + 9, e.Bounds.X + e.Bounds.Width, e.Bounds.Y + 9)
             Else
                 ' Draw the item text
                 e.Graphics.DrawString("   " & Me.Text, newFont, Brushes.Black, e.Bounds.X, e.Bounds.Y + 2)
@@ -86,17 +88,19 @@ Public Class LorvatroItem2
             ' Starts two pixels above the bounds, covering the same Y-2 to Y+Height-1 band as the
             ' hover fill.
             e.Graphics.FillRectangle(myBrush, e.Bounds.X, e.Bounds.Y - 2, e.Bounds.Width, e.Bounds.Height + 2)
+            myBrush.Dispose()
 
             select_ = (Me.Text = "-")
             If select_ Then
                 ' Draw a separator.
-                e.Graphics.DrawLine(New Pen(Color.Gray), e.Bounds.X, e.Bounds.Y + 9, e.Bounds.X + e.Bounds.Width, e.Bounds.Y + 9)
+                e.Graphics.DrawLine(Pens.Gray, e.Bounds.X, e.Bounds.Y + 9, e.Bounds.X + e.Bounds.Width, e.Bounds.Y + 9)
             Else
                 ' Draw the item text
                 e.Graphics.DrawString("   " & Me.Text, newFont, Brushes.Black, e.Bounds.X, e.Bounds.Y + 3)
             End If
 
         End If
+        newFont.Dispose()
 
 
     End Sub
