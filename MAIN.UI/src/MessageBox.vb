@@ -5,7 +5,8 @@ Public Class MessageBox
     ''' This call waits until the dialog closes and passes its DialogResult back.
     ''' </summary>
     Shared Function Show(ByVal Text As String, ByVal Dlg As msgboxLORVATRO.dlg) As DialogResult
-        Dim newmessageboxLORVATRO As New msgboxLORVATRO(Dlg, Text, "")
-        Return newmessageboxLORVATRO.ShowDialog()
+        Using newmessageboxLORVATRO As New msgboxLORVATRO(Dlg, Text, "")
+            Return newmessageboxLORVATRO.ShowDialog()
+        End Using
     End Function
 End Class
