@@ -164,7 +164,7 @@ Public Class myDir  'változók, amikre az osztály működésehez szükségünk
             ' point.
             Do While esvt_relpath.IndexOf("/", epi_pos + 1) <> -1
                 epi_pos = esvt_relpath.IndexOf("/", epi_pos + 1)
-                esvt_partial = esvt_partial & esvt_relpath.Substring(0, epi_pos)
+                esvt_partial = esvt_relpath.Substring(0, epi_pos)
                 If Not epi_pos = -1 Then alsp_segments.Add(esvt_partial)
             Loop
             If epi_pos < esvt_relpath.Length Then alsp_segments.Add(esvt_partial & esvt_relpath.Substring(epi_pos))
