@@ -79,6 +79,8 @@ Public Class frmInfo
         myGraphics.FillRectangle(myBrush, Rectangle6)
         Dim Rectangle7 As New Rectangle((Me.Height * ratio / 100) / 2 + d, h + (Me.Height * ratio / 100) / 2 - d, w - 2 * d, (Me.Height * ratio / 100) / 2)
         myGraphics.FillRectangle(myBrush, Rectangle7)
+        myGraphics.Dispose()
+        myBrush.Dispose()
     End Sub
 
 #End Region
