@@ -40,6 +40,8 @@ Public Class frmStart
         myGraphics.FillPie(myBrush, x2 - (y2 - y1), y1 - 1 - (y2 - y1), (y2 - y1) * 2, (y2 - y1) * 2 + 1, 0, 90)
         myGraphics.FillRectangle(myBrush, x1, y1, x2 - x1, y2 - y1)
         myGraphics.FillPie(myBrush, x1 - (y2 - y1), y1 - 1 - (y2 - y1), (y2 - y1) * 2, (y2 - y1) * 2 + 1, 90, 90)
+        myBrush.Dispose()
+        myGraphics.Dispose()
 
     End Sub
 #End Region
