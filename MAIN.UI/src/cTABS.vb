@@ -48,6 +48,8 @@ Partial Public Class LORVATROTabControl
             bounds2 = New Rectangle(e.Bounds.X + e.Bounds.Width + 3, 0, Me.Width, e.Bounds.Height)
             gLeft.FillRectangle(sb, bounds2)
         End If
+        gLeft.Dispose()
+        sb.Dispose()
         Dim cf As Color = EPOcolors.foreColorControls
         Dim tabText As String
         tabText = Me.TabPages(e.Index).Text
