@@ -54,6 +54,8 @@ Public Class controlRelation
         ' Here the line runs at y=38 from x=1 to the full width.
         If pDrawHorizontal1 Then gf.DrawLine(p, 0 + pPenSize - 1, ph - pPenSize, pv, ph - pPenSize)
         If pDrawHorizontal2 Then gf.DrawLine(p, 0 + pPenSize - 1, 0 + pPenSize - 1, pv, 0 + pPenSize - 1)
+        p.Dispose()
+        gf.Dispose()
 
     End Sub
 End Class
