@@ -10,6 +10,8 @@ Public Class frmUI
     Private pMove As Boolean = False
     Private pResize As Boolean = False
     Private pResizeCommited As Boolean = False
+    Private pResizeWidth As Boolean = False
+    Private pResizeTop As Boolean = False
     Private pStart As Point
     Private myGraphics As Graphics
     Private myGraphicsTMP As Graphics
@@ -103,6 +105,7 @@ Public Class frmUI
             btnClose2.Location = myPoint
             lblInfo.Text = Me.Text
         End If
+        MyBase.OnPaint(e)
     End Sub
 
     Public Property EnabledSwitchOff() As Boolean
@@ -179,6 +182,9 @@ Public Class frmUI
 
         ' A zero corner size draws nothing, so the form shows only the transparency-key grey.
         If h = 0 Then
+            colorBrush.Dispose()
+            whiteb.Dispose()
+            Blackb.Dispose()
             Exit Sub
         Else
             Dim myElip As Rectangle = New Rectangle(0 + offset, myHeight - offset, h, h)
@@ -194,6 +200,9 @@ Public Class frmUI
             rect = New Rectangle((h / 2) + offset, (myHeight + (h / 2)) - offset, (myWidth) - (2 * offset), h / 2)
             e.Graphics.FillRectangle(colorBrush, rect)
         End If
+        colorBrush.Dispose()
+        whiteb.Dispose()
+        Blackb.Dispose()
 
     End Sub
 
@@ -266,6 +275,7 @@ Public Class frmUI
         ElseIf e.KeyCode = Keys.F10 Then
             Dim myMsgBox As New msgboxLORVATRO(msgboxLORVATRO.dlg.information, "Form name: " & Me.Name, "")
             myMsgBox.ShowDialog()
+            myMsgBox.Dispose()
         ElseIf (e.Modifiers = Keys.Control) And (e.KeyCode = Keys.S) Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
@@ -274,6 +284,7 @@ Public Class frmUI
 
     Protected Overrides Sub OnMouseMove(ByVal e As System.Windows.Forms.MouseEventArgs)
         Me.myResize(e)
+        MyBase.OnMouseMove(e)
     End Sub
 
     Private Sub myResize(ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -292,14 +303,19 @@ Public Class frmUI
             pResize = False
         End If
 
-        ' The new size is the pointer position in form coordinates, so the top-left corner stays
-        ' fixed whichever edge is dragged.
+        ' The right band sets the width and the bottom band the height to the pointer position;
+        ' the top band moves the top edge and keeps the bottom edge fixed.
         If pResizeCommited Then
             Me.Invalidate()
 
             Me.DoubleBuffered = True
-            Me.Width = e.X
-            Me.Height = e.Y
+            If pResizeWidth Then
+                Me.Width = e.X
+            ElseIf pResizeTop Then
+                Me.SetBounds(Me.Left, Me.Top + e.Y, Me.Width, Me.Height - e.Y)
+            Else
+                Me.Height = e.Y
+            End If
             Application.DoEvents()
             Me.Refresh()
             Me.DoubleBuffered = False
@@ -398,11 +414,11 @@ Public Class frmUI
 
 
     ''' <summary>
-    ''' Late-bound, so every control not excluded here needs a Color member at run time.
+    ''' Late-bound, so controls not excluded here are set only when they have a Color member.
     ''' </summary>
     Private Sub ChangeWindowBackGround()
         For Each Ctl As Object In Me.Controls
-            If Not TypeOf Ctl Is EPOtextbox And Not TypeOf Ctl Is EPOcombobox And Not TypeOf Ctl Is LORVATROMaskedTextBoxSuma And Not TypeOf Ctl Is LORVATROMaskedTextBoxTel Then
+            If Not TypeOf Ctl Is EPOtextbox And Not TypeOf Ctl Is EPOcombobox And Not TypeOf Ctl Is LORVATROMaskedTextBoxSuma And Not TypeOf Ctl Is LORVATROMaskedTextBoxTel And Ctl.GetType().GetMember("Color").Length > 0 Then
                 Ctl.Color = myColor
                 Me.Invalidate()
             End If
@@ -446,7 +462,8 @@ Public Class frmUI
     Private Sub frmUI_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If pResize Then
             pResizeCommited = True
-
+            pResizeWidth = (e.X > Me.Width - 5)
+            pResizeTop = (e.Y < 5)
         End If
     End Sub
 
