@@ -1611,8 +1611,11 @@ Partial Public Class CMETA_AUDIT
         Return DELETE(False)
     End Function
     Public Overloads Function DELETE(ByVal ID_AUDIT As String) As Boolean
-
-        Return DELETE(False)
+        Dim x As Object = Me.ID_AUDIT
+        Me.ID_AUDIT = ID_AUDIT
+        Dim ok As Boolean = DELETE(False)
+        Me.ID_AUDIT = x
+        Return ok
     End Function
 
     Public Function DELETEALL() As Boolean
