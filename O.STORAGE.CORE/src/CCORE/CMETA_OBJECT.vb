@@ -1523,7 +1523,13 @@ Namespace CCORE
 
         End Function
         Public Overloads Function DELETE(ByVal ID_META As String) As Boolean
-            Return DELETE(False)
+            Dim prevID_META = Me.ID_META
+            Me.ID_META = ID_META
+            Try
+                Return DELETE(False)
+            Finally
+                Me.ID_META = prevID_META
+            End Try
         End Function
         ''' <summary>
         ''' Removes every row of META_OBJECT with no filter, including the negative local ids.
@@ -1614,11 +1620,10 @@ Namespace CCORE
             End If
             prikaz.Parameters.Add(sparMETAVERSION)
 
-            ' Dates are read through the properties, not the fields. With FLUSH set, each getter
-            ' queries a row that does not exist yet, gets Nothing, and sends DateTime.MinValue,
-            ' overwriting the cached date. With FLUSH clear, an unset date is also sent as
+            ' Dates are read from the fields, whatever FLUSH is, and an unset date is sent as
             ' DateTime.MinValue rather than NULL.
-            sparMETADATETIME.Value = METADATETIME
+            If sMETADATETIME Is System.DBNull.Value Then sMETADATETIME = Nothing
+            sparMETADATETIME.Value = CDate(sMETADATETIME)
             ' Setting OleDbType.Date tells the provider the parameter type instead of leaving it
             ' to be inferred from the value.
             sparMETADATETIME.OleDbType = OleDb.OleDbType.Date
@@ -1668,13 +1673,14 @@ Namespace CCORE
             prikaz.Parameters.Add(sparMETANOTE4)
 
 
-            ' Same getter path as METADATETIME. Reading the properties here means ADD needs no
-            ' FILL before it.
-            sparMETACREATEDATE.Value = METACREATEDATE
+            ' Same field path as METADATETIME.
+            If sMETACREATEDATE Is System.DBNull.Value Then sMETACREATEDATE = Nothing
+            sparMETACREATEDATE.Value = CDate(sMETACREATEDATE)
             sparMETACREATEDATE.OleDbType = OleDb.OleDbType.Date
             prikaz.Parameters.Add(sparMETACREATEDATE)
 
-            sparMETAUPDATEDATE.Value = METAUPDATEDATE
+            If sMETAUPDATEDATE Is System.DBNull.Value Then sMETAUPDATEDATE = Nothing
+            sparMETAUPDATEDATE.Value = CDate(sMETAUPDATEDATE)
             sparMETAUPDATEDATE.OleDbType = OleDb.OleDbType.Date
             prikaz.Parameters.Add(sparMETAUPDATEDATE)
 
@@ -1882,8 +1888,7 @@ Namespace CCORE
             End If
             prikaz.Parameters.Add(sparMETAVERSION)
 
-            ' Unlike ADD, dates come from the fields, so an unset date goes out as NULL rather
-            ' than DateTime.MinValue.
+            ' Unlike ADD, an unset date goes out as NULL rather than DateTime.MinValue.
             If Not sMETADATETIME Is Nothing OrElse IsDBNull(sMETADATETIME) Then
                 sparMETADATETIME.Value = sMETADATETIME
             Else
