@@ -1524,7 +1524,13 @@ Partial Public Class CMETA_OBJECT_DATAGRID
     End Function
 
     Public Function DELETE(ByVal ID_META_DATAGRID As String) As Boolean
-        Return DELETE(False)
+        Dim idKEEP As Object = Me.ID_META_DATAGRID
+        Me.ID_META_DATAGRID = ID_META_DATAGRID
+        Try
+            Return DELETE(False)
+        Finally
+            Me.ID_META_DATAGRID = idKEEP
+        End Try
     End Function
 
     Public Function DELETEALL() As Boolean
