@@ -1615,7 +1615,13 @@ Partial Public Class CMETA_OBJECT_PRINT
     End Function
 
     Public Function DELETE(ByVal ID_META As String) As Boolean
-        Return DELETE(False)
+        Dim prevID_META = Me.ID_META
+        Me.ID_META = ID_META
+        Try
+            Return DELETE(False)
+        Finally
+            Me.ID_META = prevID_META
+        End Try
     End Function
 
     Public Function DELETEALL() As Boolean
