@@ -574,7 +574,7 @@ Namespace CCORE
 
         ''' <summary>
         ''' Normally returns the largest ID_SQL. In ExportProducts mode it returns a key two below
-        ''' the smallest, never above -2, and SELECTDATA leaves such negative keys out with its
+        ''' the smallest (or -2 when that is not negative), and SELECTDATA leaves such keys out with its
         ''' ID_SQL&gt;-1 filter. On an empty table the aggregate is NULL, the conversion to Integer
         ''' fails, and 0 is returned.
         ''' </summary>
@@ -793,7 +793,13 @@ Namespace CCORE
         End Function
 
         Public Function DELETE(ByVal ID_SQL As String) As Boolean
-            Return DELETE(False)
+            Dim oldID = Me.ID_SQL
+            Me.ID_SQL = ID_SQL
+            Try
+                Return DELETE(False)
+            Finally
+                Me.ID_SQL = oldID
+            End Try
         End Function
 
         ''' <summary>
@@ -861,7 +867,7 @@ Namespace CCORE
 
             Me.prikaz.Parameters.Add(paXSQL)
 
-            paXDATE.Value = Me.XDATE
+            paXDATE.Value = CDate(If(IsDBNull(Me.sXDATE), Nothing, Me.sXDATE))
 
             ' Forcing OleDbType.Date sends the value as a date instead of letting the provider
             ' infer the type.
