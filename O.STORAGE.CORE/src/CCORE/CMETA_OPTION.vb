@@ -490,7 +490,20 @@ Return DELETE(False)
 End Function
 
 Public Function DELETE(ByVal MYNAME As String) As Boolean
-Return DELETE(False)
+strSQL = " DELETE FROM META_OPTION"
+strSQL = strSQL & " WHERE  MYNAME =?"
+prikaz.CommandText = strSQL
+prikaz.Parameters.Clear()
+Dim x_MYNAME As New System.Data.OleDb.OleDbParameter
+x_MYNAME.Value = MYNAME & ""
+prikaz.Parameters.Add(x_MYNAME)
+Try
+ prikaz.ExecuteNonQuery()
+Return True
+Catch
+ Debug.WriteLine(Err.Description)
+Return False
+End Try
 End Function
 Public Function DELETEALL() As Boolean
 ' Removes every row in the table, whatever its MYNAME.
