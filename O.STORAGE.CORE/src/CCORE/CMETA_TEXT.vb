@@ -369,7 +369,19 @@ Partial Public Class CMETA_TEXT
         Return DELETE(False)
     End Function
     Public Function DELETE(ByVal ID_TEXT As String) As Boolean
-        Return DELETE(False)
+        strSQL = " DELETE FROM META_TEXT"
+        strSQL = strSQL + " WHERE " + " ID_TEXT = ?"
+        prikaz.CommandText = strSQL
+        prikaz.Parameters.Clear()
+        AddIdParameter(ID_TEXT)
+
+        Try
+            prikaz.ExecuteNonQuery()
+            Return True
+        Catch
+            Debug.WriteLine(Err.Description)
+            Return False
+        End Try
     End Function
     ''' <summary>
     ''' Del the text without filter
