@@ -102,12 +102,14 @@ Public Class TCMETA_AUDIT
             strSQL = "SELECT * FROM META_AUDIT  WHERE ID_AUDIT = " & xID_AUDIT.ToString()
             prikaz.CommandText = strSQL
             myDao.SelectCommand = prikaz
-            myDao.Fill(Table)
-            html.ConvertTableHTML_back(Table, True)
+            Dim Loaded As New DataTable
+            myDao.Fill(Loaded)
+            html.ConvertTableHTML_back(Loaded, True)
+            Table = Loaded.Clone
 
             Dim i As Integer
-            For i = 0 To Table.Rows.Count - 1
-                Dim dr1 As DataRow = Table.Rows(i)
+            For i = 0 To Loaded.Rows.Count - 1
+                Dim dr1 As DataRow = Loaded.Rows(i)
                 Table.ImportRow(dr1)
             Next i
             Return Table
@@ -117,10 +119,9 @@ Public Class TCMETA_AUDIT
             Table = tTable.Clone
             Dim i As Integer
             For i = 0 To tTable.Rows.Count - 1
-                ' Convert.ToInt16 throws an OverflowException for an id above 32767 or below
-                ' -32768, and an InvalidCastException when ID_AUDIT is DBNull. When no row
-                ' matches, the result is an empty table with tTable's columns.
-                If Convert.ToInt16(tTable.Rows(i)("ID_AUDIT")) = xID_AUDIT Then
+                ' Convert.ToInt32 throws an InvalidCastException when ID_AUDIT is DBNull. When
+                ' no row matches, the result is an empty table with tTable's columns.
+                If Convert.ToInt32(tTable.Rows(i)("ID_AUDIT")) = xID_AUDIT Then
                     Dim dr1 As DataRow = tTable.Rows(i)
                     Table.ImportRow(dr1)
                 End If
@@ -135,9 +136,8 @@ Public Class TCMETA_AUDIT
 
         Dim i As Integer
         For i = 0 To tTable.Rows.Count - 1
-            ' The same Int16 limit applies here: an id outside -32768..32767 throws before any row
-            ' is removed.
-            If Convert.ToInt16(tTable.Rows(i)("ID_AUDIT")) = xID_AUDIT Then
+            ' The id is read as Int32 here too, matching the Integer parameter.
+            If Convert.ToInt32(tTable.Rows(i)("ID_AUDIT")) = xID_AUDIT Then
                 ' Exit For must follow RemoveAt. The loop's upper bound was fixed when the loop
                 ' began, so going on after a removal would shift later rows down one index and
                 ' could run past the last row. Only the first matching row is removed.
@@ -155,11 +155,15 @@ Public Class TCMETA_AUDIT
 
 #Region "TCMETA_AUDIT.UpdateLocalTable/UpdateDataTable"
     ''' <summary>
-    ''' Removes the cached row, then reads the record from the server by id. Always returns True.
+    ''' Removes the cached row, then reads the record from the server by id and puts it back into
+    ''' the cached table. Always returns True.
     ''' </summary>
     Public Function UpdateLocalTable(xID_AUDIT As Integer) As Boolean
         Me.DeleteLocalTable(xID_AUDIT)
-        Me.LoadTable(xID_AUDIT, True)
+        Dim Loaded As DataTable = Me.LoadTable(xID_AUDIT, True)
+        For Each dr1 As DataRow In Loaded.Rows
+            tTable.ImportRow(dr1)
+        Next
 
         Return True
     End Function
@@ -219,13 +223,15 @@ Public Class TCMETA_AUDIT
     End Sub
     Public Sub UpdateRow()
         Me.FillArrrayRow()
+        Dim rowIndex As Integer = Me.FindRowIndex
+        If rowIndex < 0 Then Return
         Dim i As Integer
         For i = 0 To tTable.Columns.Count - 1
             ' Columns are matched by position: the value at index i in arr_N_ALL goes into the
             ' i-th column of tTable. FillArrrayRow must therefore list the fields in the table's
             ' column order. If the table has more columns than the list holds, arr_N_ALL(i)
             ' throws.
-            Me.tTable.Rows(Me.FindRowIndex)(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
+            Me.tTable.Rows(rowIndex)(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
         Next
     End Sub
 
@@ -238,6 +244,7 @@ Public Class TCMETA_AUDIT
                 Return i
             End If
         Next
+        Return -1
     End Function
 
 
