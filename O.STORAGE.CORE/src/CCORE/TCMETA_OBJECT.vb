@@ -87,13 +87,15 @@ Public Class TCMETA_OBJECT
         Dim myTableConc As New DataTable
         Dim myRow As DataRow
         If refresh = True Then
+            Dim myTableLoad As New DataTable
             strSQL = "SELECT * FROM " & "META_OBJECT " & " WHERE ID_META = " & xID_META.ToString()
             prikaz.CommandText = strSQL
             myDao.SelectCommand = prikaz
-            myDao.Fill(myTableConc)
-            O.SS.html.ConvertTableHTML_back(myTableConc, True)
-            For i = 0 To myTableConc.Rows.Count - 1
-                myRow = myTableConc.Rows(i)
+            myDao.Fill(myTableLoad)
+            O.SS.html.ConvertTableHTML_back(myTableLoad, True)
+            myTableConc = myTableLoad.Clone()
+            For i = 0 To myTableLoad.Rows.Count - 1
+                myRow = myTableLoad.Rows(i)
                 myTableConc.ImportRow(myRow)
             Next
             Return myTableConc
@@ -101,7 +103,7 @@ Public Class TCMETA_OBJECT
         myTableConc = tTable.Clone()
         For i = 0 To tTable.Rows.Count - 1
             ' refresh is reused here as the match flag for the current row.
-            refresh = Convert.ToInt16(tTable.Rows(i).Item("ID_META")) = xID_META
+            refresh = Convert.ToInt32(tTable.Rows(i).Item("ID_META")) = xID_META
             If refresh = True Then
                 myRow = tTable.Rows(i)
                 myTableConc.ImportRow(myRow)
@@ -116,7 +118,7 @@ Public Class TCMETA_OBJECT
     Private Function DeleteLocalTable(ByVal xID_META As Int32) As Boolean
         Dim i As Int32
         For i = 0 To tTable.Rows.Count - 1
-            If Convert.ToInt16(tTable.Rows(i).Item("ID_META")) = xID_META Then
+            If Convert.ToInt32(tTable.Rows(i).Item("ID_META")) = xID_META Then
                 tTable.Rows.RemoveAt(i)
                 ' The For bound is evaluated once at the start. Removing a row shifts the later
                 ' rows down, so the loop must stop at this point.
@@ -131,7 +133,9 @@ Public Class TCMETA_OBJECT
     ''' </summary>
     Public Function UpdateLocalTable(ByVal xID_META As Int32) As Boolean
         DeleteLocalTable(xID_META)
-        LoadTable(xID_META, True)
+        For Each myRow As DataRow In LoadTable(xID_META, True).Rows
+            tTable.ImportRow(myRow)
+        Next
         Return True
     End Function
     ''' <summary>
@@ -160,6 +164,7 @@ Public Class TCMETA_OBJECT
     ''' table would index past the end of arr_N_ALL.
     ''' </summary>
     Public Sub UpdateRow()
+        If FindRowIndex() < 0 Then Exit Sub
         FillArrrayRow()
         For i = 0 To arr_N_ALL.Count - 1
             ' FindRowIndex scans the table again for every column.
@@ -172,6 +177,7 @@ Public Class TCMETA_OBJECT
                 Return i
             End If
         Next
+        Return -1
     End Function
     ''' <summary>
     ''' Keep this order identical to AddRow, since both map onto the same column positions.
