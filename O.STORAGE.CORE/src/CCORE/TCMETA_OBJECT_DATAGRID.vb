@@ -84,10 +84,12 @@ if refresh = True then
 Me.strSQL = "SELECT * FROM META_OBJECT_DATAGRID  WHERE ID_META_DATAGRID = " & xID_META_DATAGRID.ToString()
 Me.prikaz.CommandText = Me.strSQL
 Me.myDao.SelectCommand = Me.prikaz 
-myDao.Fill(dt)
-O.SS.html.ConvertTableHTML_back(dt, True)
-For i As Integer = 0 To dt.Rows.Count - 1 
-row = dt.Rows(i)
+Dim fetched As New System.Data.DataTable
+myDao.Fill(fetched)
+O.SS.html.ConvertTableHTML_back(fetched, True)
+dt = fetched.Clone()
+For i As Integer = 0 To fetched.Rows.Count - 1 
+row = fetched.Rows(i)
 dt.ImportRow(row)
 Next 
 Return dt 
@@ -96,8 +98,8 @@ else
 ' no rows with the cache.
 dt = tTable.Clone()
 For i As Integer = 0 To tTable.Rows.Count - 1 
-' ToInt16 throws OverflowException for an ID above 32767 or below -32768.
-if System.convert.ToInt16 (tTable.Rows(i)("ID_META_DATAGRID")) = xID_META_DATAGRID then
+' ToInt32 throws OverflowException for a value outside the Integer range.
+if System.convert.ToInt32 (tTable.Rows(i)("ID_META_DATAGRID")) = xID_META_DATAGRID then
 row = tTable.Rows(i)
 dt.ImportRow(row)
 End If
@@ -114,7 +116,7 @@ Private Function DeleteLocalTable(ByVal xID_META_DATAGRID As Integer) As Boolean
 For i As Integer = 0 To tTable.Rows.Count - 1 
 ' Stops at the first match, so only one row per ID is removed. Exit For is needed because RemoveAt
 ' shifts the later rows down while the loop bound stays fixed.
-if System.convert.ToInt16 (tTable.Rows(i)("ID_META_DATAGRID")) = xID_META_DATAGRID then
+if System.convert.ToInt32 (tTable.Rows(i)("ID_META_DATAGRID")) = xID_META_DATAGRID then
 tTable.Rows.RemoveAt (i)
 Exit For 
 End If
@@ -124,7 +126,9 @@ End Function
 
 Public Function UpdateLocalTable(ByVal xID_META_DATAGRID As Integer) As Boolean 
 Me.DeleteLocalTable(xID_META_DATAGRID) 
-Me.LoadTable(xID_META_DATAGRID, true) 
+For Each r As System.Data.DataRow In Me.LoadTable(xID_META_DATAGRID, true).Rows
+tTable.ImportRow(r)
+Next
 Return true 
 End Function
 
@@ -151,8 +155,10 @@ End Sub
 
 Public Sub UpdateRow()
 FillArrrayRow()
+Dim ix As Integer = Me.FindRowIndex()
+If tTable.Rows.Count = 0 OrElse tTable.Rows(ix)("ID_META_DATAGRID") <> Me.ID_META_DATAGRID Then Exit Sub
 For i As Integer = 0 To tTable.Columns.Count - 1 
-tTable.Rows(Me.FindRowIndex())(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
+tTable.Rows(ix)(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
 Next 
 End Sub
 
