@@ -130,9 +130,11 @@ Public Class TCMETA_OPTION
     Public Sub UpdateRow()
         FillArrrayRow()
         Dim i As Integer
+        Dim k As Integer = FindRowIndex()
+        If k >= tTable.Rows.Count OrElse Not (tTable.Rows(k)("MYNAME") = MYNAME) Then Exit Sub
         For i = 0 To tTable.Columns.Count - 1
             ' arr_N_ALL is filled in the column order of tTable, so item i is written to column i.
-            tTable.Rows(FindRowIndex())(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
+            tTable.Rows(k)(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
         Next
     End Sub
     Public Function FindRowIndex() As Integer
