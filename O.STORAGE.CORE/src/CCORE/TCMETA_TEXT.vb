@@ -74,20 +74,22 @@ Public Shared tTable As New DataTable
             strSQL = "SELECT * FROM META_TEXT  WHERE ID_TEXT = " & xID_TEXT.ToString
             prikaz.CommandText = strSQL
             myDao.SelectCommand = prikaz
-            myDao.Fill(tbl)
-            O.SS.html.ConvertTableHTML_back(tbl, True)
+            Dim tblFill As New DataTable
+            myDao.Fill(tblFill)
+            O.SS.html.ConvertTableHTML_back(tblFill, True)
+            tbl = tblFill.Clone
 
             Dim RowNew As DataRow
-            For i = 0 To tbl.Rows.Count - 1
-                RowNew = tbl.Rows(i)
+            For i = 0 To tblFill.Rows.Count - 1
+                RowNew = tblFill.Rows(i)
                 tbl.ImportRow(RowNew)
             Next
             Return tbl
         Else
             tbl = tTable.Clone
             For i = 0 To tTable.Rows.Count - 1
-                ' An ID outside the Int16 range throws OverflowException.
-                If Convert.ToInt16(tTable.Rows(i)("ID_TEXT")) = xID_TEXT Then
+                ' An ID outside the Int32 range throws OverflowException.
+                If Convert.ToInt32(tTable.Rows(i)("ID_TEXT")) = xID_TEXT Then
                     Dim RowNew As DataRow
                     RowNew = tTable.Rows(i)
                     tbl.ImportRow(RowNew)
@@ -101,7 +103,7 @@ Public Shared tTable As New DataTable
     Private Function DeleteLocalTable(ByVal xID_TEXT As Integer) As Boolean
         Dim i As Integer
         For i = 0 To tTable.Rows.Count - 1
-            If Convert.ToInt16(tTable.Rows(i)("ID_TEXT")) = xID_TEXT Then
+            If Convert.ToInt32(tTable.Rows(i)("ID_TEXT")) = xID_TEXT Then
                 ' Only the first matching row is removed. True is returned even when nothing
                 ' matched.
                 tTable.Rows.RemoveAt(i)
@@ -113,7 +115,10 @@ Public Shared tTable As New DataTable
     Function UpdateLocalTable(ByVal xID_TEXT As Integer) As Boolean
 
         DeleteLocalTable(xID_TEXT)
-        LoadTable(xID_TEXT, True)
+        Dim tblLoaded As DataTable = LoadTable(xID_TEXT, True)
+        For Each RowLoaded As DataRow In tblLoaded.Rows
+            tTable.ImportRow(RowLoaded)
+        Next
         Return True
     End Function
     Sub UpdateDataTable(ByVal Row As Integer, ByVal Column As String, ByVal Value As Object)
@@ -140,6 +145,7 @@ Public Shared tTable As New DataTable
     Sub UpdateRow()
         Dim i As Integer
         FillArrrayRow()
+        If FindRowIndex() < 0 Then Exit Sub
         For i = 0 To tTable.Columns.Count - 1
             ' Column i is filled from list item i, so the table must have exactly the four columns
             ' in the order FillArrrayRow adds them. FindRowIndex runs again for every column.
@@ -147,7 +153,7 @@ Public Shared tTable As New DataTable
         Next
     End Sub
     ''' <summary>
-    ''' When no row matches, the function returns 0, the default for Integer.
+    ''' When no row matches, the function returns -1.
     ''' </summary>
     Function FindRowIndex() As Integer
         Dim i As Integer
@@ -156,7 +162,7 @@ Public Shared tTable As New DataTable
                 Return i
             End If
         Next
-
+        Return -1
     End Function
     Sub FillArrrayRow()
         arr_N_ALL.Clear()
