@@ -74,7 +74,9 @@ Public Class iCMETA_OBJECT_DATAGRID
             prikaz.CommandText = strSQL
             aName.Clear()
             aStatus.Clear()
+            aFrozen.Clear()
             aCaption.Clear()
+            aDataProperty.Clear()
             aDataType.Clear()
             aDataColor.Clear()
             aRank.Clear()
