@@ -89,8 +89,8 @@ Public Class connect
 	Public Shared ReadOnly Property CommandCiselnik() As OleDbCommand
 		Get
 			If pOledbConnCiselnik Is Nothing Then OpenCiselnik()
-			pprikaz.Connection = pOledbConnCiselnik
-			Return pprikaz
+			pprikazCiselnik.Connection = pOledbConnCiselnik
+			Return pprikazCiselnik
 		End Get
 	End Property
 
