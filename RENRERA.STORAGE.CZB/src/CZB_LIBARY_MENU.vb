@@ -680,7 +680,13 @@ Public Function DELETE() As Boolean
     Return DELETE(False)
 End Function
 Public Function DELETE(ID_MENU As String) As Boolean
-    Return DELETE(False)
+    Dim ownId As Object = Me.ID_MENU
+    Me.ID_MENU = ID_MENU
+    Try
+        Return DELETE(False)
+    Finally
+        Me.ID_MENU = ownId
+    End Try
 End Function
 '-------------------------------------------------------------------------------------------------------------------
 Public Function DELETEALL() As Boolean
