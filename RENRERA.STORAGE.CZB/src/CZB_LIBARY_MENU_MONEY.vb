@@ -707,7 +707,19 @@ Public Class CZB_LIBARY_MENU_MONEY
       Return DELETE(False)
    End Function
    Public Function DELETE(ByVal ID_MENU_MONEY As String) As Boolean
-      Return DELETE(False)
+      ' Removes only the row that matches the key passed in.
+      strSQL = " DELETE FROM ZB_LIBARY_MENU_MONEY"
+      strSQL &= " WHERE  ID_MENU_MONEY = ?"
+      prikaz.CommandText = strSQL
+      prikaz.Parameters.Clear()
+      AddKeyParameter(ID_MENU_MONEY)
+      Try
+         prikaz.ExecuteNonQuery()
+         Return True
+      Catch
+         Debug.WriteLine(Err.Description)
+         Return False
+      End Try
    End Function
 
    ''' <summary>
