@@ -289,12 +289,14 @@ chyba:
     Public Function COPY(sourceID As String, destinationID As String) As Boolean
         strSQL = " INSERT INTO ZB_LIBARY_MONEY(NOMINAL, CREATOR, DESIGN, COUNTRY, VALID, CODE, AKTUAL_PRICE, PURCHASE_PRICE, NOTE1, NOTE2, NOTE3, NOTE4, STAMP_TICKS, ID_PERSON, RESOURCE_FILE1, QUALITY, RESOURCE_FILE2, RESOURCE_FILE3, RESOURCE_FILE4, COUNT_MONEY, ISPICTURE1, ISPICTURE2, DATE_INCOMING, M_WIDTH, M_HEIGHT, M_WEIGHT, M_COMPOSITION, SUPPLIER, SUPPLIER_CONTACT, POCET_KUSOV, OBSERVE, RESERVE, STATUS, DIAMETER, SELL_DATE, SELL_PRIZE, SELL_NAME, SELL_CONTACT, RANK, ID_MONEY)"
         strSQL = strSQL & " SELECT NOMINAL, CREATOR, DESIGN, COUNTRY, VALID, CODE, AKTUAL_PRICE, PURCHASE_PRICE, NOTE1, NOTE2, NOTE3, NOTE4, STAMP_TICKS, ID_PERSON, RESOURCE_FILE1, QUALITY, RESOURCE_FILE2, RESOURCE_FILE3, RESOURCE_FILE4, COUNT_MONEY, ISPICTURE1, ISPICTURE2, DATE_INCOMING, M_WIDTH, M_HEIGHT, M_WEIGHT, M_COMPOSITION, SUPPLIER, SUPPLIER_CONTACT, POCET_KUSOV, OBSERVE, RESERVE, STATUS, DIAMETER, SELL_DATE, SELL_PRIZE, SELL_NAME, SELL_CONTACT, RANK, '" + Replace(destinationID, "'", "''") + "' FROM ZB_LIBARY_MONEY"
-        strSQL = strSQL & "  WHERE ID_MONEY = " + sourceID
+        strSQL = strSQL & "  WHERE ID_MONEY = ?"
         Try
-            prikaz.CommandText = strSQL : prikaz.ExecuteNonQuery()
+            prikaz.CommandText = strSQL : prikaz.Parameters.Clear() : prikaz.Parameters.AddWithValue("@ID_MONEY", sourceID) : prikaz.ExecuteNonQuery()
             Return True
         Catch Ex As Exception
             Return False
+        Finally
+            prikaz.Parameters.Clear()
         End Try
     End Function
 
@@ -314,7 +316,15 @@ chyba:
     End Function
 
     Public Function DELETE(ID_MONEY As String) As Boolean
-        Return DELETE(False)
+        strSQL = " DELETE FROM ZB_LIBARY_MONEY WHERE ID_MONEY = ?"
+        prikaz.CommandText = strSQL : prikaz.Parameters.Clear() : prikaz.Parameters.AddWithValue("@ID_MONEY", ID_MONEY)
+        Try
+            prikaz.ExecuteNonQuery() : Return True
+        Catch
+            Debug.WriteLine(Err.Description) : Return False
+        Finally
+            prikaz.Parameters.Clear()
+        End Try
     End Function
 
     Public Function DELETEALL() As Boolean
