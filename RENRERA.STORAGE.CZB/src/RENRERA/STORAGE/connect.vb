@@ -108,8 +108,8 @@ Public Class connect
             If pOledbConnCiselnik Is Nothing Then
                 OpenCiselnik()
             End If
-            pprikaz.Connection = pOledbConnCiselnik
-            Return pprikaz
+            pprikazCiselnik.Connection = pOledbConnCiselnik
+            Return pprikazCiselnik
         End Get
     End Property
 #End Region
