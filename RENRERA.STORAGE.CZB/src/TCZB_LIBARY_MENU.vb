@@ -94,9 +94,8 @@ Public Class TCZB_LIBARY_MENU
             ' rows are imported into it.
             tDataTable = TCZB_LIBARY_MENU.tTable.Clone()
             For i As Integer = 0 To TCZB_LIBARY_MENU.tTable.Rows.Count - 1
-                ' IDs are compared as Int16, so a cached ID above 32767 makes Convert.ToInt16
-                ' throw an OverflowException.
-                If Convert.ToInt16(TCZB_LIBARY_MENU.tTable.Rows(i).Item("ID_MENU")) = xID_MENU Then
+                ' IDs are compared as Int32.
+                If Convert.ToInt32(TCZB_LIBARY_MENU.tTable.Rows(i).Item("ID_MENU")) = xID_MENU Then
                     row = TCZB_LIBARY_MENU.tTable.Rows(i)
                     tDataTable.ImportRow(row)
                 End If
@@ -115,7 +114,7 @@ Public Class TCZB_LIBARY_MENU
         '---dohledani existence v tabulce db
         Dim index As Integer
         For index = 0 To TCZB_LIBARY_MENU.tTable.Rows.Count - 1
-            If Convert.ToInt16(TCZB_LIBARY_MENU.tTable.Rows(index).Item("ID_MENU")) = xID_MENU Then
+            If Convert.ToInt32(TCZB_LIBARY_MENU.tTable.Rows(index).Item("ID_MENU")) = xID_MENU Then
                 '---vymaz z tabulky radek
                 TCZB_LIBARY_MENU.tTable.Rows.RemoveAt(index)
                 Exit For
@@ -166,13 +165,14 @@ Public Class TCZB_LIBARY_MENU
     ''' </summary>
     Public Sub UpdateRow()
         Me.FillArrrayRow()
+        Dim rowIndex As Integer = Me.FindRowIndex
+        If rowIndex < 0 Then Exit Sub
         For i As Integer = 0 To TCZB_LIBARY_MENU.tTable.Columns.Count - 1
-            TCZB_LIBARY_MENU.tTable.Rows(Me.FindRowIndex).Item(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
+            TCZB_LIBARY_MENU.tTable.Rows(rowIndex).Item(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
         Next
     End Sub
     ''' <summary>
-    ''' Returns the first cached row whose ID_MENU matches. With no match the function ends without
-    ''' a Return and gives 0, which is the first row.
+    ''' Returns the first cached row whose ID_MENU matches. With no match it returns -1.
     ''' </summary>
     Public Function FindRowIndex() As Integer
         For i As Integer = 0 To TCZB_LIBARY_MENU.tTable.Rows.Count - 1
@@ -180,6 +180,7 @@ Public Class TCZB_LIBARY_MENU
                 Return i
             End If
         Next
+        Return -1
     End Function
     ''' <summary>
     ''' The order of the Add calls here sets the column mapping used by UpdateRow.
