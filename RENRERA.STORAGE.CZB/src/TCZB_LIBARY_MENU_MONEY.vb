@@ -88,8 +88,8 @@ Public Class TCZB_LIBARY_MENU_MONEY
             ' the matching rows.
             Table = TCZB_LIBARY_MENU_MONEY.tTable.Clone
             For i = 0 To TCZB_LIBARY_MENU_MONEY.tTable.Rows.Count - 1
-                ' Ids are converted to Int16, so an id above 32767 throws OverflowException here.
-                If Convert.ToInt16(TCZB_LIBARY_MENU_MONEY.tTable.Rows(i)("ID_MENU_MONEY")) = xID_MENU_MONEY Then
+                ' Ids are converted to Int32 to match the parameter type.
+                If Convert.ToInt32(TCZB_LIBARY_MENU_MONEY.tTable.Rows(i)("ID_MENU_MONEY")) = xID_MENU_MONEY Then
                     Row = TCZB_LIBARY_MENU_MONEY.tTable.Rows(i)
                     Table.ImportRow(Row)
                 End If
@@ -100,7 +100,7 @@ Public Class TCZB_LIBARY_MENU_MONEY
     Private Function DeleteLocalTable(ByVal xID_MENU_MONEY As Int32) As Boolean
         Dim i As Integer
         For i = 0 To TCZB_LIBARY_MENU_MONEY.tTable.Rows.Count - 1
-            If Convert.ToInt16(TCZB_LIBARY_MENU_MONEY.tTable.Rows(i)("ID_MENU_MONEY")) = xID_MENU_MONEY Then
+            If Convert.ToInt32(TCZB_LIBARY_MENU_MONEY.tTable.Rows(i)("ID_MENU_MONEY")) = xID_MENU_MONEY Then
                 ' Exit For stops the loop at the first match, because RemoveAt shifts the
                 ' remaining rows. The function returns True even when no row matched.
                 TCZB_LIBARY_MENU_MONEY.tTable.Rows.RemoveAt(i)
@@ -148,6 +148,8 @@ Public Class TCZB_LIBARY_MENU_MONEY
     End Sub
     Public Sub UpdateRow()
         FillArrrayRow()
+        Dim idx As Integer = FindRowIndex()
+        If TCZB_LIBARY_MENU_MONEY.tTable.Rows.Count = 0 OrElse TCZB_LIBARY_MENU_MONEY.tTable.Rows(idx)("ID_MENU_MONEY") <> ID_MENU_MONEY Then Exit Sub
         For i = 0 To TCZB_LIBARY_MENU_MONEY.tTable.Columns.Count - 1
             ' Values are written by column position, so arr_N_ALL must list fields in the same
             ' order as the table's columns. FindRowIndex runs again for every column.
