@@ -91,11 +91,13 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
             strSQL = "SELECT * FROM ZB_LIBARY_MONEY  WHERE ID_MONEY = " & xID_MONEY.ToString()
             prikaz.CommandText = strSQL
             myDao.SelectCommand = prikaz
-            myDao.Fill(t)
-            ConvertTableHTML_back(t, True)
+            Dim tLoaded As New System.Data.DataTable
+            myDao.Fill(tLoaded)
+            ConvertTableHTML_back(tLoaded, True)
+            t = tLoaded.Clone
 
-            For i As Integer = 0 To t.Rows.Count - 1
-                Dim r As System.Data.DataRow = t.Rows(i)
+            For i As Integer = 0 To tLoaded.Rows.Count - 1
+                Dim r As System.Data.DataRow = tLoaded.Rows(i)
                 t.ImportRow(r)
             Next
             Return t
@@ -105,9 +107,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
             t = tTable.Clone
 
             For i As Integer = 0 To tTable.Rows.Count - 1
-                ' Convert.ToInt16 throws OverflowException for IDs outside -32768 to 32767 and
-                ' InvalidCastException on DBNull, so IDs must stay in that range.
-                If Convert.ToInt16(tTable.Rows(i).Item("ID_MONEY")) = xID_MONEY Then
+                ' Convert.ToInt32 throws InvalidCastException on DBNull.
+                If Convert.ToInt32(tTable.Rows(i).Item("ID_MONEY")) = xID_MONEY Then
                     Dim r As System.Data.DataRow = tTable.Rows(i)
                     t.ImportRow(r)
                 End If
@@ -118,8 +119,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
 
     Private Function DeleteLocalTable(ByVal xID_MONEY As Integer) As Boolean
         For i As Integer = 0 To tTable.Rows.Count - 1
-            ' Same Int16 range rule as in LoadTable: an ID above 32767 throws here.
-            If Convert.ToInt16(tTable.Rows(i).Item("ID_MONEY")) = xID_MONEY Then
+            ' Same Int32 conversion as in LoadTable.
+            If Convert.ToInt32(tTable.Rows(i).Item("ID_MONEY")) = xID_MONEY Then
                 ' Exit For is required: RemoveAt shifts later rows up while the loop bound was
                 ' fixed at the start, so continuing would skip a row and run past the end. Only
                 ' the first row with the ID is removed.
@@ -136,7 +137,10 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
     ''' </summary>
     Public Function UpdateLocalTable(ByVal xID_MONEY As Integer) As Boolean
         DeleteLocalTable(xID_MONEY)
-        LoadTable(xID_MONEY, True)
+        Dim tReloaded As System.Data.DataTable = LoadTable(xID_MONEY, True)
+        For Each r As System.Data.DataRow In tReloaded.Rows
+            tTable.ImportRow(r)
+        Next
         Return True
     End Function
 
@@ -205,6 +209,7 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
     ''' </summary>
     Public Sub UpdateRow()
         FillArrrayRow()
+        If FindRowIndex() < 0 Then Exit Sub
 
         For i As Integer = 0 To tTable.Columns.Count - 1
             ' Column i takes arr_N_ALL(i), so FillArrrayRow must list its values in the table's
@@ -217,8 +222,7 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
 
     ''' <summary>
     ''' Returns the position of the first row whose ID_MONEY equals this record's. With no match the
-    ''' loop falls through and the function returns Integer's default, 0, which is the index of the
-    ''' first row.
+    ''' function returns -1.
     ''' </summary>
     Public Function FindRowIndex() As Integer
         For i As Integer = 0 To tTable.Rows.Count - 1
@@ -226,6 +230,7 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
                 Return i
             End If
         Next
+        Return -1
     End Function
 
     ''' <summary>
