@@ -9,8 +9,8 @@ Public Class iCZB_LIBARY_MENU
         strSQL = "SELECT * FROM ZB_LIBARY_MENU"
         prikaz.CommandText = strSQL
         myDao.SelectCommand = prikaz
-        ' myTable is a field and Fill appends to it, so a second LoadMenuTree on the same instance
-        ' loads the rows twice.
+        ' myTable is a field and Fill appends to it, so it is cleared before each load.
+        myTable.Clear()
         myDao.Fill(myTable)
         O.SS.html.ConvertTableHTML_back(myTable, True)
         For i As Integer = 0 To myTable.Rows.Count - 1
