@@ -89,8 +89,7 @@ Public Class TCC_MENA : Inherits CC_MENA
             ' schema.
             aTable = tTable.Clone
             For i As Integer = 0 To tTable.Rows.Count - 1
-              ' Convert.ToInt16 throws OverflowException for a MENO outside -32768 to 32767.
-              if Convert.ToInt16(tTable.Rows(i).Item("MENO")) = xMENO 
+              if Convert.ToInt32(tTable.Rows(i).Item("MENO")) = xMENO 
                     Dim rowX = tTable.Rows(i)
                     aTable.ImportRow(rowX)
                 End If
@@ -102,7 +101,7 @@ Public Class TCC_MENA : Inherits CC_MENA
 
     Private Function DeleteLocalTable(ByVal xMENO As Integer) As Boolean
         for i As Integer = 0 to tTable.Rows.Count-1
-           if Convert.ToInt16(tTable.Rows(i).Item("MENO")) = xMENO 
+           if Convert.ToInt32(tTable.Rows(i).Item("MENO")) = xMENO 
                 ' Removing shifts later indices while the loop bound stays fixed, so the loop
                 ' stops after the first match.
                 tTable.Rows.RemoveAt(i)

@@ -183,9 +183,7 @@ Public Class TCC_POMER
             ' Clone copies only the schema, and then only rows with the matching ID are imported.
             tmpTable = tTable.Clone
             For ix As Integer = 0 To tTable.Rows.Count - 1
-                ' Convert.ToInt16 throws OverflowException for ID_POMER values outside -32768 to
-                ' 32767.
-                If Convert.ToInt16(tTable.Rows(ix)("ID_POMER")) = xID_POMER Then
+                If Convert.ToInt32(tTable.Rows(ix)("ID_POMER")) = xID_POMER Then
                     tmpRow = tTable.Rows(ix)
                     tmpTable.ImportRow(tmpRow)
                 End If
@@ -197,7 +195,7 @@ Public Class TCC_POMER
         ' Only the first matching row is removed. Exit For also stops the loop from indexing past
         ' the shortened collection, because the bound was fixed at loop start.
         For ix As Integer = 0 To tTable.Rows.Count - 1
-            If Convert.ToInt16(tTable.Rows(ix)("ID_POMER")) = xID_POMER Then
+            If Convert.ToInt32(tTable.Rows(ix)("ID_POMER")) = xID_POMER Then
                 tTable.Rows.RemoveAt(ix)
                 Exit For
             End If

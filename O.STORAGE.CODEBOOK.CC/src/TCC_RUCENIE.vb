@@ -89,8 +89,7 @@ Public Class TCC_RUCENIE
       ' detached from the cache.
       tsel = TCC_RUCENIE.tTable.Clone()
       For iRow = 0 To TCC_RUCENIE.tTable.Rows.Count - 1
-        ' Convert.ToInt16 throws OverflowException for any ID above 32767.
-        If Convert.ToInt16(TCC_RUCENIE.tTable.Rows(iRow)("ID_RUCENIE")) = xID_RUCENIE Then
+        If Convert.ToInt32(TCC_RUCENIE.tTable.Rows(iRow)("ID_RUCENIE")) = xID_RUCENIE Then
           rR = TCC_RUCENIE.tTable.Rows(iRow)
           tsel.ImportRow(rR)
         End If
@@ -101,7 +100,7 @@ Public Class TCC_RUCENIE
 
     Private Function DeleteLocalTable(ByVal xID_RUCENIE As Integer) As Boolean
         For iRow = 0 To TCC_RUCENIE.tTable.Rows.Count - 1
-            If Convert.ToInt16(TCC_RUCENIE.tTable.Rows(iRow)("ID_RUCENIE")) = xID_RUCENIE Then
+            If Convert.ToInt32(TCC_RUCENIE.tTable.Rows(iRow)("ID_RUCENIE")) = xID_RUCENIE Then
                 TCC_RUCENIE.tTable.Rows.RemoveAt(iRow)
                 ' Stops at the first match, because removing a row shifts the later rows while the
                 ' loop bound stays fixed.

@@ -105,8 +105,7 @@ Public Class TCC_SPOSOB_PLATBA
         dtTable = tTable.Clone()
         For i = 0 To tTable.Rows.Count - 1
 
-            ' Convert.ToInt16 throws OverflowException for an id above 32767 or below -32768.
-            If Convert.ToInt16(tTable.Rows(i).Item("ID_SPOSOB_PLATBA")) = xID_SPOSOB_PLATBA Then
+            If Convert.ToInt32(tTable.Rows(i).Item("ID_SPOSOB_PLATBA")) = xID_SPOSOB_PLATBA Then
                 Dim row As DataRow = tTable.Rows(i)
                 dtTable.ImportRow(row)
 
@@ -121,7 +120,7 @@ Public Class TCC_SPOSOB_PLATBA
         Dim i As Integer
 
         For i = 0 To tTable.Rows.Count - 1
-            If Convert.ToInt16(tTable.Rows(i).Item("ID_SPOSOB_PLATBA")) = xID_SPOSOB_PLATBA Then
+            If Convert.ToInt32(tTable.Rows(i).Item("ID_SPOSOB_PLATBA")) = xID_SPOSOB_PLATBA Then
                 ' Exit For is required here. The loop bound was fixed before RemoveAt shifted the
                 ' rows, so going on would index past the end.
                 tTable.Rows.RemoveAt(i)

@@ -90,7 +90,7 @@ Public Class TCC_STATE
         ' --- from local database ---
         table = tTable.Clone
         For i = 0 To tTable.Rows.Count - 1
-            If System.Convert.ToInt16(tTable.Rows(i).Item("ID_STATE")) = xID_STATE Then
+            If System.Convert.ToInt32(tTable.Rows(i).Item("ID_STATE")) = xID_STATE Then
                 Dim row As DataRow = tTable.Rows(i)
                 table.ImportRow(row)
             End If
@@ -101,7 +101,7 @@ Public Class TCC_STATE
     Private Function DeleteLocalTable(ByVal xID_STATE As Integer) As Boolean
         Dim i As Integer
         For i = 0 To tTable.Rows.Count - 1
-            If System.Convert.ToInt16(tTable.Rows(i).Item("ID_STATE")) = xID_STATE Then
+            If System.Convert.ToInt32(tTable.Rows(i).Item("ID_STATE")) = xID_STATE Then
                 tTable.Rows.RemoveAt(i)
                 ' Leaving the loop right after RemoveAt stops at the first match, before the
                 ' shifted indexes run past the shortened table.

@@ -630,9 +630,7 @@ Public Class TCC_TITUL
         Else
             tNewTable = tTable.Clone
             For i = 0 To tTable.Rows.Count - 1
-                ' Convert.ToInt16 only handles IDs from -32768 to 32767. Outside that range it
-                ' throws OverflowException.
-                If Convert.ToInt16(tTable.Rows(i).Item("ID_TITUL")) = xID_TITUL Then
+                If Convert.ToInt32(tTable.Rows(i).Item("ID_TITUL")) = xID_TITUL Then
                     R = tTable.Rows(i)
                     tNewTable.ImportRow(R)
                 End If
@@ -647,7 +645,7 @@ Public Class TCC_TITUL
     Private Function DeleteLocalTable(ByVal xID_TITUL As Integer) As Boolean
         Dim i As Integer
         For i = 0 To tTable.Rows.Count - 1
-            If Convert.ToInt16(tTable.Rows(i).Item("ID_TITUL")) = xID_TITUL Then
+            If Convert.ToInt32(tTable.Rows(i).Item("ID_TITUL")) = xID_TITUL Then
                 tTable.Rows.RemoveAt(i)
                 Exit For
             End If

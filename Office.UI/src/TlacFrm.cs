@@ -301,14 +301,11 @@ namespace Office.UI
                                     ea.IDENTIFIKATOR = "ID_OSOBA";
                                     ea.METAEDITOR = O.STORAGE.CORE.SharedVariables.UserName;
                                     ea.METAPCUSER = System.Environment.UserName;
-                                    // ID_Osoba is narrowed to Int16; Convert throws
-                                    // OverflowException above 32767, and the catch below shows
-                                    // that as a message instead of opening the report.
-                                    ea.METAVALUE = Convert.ToInt16(ID_Osoba);
+                                    ea.METAVALUE = Convert.ToInt32(ID_Osoba);
                                     ea.METAOBJECT = "controlOsoba2";
                                     ea.METAPC = System.Environment.MachineName;
                                     ea.METAFILE = newDestination;
-                                    ea.ID_OSOBA = Convert.ToInt16(ID_Osoba);
+                                    ea.ID_OSOBA = Convert.ToInt32(ID_Osoba);
                                     ea.ADD();
                                 }
                             }
@@ -344,7 +341,7 @@ namespace Office.UI
                                     ea.IDENTIFIKATOR = "ID_OSOBA";
                                     ea.METAEDITOR = O.STORAGE.CORE.SharedVariables.UserName;
                                     ea.METAPCUSER = System.Environment.UserName;
-                                    ea.METAVALUE = Convert.ToInt16(ID_Osoba);
+                                    ea.METAVALUE = Convert.ToInt32(ID_Osoba);
                                     ea.METAOBJECT = "controlOsoba2";
                                     ea.METAPC = System.Environment.MachineName;
                                     ea.METAFILE = newDestination;

@@ -88,8 +88,7 @@ Public Class TCMETA_OBJECT_PRINT
             ' cached rows.
             xTabTemp = tTable.Clone
             For x = 0 To tTable.Rows.Count - 1
-                ' Convert.ToInt16 throws OverflowException for IDs outside -32768 to 32767.
-                If Convert.ToInt16(tTable.Rows(x)("ID_META")) = xID_META Then
+                If Convert.ToInt32(tTable.Rows(x)("ID_META")) = xID_META Then
                     Dim row As DataRow = tTable.Rows(x)
                     xTabTemp.ImportRow(row)
                 End If
@@ -100,8 +99,7 @@ Public Class TCMETA_OBJECT_PRINT
     Private Function DeleteLocalTable(ByVal xID_META As Integer) As Boolean
         Dim x As Integer
         For x = 0 To tTable.Rows.Count - 1
-            ' Same Int16 limit on ID_META as in LoadTable.
-            If Convert.ToInt16(tTable.Rows(x)("ID_META")) = xID_META Then
+            If Convert.ToInt32(tTable.Rows(x)("ID_META")) = xID_META Then
                 tTable.Rows.RemoveAt(x)
                 ' Only the first matching row is removed. Leaving the loop here also keeps the
                 ' forward index valid after RemoveAt shifts the later rows.

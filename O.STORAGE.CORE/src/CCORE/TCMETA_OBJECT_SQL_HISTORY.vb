@@ -87,8 +87,7 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
         Else
             newTable = tTable.Clone
             For Ln = 0 To tTable.Rows.Count - 1
-                ' IDs must fit Int16 (up to 32767); a larger value throws OverflowException.
-                If Convert.ToInt16(tTable.Rows(Ln)("ID_SQL")) = xID_SQL Then
+                If Convert.ToInt32(tTable.Rows(Ln)("ID_SQL")) = xID_SQL Then
                     Dim Row As DataRow
                     Row = tTable.Rows(Ln)
                     newTable.ImportRow(Row)
@@ -101,7 +100,7 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
     Private Function DeleteLocalTable(ByVal xID_SQL As Integer) As Boolean
         Dim Ln As Integer
         For Ln = 0 To tTable.Rows.Count - 1
-            If Convert.ToInt16(tTable.Rows(Ln)("ID_SQL")) = xID_SQL Then
+            If Convert.ToInt32(tTable.Rows(Ln)("ID_SQL")) = xID_SQL Then
                 ' Only the first matching row is removed; leaving the loop also avoids reading
                 ' past the shifted indexes. Returns True even when nothing matched.
                 tTable.Rows.RemoveAt(Ln)

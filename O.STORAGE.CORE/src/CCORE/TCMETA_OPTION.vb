@@ -77,9 +77,7 @@ Public Class TCMETA_OPTION
             ' Clone copies only the schema, so t8 starts empty.
             t8 = tTable.Clone()
             For i = 0 To tTable.Rows.Count - 1
-                ' Convert.ToInt16 throws OverflowException for a stored MYNAME outside the Int16
-                ' range.
-                If (Convert.ToInt16(tTable.Rows(i)("MYNAME")) = xMYNAME) = True Then
+                If (Convert.ToInt32(tTable.Rows(i)("MYNAME")) = xMYNAME) = True Then
                     tRow = tTable.Rows(i)
                     t8.ImportRow(tRow)
                 End If
@@ -92,7 +90,7 @@ Public Class TCMETA_OPTION
         Dim i As Integer
 
         For i = 0 To tTable.Rows.Count - 1
-            If (Convert.ToInt16(tTable.Rows(i)("MYNAME")) = xMYNAME) = True Then
+            If (Convert.ToInt32(tTable.Rows(i)("MYNAME")) = xMYNAME) = True Then
                 ' RemoveAt shifts the later rows up while the loop bound stays fixed, so the loop
                 ' stops after the first match and only one row per MYNAME is removed.
                 tTable.Rows.RemoveAt(i)

@@ -162,7 +162,7 @@ Public Class iCMETA_OBJECT
     ''' <summary>
     ''' Matches on file name only, ignoring the directory, case-sensitively and first match wins, so
     ''' duplicate names in different folders resolve to the lowest ID_META. Returns 0 when nothing
-    ''' matches and -1 on any error, including an ID above 32767, which overflows Convert.ToInt16.
+    ''' matches and -1 on any error.
     ''' </summary>
     Public Function GetIDbyFileName(ByVal FileName As String, ByVal LoadListAgain As Boolean) As Integer
         Try
@@ -175,7 +175,7 @@ Public Class iCMETA_OBJECT
             For i = 0 To data.Rows.Count - 1
 
                 If Path.GetFileName(FileName) = Path.GetFileName(data.Rows(i).Item("METAFILE").ToString) Then
-                    Return Convert.ToInt16(data.Rows(i).Item("ID_META"))
+                    Return Convert.ToInt32(data.Rows(i).Item("ID_META"))
                 End If
             Next
             Return Nothing

@@ -296,9 +296,7 @@ Namespace CCORE
                     ' The match is exact and case-sensitive against the trimmed METAFILE, and the
                     ' first matching row wins.
                     If FileName = Tabulka.Rows(i).Item("METAFILE").ToString.Trim Then
-                        ' The ID goes through Int16, so an ID above 32767 throws and the caller
-                        ' gets -1.
-                        Return Convert.ToInt16(Tabulka.Rows(i).Item("ID_META"))
+                        Return Convert.ToInt32(Tabulka.Rows(i).Item("ID_META"))
                     End If
                 Next
                 ' Returning Nothing from an Integer function gives 0, so a missing name yields 0
