@@ -140,6 +140,7 @@ Public Class TCC_RUCENIE
 
     Public Sub UpdateRow()
         FillArrrayRow()
+        If FindRowIndex() < 0 Then Exit Sub
         For i = 0 To arr_N_ALL.Count - 1
             ' Columns are paired with arr_N_ALL by position; columns after the list's six keep
             ' their values.
@@ -154,9 +155,7 @@ Public Class TCC_RUCENIE
                 Return iRow
             End If
         Next
-        ' No match also returns 0, the first row's index. On an empty table, UpdateRow then
-        ' throws.
-        Return 0
+        Return -1
     End Function
 
     Public Sub FillArrrayRow()

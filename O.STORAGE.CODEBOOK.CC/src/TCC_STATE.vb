@@ -136,6 +136,7 @@ Public Class TCC_STATE
 
     Public Sub UpdateRow()
         FillArrrayRow()
+        If FindRowIndex() < 0 Then Exit Sub
         For i = 0 To arr_N_ALL.Count - 1
             tTable.Rows(FindRowIndex).Item(tTable.Columns(i).ColumnName) = arr_N_ALL(i)
         Next
@@ -147,6 +148,7 @@ Public Class TCC_STATE
                 Return i
             End If
         Next
+        Return -1
     End Function
 
     Public Sub FillArrrayRow()

@@ -133,6 +133,7 @@ Public Class TCMETA_OBJECT_PRINT
     End Sub
     Public Sub UpdateRow()
         FillArrrayRow()
+        If FindRowIndex() < 0 Then Exit Sub
         Dim x As Integer
         For x = 0 To arr_N_ALL.Count - 1
             ' Copies by position: the value at index x goes to column x. Adding or reordering a
@@ -143,10 +144,9 @@ Public Class TCMETA_OBJECT_PRINT
     Public Function FindRowIndex() As Integer
         Dim x As Integer
         For x = 0 To tTable.Rows.Count - 1
-            ' If no row matches, the loop ends without a Return and the function yields 0, which
-            ' is the first row.
             If tTable.Rows(x)("ID_META") = Me.ID_META Then Return x
         Next
+        Return -1
     End Function
     Public Sub FillArrrayRow()
         arr_N_ALL.Clear()

@@ -142,14 +142,14 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
     End Sub
     Public Sub UpdateRow()
         FillArrrayRow()
+        If FindRowIndex() < 0 Then Exit Sub
         Dim Col As Integer
         For Col = 0 To arr_N_ALL.Count - 1
             tTable.Rows(FindRowIndex).Item(tTable.Columns(Col).ColumnName) = arr_N_ALL.Item(Col)
         Next Col
     End Sub
     ''' <summary>
-    ''' With no matching row the function reaches its end without Return and yields 0, the Integer
-    ''' default.
+    ''' With no matching row the function returns -1.
     ''' </summary>
     Public Function FindRowIndex() As Integer
         Dim Ln As Integer
@@ -158,6 +158,7 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
                 Return Ln
             End If
         Next Ln
+        Return -1
     End Function
     Public Sub FillArrrayRow()
         arr_N_ALL.Clear()
