@@ -180,8 +180,8 @@ Public Class TCC_BANKY
         UpdateDataTable(Me.ID_BANKY, "NAZ_BANKY", NAZ_BANKY)
         Dim th As New System.Threading.Thread(AddressOf NAZ_BANKYOnThread)
         th.Name = "TNAZ_BANKY" & Me.ID_BANKY.ToString
-        th.Start()
         FLUSH = oldFlush
+        th.Start()
     End Sub
 
     Public Overloads Sub TKOD_BANKY(ByVal KOD_BANKY As String)
@@ -191,8 +191,8 @@ Public Class TCC_BANKY
         UpdateDataTable(Me.ID_BANKY, "KOD_BANKY", KOD_BANKY)
         Dim th As New System.Threading.Thread(AddressOf KOD_BANKYOnThread)
         th.Name = "TKOD_BANKY" & Me.ID_BANKY.ToString
-        th.Start()
         FLUSH = oldFlush
+        th.Start()
     End Sub
 
     Public Overloads Sub TPOZN1(ByVal POZN1 As String)
@@ -202,8 +202,8 @@ Public Class TCC_BANKY
         UpdateDataTable(Me.ID_BANKY, "POZN1", POZN1)
         Dim th As New System.Threading.Thread(AddressOf POZN1OnThread)
         th.Name = "TPOZN1" & Me.ID_BANKY.ToString
-        th.Start()
         FLUSH = oldFlush
+        th.Start()
     End Sub
 
     Public Overloads Sub TPOZN2(ByVal POZN2 As String)
@@ -213,8 +213,8 @@ Public Class TCC_BANKY
         UpdateDataTable(Me.ID_BANKY, "POZN2", POZN2)
         Dim th As New System.Threading.Thread(AddressOf POZN2OnThread)
         th.Name = "TPOZN2" & Me.ID_BANKY.ToString
-        th.Start()
         FLUSH = oldFlush
+        th.Start()
     End Sub
 
     Public Overloads Sub TPOZN3(ByVal POZN3 As String)
@@ -224,8 +224,8 @@ Public Class TCC_BANKY
         UpdateDataTable(Me.ID_BANKY, "POZN3", POZN3)
         Dim th As New System.Threading.Thread(AddressOf POZN3OnThread)
         th.Name = "TPOZN3" & Me.ID_BANKY.ToString
-        th.Start()
         FLUSH = oldFlush
+        th.Start()
     End Sub
 
     Public Overloads Sub TPOZN4(ByVal POZN4 As String)
@@ -235,8 +235,8 @@ Public Class TCC_BANKY
         UpdateDataTable(Me.ID_BANKY, "POZN4", POZN4)
         Dim th As New System.Threading.Thread(AddressOf POZN4OnThread)
         th.Name = "TPOZN4" & Me.ID_BANKY.ToString
-        th.Start()
         FLUSH = oldFlush
+        th.Start()
     End Sub
 
 End Class

@@ -153,8 +153,8 @@ Public Class TCC_JAZYK
         UpdateDataTable(ID_JAZYK, "N_JAZYK", N_JAZYK)
         Dim ThreadJAZYK As New Thread(AddressOf N_JAZYKOnThread)
         ThreadJAZYK.Name = "TN_JAZYK" + ID_JAZYK.ToString
-        ThreadJAZYK.Start()
         FLUSH = Flush_old
+        ThreadJAZYK.Start()
     End Sub
     Sub TPOZN(ByVal POZN As String)
         Dim Flush_old As Boolean = FLUSH
@@ -163,8 +163,8 @@ Public Class TCC_JAZYK
         UpdateDataTable(ID_JAZYK, "POZN", POZN)
         Dim ThreadJAZYK As New Thread(AddressOf POZNOnThread)
         ThreadJAZYK.Name = "TPOZN" + ID_JAZYK.ToString
-        ThreadJAZYK.Start()
         FLUSH = Flush_old
+        ThreadJAZYK.Start()
     End Sub
     Sub TZRUS(ByVal ZRUS As Integer)
         Dim Flush_old As Boolean = FLUSH
@@ -173,8 +173,8 @@ Public Class TCC_JAZYK
         UpdateDataTable(ID_JAZYK, "ZRUS", ZRUS)
         Dim ThreadJAZYK As New Thread(AddressOf ZRUSOnThread)
         ThreadJAZYK.Name = "TZRUS" + ID_JAZYK.ToString
-        ThreadJAZYK.Start()
         FLUSH = Flush_old
+        ThreadJAZYK.Start()
     End Sub
 
     Sub TSKR(ByVal SKR As String)
@@ -184,8 +184,8 @@ Public Class TCC_JAZYK
         UpdateDataTable(ID_JAZYK, "SKR", SKR)
         Dim ThreadJAZYK As New Thread(AddressOf SKROnThread)
         ThreadJAZYK.Name = "TSKR" + ID_JAZYK.ToString
-        ThreadJAZYK.Start()
         FLUSH = Flush_old
+        ThreadJAZYK.Start()
     End Sub
 
 

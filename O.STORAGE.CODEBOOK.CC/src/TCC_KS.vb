@@ -170,8 +170,8 @@ Public Class TCC_KS
         UpdateDataTable(ID_KS, "NAZ_KS", NAZ_KS)
         Dim Thread As New Thread(AddressOf NAZ_KSOnThread)
         Thread.Name = "TNAZ_KS" + ID_KS.ToString
-        Thread.Start()
         FLUSH = FlushKontrol
+        Thread.Start()
     End Sub
     Public Sub TKOD_KS(ByVal KOD_KS As String)
         Dim FlushKontrol As Boolean = FLUSH
@@ -180,8 +180,8 @@ Public Class TCC_KS
         UpdateDataTable(ID_KS, "KOD_KS", KOD_KS)
         Dim Thread As New Thread(AddressOf KOD_KSOnThread)
         Thread.Name = "TKOD_KS" + ID_KS.ToString
-        Thread.Start()
         FLUSH = FlushKontrol
+        Thread.Start()
     End Sub
     Public Sub TPOZN1(ByVal POZN1 As String)
         Dim FlushKontrol As Boolean = FLUSH
@@ -190,8 +190,8 @@ Public Class TCC_KS
         UpdateDataTable(ID_KS, "POZN1", POZN1)
         Dim Thread As New Thread(AddressOf POZN1OnThread)
         Thread.Name = "TPOZN1" + ID_KS.ToString
-        Thread.Start()
         FLUSH = FlushKontrol
+        Thread.Start()
     End Sub
     Public Sub TPOZN2(ByVal POZN2 As String)
         Dim FlushKontrol As Boolean = FLUSH
@@ -200,8 +200,8 @@ Public Class TCC_KS
         UpdateDataTable(ID_KS, "POZN2", POZN2)
         Dim Thread As New Thread(AddressOf POZN2OnThread)
         Thread.Name = "TPOZN2" + ID_KS.ToString
-        Thread.Start()
         FLUSH = FlushKontrol
+        Thread.Start()
     End Sub
     Public Sub TPOZN3(ByVal POZN3 As String)
         Dim FlushKontrol As Boolean = FLUSH
@@ -210,8 +210,8 @@ Public Class TCC_KS
         UpdateDataTable(ID_KS, "POZN3", POZN3)
         Dim Thread As New Thread(AddressOf POZN3OnThread)
         Thread.Name = "TPOZN3" + ID_KS.ToString
-        Thread.Start()
         FLUSH = FlushKontrol
+        Thread.Start()
     End Sub
     Public Sub TPOZN4(ByVal POZN4 As String)
         Dim FlushKontrol As Boolean = FLUSH
@@ -220,8 +220,8 @@ Public Class TCC_KS
         UpdateDataTable(ID_KS, "POZN4", POZN4)
         Dim Thread As New Thread(AddressOf POZN4OnThread)
         Thread.Name = "TPOZN4" + ID_KS.ToString
-        Thread.Start()
         FLUSH = FlushKontrol
+        Thread.Start()
     End Sub
 #End Region
 End Class

@@ -173,8 +173,8 @@ Public Class TCC_MENA : Inherits CC_MENA
         UpdateDataTable(MENO, "MESIAC", MESIAC)
         Dim tmpTread As New System.Threading.Thread(AddressOf MESIACOnThread)
         tmpTread.Name = "TMESIAC" + MENO.ToString
-        tmpTread.Start()
         FLUSH = f_flush
+        tmpTread.Start()
     End Sub
 
     Public Overloads Sub TDEN(ByVal DEN As Integer)
@@ -184,8 +184,8 @@ Public Class TCC_MENA : Inherits CC_MENA
         UpdateDataTable(MENO, "DEN", DEN)
         Dim tmpTread As New System.Threading.Thread(AddressOf DENOnThread)
         tmpTread.Name = "TDEN" + MENO.ToString
-        tmpTread.Start()
         FLUSH = f_flush
+        tmpTread.Start()
     End Sub
 
     Public Overloads Sub TID_PERSON(ByVal ID_PERSON As Integer)
@@ -195,8 +195,8 @@ Public Class TCC_MENA : Inherits CC_MENA
         UpdateDataTable(MENO, "ID_PERSON", ID_PERSON)
         Dim tmpTread As New System.Threading.Thread(AddressOf ID_PERSONOnThread)
         tmpTread.Name = "TID_PERSON" + MENO.ToString
-        tmpTread.Start()
         FLUSH = f_flush
+        tmpTread.Start()
     End Sub        
 
 End Class

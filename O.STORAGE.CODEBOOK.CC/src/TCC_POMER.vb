@@ -60,8 +60,8 @@ Public Class TCC_POMER
 
 
     Public Sub TNAZOV(ByVal NAZOV As String)
-        ' FLUSH is held False while the field and table change, then restored once the write
-        ' thread has started, not when its write finishes.
+        ' FLUSH is held False while the field and table change, then restored before the write
+        ' thread starts, not when its write finishes.
         Dim FLUSH_HOLD As Boolean = FLUSH
         FLUSH = False
 
@@ -71,9 +71,9 @@ Public Class TCC_POMER
         Dim TNAZOVOnThread As Thread
         TNAZOVOnThread = New Thread(AddressOf NAZOVOnThread)
         TNAZOVOnThread.Name = "TNAZOV" & ID_POMER.ToString
+        FLUSH = FLUSH_HOLD
         TNAZOVOnThread.Start()
 
-        FLUSH = FLUSH_HOLD
     End Sub
     Public Sub TPOZN1(ByVal POZN1 As String)
         Dim FLUSH_HOLD As Boolean = FLUSH
@@ -85,9 +85,9 @@ Public Class TCC_POMER
         Dim TPOZN1OnThread As Thread
         TPOZN1OnThread = New Thread(AddressOf POZN1OnThread)
         TPOZN1OnThread.Name = "TPOZN1" & ID_POMER.ToString
+        FLUSH = FLUSH_HOLD
         TPOZN1OnThread.Start()
 
-        FLUSH = FLUSH_HOLD
     End Sub
     Public Sub TPOZN2(ByVal POZN2 As String)
         Dim FLUSH_HOLD As Boolean = FLUSH
@@ -99,9 +99,9 @@ Public Class TCC_POMER
         Dim TPOZN2OnThread As Thread
         TPOZN2OnThread = New Thread(AddressOf POZN2OnThread)
         TPOZN2OnThread.Name = "TPOZN2" & ID_POMER.ToString
+        FLUSH = FLUSH_HOLD
         TPOZN2OnThread.Start()
 
-        FLUSH = FLUSH_HOLD
     End Sub
     Public Sub TPOZN3(ByVal POZN3 As String)
         Dim FLUSH_HOLD As Boolean = FLUSH
@@ -113,9 +113,9 @@ Public Class TCC_POMER
         Dim TPOZN3OnThread As Thread
         TPOZN3OnThread = New Thread(AddressOf POZN3OnThread)
         TPOZN3OnThread.Name = "TPOZN3" & ID_POMER.ToString
+        FLUSH = FLUSH_HOLD
         TPOZN3OnThread.Start()
 
-        FLUSH = FLUSH_HOLD
     End Sub
     Public Sub TPOZN4(ByVal POZN4 As String)
         Dim FLUSH_HOLD As Boolean = FLUSH
@@ -127,9 +127,9 @@ Public Class TCC_POMER
         Dim TPOZN4OnThread As Thread
         TPOZN4OnThread = New Thread(AddressOf POZN4OnThread)
         TPOZN4OnThread.Name = "TPOZN4" & ID_POMER.ToString
+        FLUSH = FLUSH_HOLD
         TPOZN4OnThread.Start()
 
-        FLUSH = FLUSH_HOLD
     End Sub
     Public Sub TID_PERSON(ByVal ID_PERSON As Integer)
         Dim FLUSH_HOLD As Boolean = FLUSH
@@ -141,9 +141,9 @@ Public Class TCC_POMER
         Dim TID_PERSONOnThread As Thread
         TID_PERSONOnThread = New Thread(AddressOf ID_PERSONOnThread)
         TID_PERSONOnThread.Name = "TID_PERSON" & ID_POMER.ToString
+        FLUSH = FLUSH_HOLD
         TID_PERSONOnThread.Start()
 
-        FLUSH = FLUSH_HOLD
     End Sub
 
     ''' <summary>

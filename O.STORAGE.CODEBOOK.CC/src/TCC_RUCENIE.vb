@@ -170,8 +170,8 @@ Public Class TCC_RUCENIE
 
 
     Public Sub TNAZOV(ByVal NAZOV As String)
-        ' FLUSH is held False while the value is set and the write thread is started, then
-        ' restored.
+        ' FLUSH is held False while the value is set, then restored before the write thread is
+        ' started.
         Dim pomFLUSH As Boolean = FLUSH
         FLUSH = False
         ' Me is needed because the parameter hides the property of the same name.
@@ -179,8 +179,8 @@ Public Class TCC_RUCENIE
         UpdateDataTable(ID_RUCENIE, "NAZOV", NAZOV)
         Dim x As Thread = New Thread(AddressOf NAZOVOnThread)
         x.Name = "TNAZOV" & ID_RUCENIE.ToString()
-        x.Start()
         FLUSH = pomFLUSH
+        x.Start()
     End Sub
 
     Public Sub TPOZN1(ByVal POZN1 As String)
@@ -190,8 +190,8 @@ Public Class TCC_RUCENIE
         UpdateDataTable(ID_RUCENIE, "POZN1", POZN1)
         Dim x As Thread = New Thread(AddressOf POZN1OnThread)
         x.Name = "TPOZN1" & ID_RUCENIE.ToString()
-        x.Start()
         FLUSH = pomFLUSH
+        x.Start()
     End Sub
 
     Public Sub TPOZN2(ByVal POZN2 As String)
@@ -201,8 +201,8 @@ Public Class TCC_RUCENIE
         UpdateDataTable(ID_RUCENIE, "POZN2", POZN2)
         Dim x As Thread = New Thread(AddressOf POZN2OnThread)
         x.Name = "TPOZN2" & ID_RUCENIE.ToString()
-        x.Start()
         FLUSH = pomFLUSH
+        x.Start()
     End Sub
 
     Public Sub TPOZN3(ByVal POZN3 As String)
@@ -212,8 +212,8 @@ Public Class TCC_RUCENIE
         UpdateDataTable(ID_RUCENIE, "POZN3", POZN3)
         Dim x As Thread = New Thread(AddressOf POZN3OnThread)
         x.Name = "TPOZN3" & ID_RUCENIE.ToString()
-        x.Start()
         FLUSH = pomFLUSH
+        x.Start()
     End Sub
 
     Public Sub TPOZN4(ByVal POZN4 As String)
@@ -223,7 +223,7 @@ Public Class TCC_RUCENIE
         UpdateDataTable(ID_RUCENIE, "POZN4", POZN4)
         Dim x As Thread = New Thread(AddressOf POZN4OnThread)
         x.Name = "TPOZN4" & ID_RUCENIE.ToString()
-        x.Start()
         FLUSH = pomFLUSH
+        x.Start()
     End Sub
 End Class

@@ -191,7 +191,7 @@ Public Class TCC_SESSION : Inherits CC_SESSION
 
     ''' <summary>
     ''' FLUSH is off while the property and the cache are set, then the caller's value is
-    ''' restored. The thread is started before that restore. The other T setters below follow
+    ''' restored. The thread is started after that restore. The other T setters below follow
     ''' the same steps.
     ''' </summary>
     Public Overloads Sub TID_PERSON(ByVal ID_PERSON As Integer)
@@ -203,8 +203,8 @@ Public Class TCC_SESSION : Inherits CC_SESSION
 
         Dim mThread As New System.Threading.Thread(AddressOf ID_PERSONOnThread)
         mThread.Name = "TID_PERSON" & ID_SESSION.ToString
-        mThread.Start()
         FLUSH = localFLUSH
+        mThread.Start()
     End Sub
     Public Overloads Sub TNOTE1(ByVal NOTE1 As String)
 
@@ -215,8 +215,8 @@ Public Class TCC_SESSION : Inherits CC_SESSION
 
         Dim mThread As New System.Threading.Thread(AddressOf NOTE1OnThread)
         mThread.Name = "TNOTE1" & ID_SESSION.ToString
-        mThread.Start()
         FLUSH = localFLUSH
+        mThread.Start()
     End Sub
     Public Overloads Sub TNOTE2(ByVal NOTE2 As String)
 
@@ -228,8 +228,8 @@ Public Class TCC_SESSION : Inherits CC_SESSION
 
         Dim mThread As New System.Threading.Thread(AddressOf NOTE2OnThread)
         mThread.Name = "TNOTE2" & ID_SESSION.ToString
-        mThread.Start()
         FLUSH = localFLUSH
+        mThread.Start()
     End Sub
     Public Overloads Sub TNOTE3(ByVal NOTE3 As String)
 
@@ -241,8 +241,8 @@ Public Class TCC_SESSION : Inherits CC_SESSION
 
         Dim mThread As New System.Threading.Thread(AddressOf NOTE3OnThread)
         mThread.Name = "TNOTE3" & ID_SESSION.ToString
-        mThread.Start()
         FLUSH = localFLUSH
+        mThread.Start()
     End Sub
     Public Overloads Sub TNOTE4(ByVal NOTE4 As String)
 
@@ -254,8 +254,8 @@ Public Class TCC_SESSION : Inherits CC_SESSION
 
         Dim mThread As New System.Threading.Thread(AddressOf NOTE4OnThread)
         mThread.Name = "TNOTE4" & ID_SESSION.ToString
-        mThread.Start()
         FLUSH = localFLUSH
+        mThread.Start()
     End Sub
     Public Overloads Sub TDATE_START(ByVal DATE_START As DateTime)
 
@@ -267,8 +267,8 @@ Public Class TCC_SESSION : Inherits CC_SESSION
 
         Dim mThread As New System.Threading.Thread(AddressOf DATE_STARTOnThread)
         mThread.Name = "TDATE_START" & ID_SESSION.ToString
-        mThread.Start()
         FLUSH = localFLUSH
+        mThread.Start()
     End Sub
 
     Public Overloads Sub TDATE_STOP(ByVal DATE_STOP As DateTime)
@@ -281,8 +281,8 @@ Public Class TCC_SESSION : Inherits CC_SESSION
 
         Dim mThread As New System.Threading.Thread(AddressOf DATE_STOPOnThread)
         mThread.Name = "TDATE_STOP" & ID_SESSION.ToString
-        mThread.Start()
         FLUSH = localFLUSH
+        mThread.Start()
     End Sub
 
 

@@ -193,16 +193,16 @@ Public Class TCC_SPOSOB_PLATBA
 
 #Region "Verejne Metody"
     Public Sub TN_SPOSOB_PLATBA(ByVal N_SPOSOB_PLATBA As String)
-        ' FLUSH is held False only while the field and the cached row change. It is restored as
-        ' soon as the thread starts, whether or not the write has run.
+        ' FLUSH is held False only while the field and the cached row change. It is restored
+        ' before the thread starts, whether or not the write has run.
         Dim tempAllowEvents As Boolean = Me.FLUSH
         Me.FLUSH = False
         Me.N_SPOSOB_PLATBA = N_SPOSOB_PLATBA
         Me.UpdateDataTable(Me.ID_SPOSOB_PLATBA, "N_SPOSOB_PLATBA", N_SPOSOB_PLATBA)
         Dim oThread As New System.Threading.Thread(New System.Threading.ThreadStart(AddressOf Me.N_SPOSOB_PLATBAOnThread))
         oThread.Name = "TN_SPOSOB_PLATBA" & Me.ID_SPOSOB_PLATBA.ToString
-        oThread.Start()
         Me.FLUSH = tempAllowEvents
+        oThread.Start()
     End Sub
     Public Sub TPOZN(ByVal POZN As String)
         Dim tempAllowEvents As Boolean = Me.FLUSH
@@ -211,8 +211,8 @@ Public Class TCC_SPOSOB_PLATBA
         Me.UpdateDataTable(Me.ID_SPOSOB_PLATBA, "POZN", POZN)
         Dim oThread As New System.Threading.Thread(New System.Threading.ThreadStart(AddressOf Me.POZNOnThread))
         oThread.Name = "TPOZN" & Me.ID_SPOSOB_PLATBA.ToString
-        oThread.Start()
         Me.FLUSH = tempAllowEvents
+        oThread.Start()
     End Sub
     Public Sub TZRUS(ByVal ZRUS As Integer)
         Dim tempAllowEvents As Boolean = Me.FLUSH
@@ -221,8 +221,8 @@ Public Class TCC_SPOSOB_PLATBA
         Me.UpdateDataTable(Me.ID_SPOSOB_PLATBA, "ZRUS", ZRUS)
         Dim oThread As New System.Threading.Thread(New System.Threading.ThreadStart(AddressOf Me.ZRUSOnThread))
         oThread.Name = "TZRUS" & Me.ID_SPOSOB_PLATBA.ToString
-        oThread.Start()
         Me.FLUSH = tempAllowEvents
+        oThread.Start()
     End Sub
     Public Sub TID_PERSON(ByVal ID_PERSON As Integer)
         Dim tempAllowEvents As Boolean = Me.FLUSH
@@ -231,8 +231,8 @@ Public Class TCC_SPOSOB_PLATBA
         Me.UpdateDataTable(Me.ID_SPOSOB_PLATBA, "ID_PERSON", ID_PERSON)
         Dim oThread As New System.Threading.Thread(New System.Threading.ThreadStart(AddressOf Me.ID_PERSONOnThread))
         oThread.Name = "TID_PERSON" & Me.ID_SPOSOB_PLATBA.ToString
-        oThread.Start()
         Me.FLUSH = tempAllowEvents
+        oThread.Start()
     End Sub
 #End Region
 End Class

@@ -163,8 +163,8 @@ Public Class TCC_STATE
     Public Sub TMARK(ByVal MARK As String)
         ' --- prepare on FLUSH ---
         Dim xFLUSH As Boolean = FLUSH
-        ' FLUSH is held False while the local table changes and the thread starts, then set back
-        ' to its earlier value.
+        ' FLUSH is held False while the local table changes, then set back to its earlier value
+        ' before the thread starts.
         FLUSH = False
         Me.MARK = MARK
         ' --- UPDATE in local database ---
@@ -172,8 +172,8 @@ Public Class TCC_STATE
         ' --- UPDATE in server database on thread ---
         Dim thr As New Threading.Thread(AddressOf MARKOnThread)
         thr.Name = "TMARK" & ID_STATE.ToString
-        thr.Start()
         FLUSH = xFLUSH
+        thr.Start()
     End Sub
 
     Public Sub TXSTATE(ByVal XSTATE As String)
@@ -186,8 +186,8 @@ Public Class TCC_STATE
         ' --- UPDATE in server database on thread ---
         Dim thr As New Threading.Thread(AddressOf XSTATEOnThread)
         thr.Name = "TXSTATE" & ID_STATE.ToString
-        thr.Start()
         FLUSH = xFLUSH
+        thr.Start()
     End Sub
 
     Public Sub TXSOURCE(ByVal XSOURCE As String)
@@ -200,8 +200,8 @@ Public Class TCC_STATE
         ' --- UPDATE in server database on thread ---
         Dim thr As New Threading.Thread(AddressOf XSOURCEOnThread)
         thr.Name = "TXSOURCE" & ID_STATE.ToString
-        thr.Start()
         FLUSH = xFLUSH
+        thr.Start()
     End Sub
 
     Public Sub TXSTATE_SK(ByVal XSTATE_SK As String)
@@ -214,7 +214,7 @@ Public Class TCC_STATE
         ' --- UPDATE in server database on thread ---
         Dim thr As New Threading.Thread(AddressOf XSTATE_SKOnThread)
         thr.Name = "TXSTATE_SK" & ID_STATE.ToString
-        thr.Start()
         FLUSH = xFLUSH
+        thr.Start()
     End Sub
 End Class

@@ -176,8 +176,8 @@ Public Class TCC_ZARADENIE
         UpdateDataTable(ID_ZARADENIE, "NAZOV", NAZOV)
         Dim newThread As New Thread(New ThreadStart(AddressOf NAZOVOnThread))
         newThread.Name = "TNAZOV" & ID_ZARADENIE.ToString
-        newThread.Start()
         FLUSH = FLUSH_Temp
+        newThread.Start()
     End Sub
     Public Sub TPOZN2(ByVal POZN2 As String)
         Dim FLUSH_Temp As Boolean = FLUSH
@@ -186,8 +186,8 @@ Public Class TCC_ZARADENIE
         UpdateDataTable(ID_ZARADENIE, "POZN2", POZN2)
         Dim newThread As New Thread(New ThreadStart(AddressOf POZN2OnThread))
         newThread.Name = "TPOZN2" & ID_ZARADENIE.ToString
-        newThread.Start()
         FLUSH = FLUSH_Temp
+        newThread.Start()
     End Sub
     Public Sub TPOZN1(ByVal POZN1 As String)
         Dim FLUSH_Temp As Boolean = FLUSH
@@ -196,8 +196,8 @@ Public Class TCC_ZARADENIE
         UpdateDataTable(ID_ZARADENIE, "POZN1", POZN1)
         Dim newThread As New Thread(New ThreadStart(AddressOf POZN1OnThread))
         newThread.Name = "TPOZN1" & ID_ZARADENIE.ToString
-        newThread.Start()
         FLUSH = FLUSH_Temp
+        newThread.Start()
     End Sub
     Public Sub TPOZN3(ByVal POZN3 As String)
         Dim FLUSH_Temp As Boolean = FLUSH
@@ -206,8 +206,8 @@ Public Class TCC_ZARADENIE
         UpdateDataTable(ID_ZARADENIE, "POZN3", POZN3)
         Dim newThread As New Thread(New ThreadStart(AddressOf POZN3OnThread))
         newThread.Name = "TPOZN3" & ID_ZARADENIE.ToString
-        newThread.Start()
         FLUSH = FLUSH_Temp
+        newThread.Start()
     End Sub
     Public Sub TPOZN4(ByVal POZN4 As String)
         Dim FLUSH_Temp As Boolean = FLUSH
@@ -216,8 +216,8 @@ Public Class TCC_ZARADENIE
         UpdateDataTable(ID_ZARADENIE, "POZN4", POZN4)
         Dim newThread As New Thread(New ThreadStart(AddressOf POZN4OnThread))
         newThread.Name = "TPOZN4" & ID_ZARADENIE.ToString
-        newThread.Start()
         FLUSH = FLUSH_Temp
+        newThread.Start()
     End Sub
     Public Sub TSKR(ByVal SKR As String)
         Dim FLUSH_Temp As Boolean = FLUSH
@@ -226,8 +226,8 @@ Public Class TCC_ZARADENIE
         UpdateDataTable(ID_ZARADENIE, "SKR", SKR)
         Dim newThread As New Thread(New ThreadStart(AddressOf SKROnThread))
         newThread.Name = "TSKR" & ID_ZARADENIE.ToString
-        newThread.Start()
         FLUSH = FLUSH_Temp
+        newThread.Start()
     End Sub
     Public Sub TID_PERSON(ByVal ID_PERSON As Integer)
         Dim FLUSH_Temp As Boolean = FLUSH
@@ -236,8 +236,8 @@ Public Class TCC_ZARADENIE
         UpdateDataTable(ID_ZARADENIE, "ID_PERSON", ID_PERSON)
         Dim newThread As New Thread(New ThreadStart(AddressOf ID_PERSONOnThread))
         newThread.Name = "TID_PERSON" & ID_ZARADENIE.ToString
-        newThread.Start()
         FLUSH = FLUSH_Temp
+        newThread.Start()
     End Sub
 #End Region
 

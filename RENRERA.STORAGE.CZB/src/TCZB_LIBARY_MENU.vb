@@ -213,8 +213,8 @@ Public Class TCZB_LIBARY_MENU
         UpdateDataTable(Me.ID_MENU, "TREE_NAME", TREE_NAME)
         Dim th As New Threading.Thread(AddressOf TREE_NAMEOnThread)
         th.Name = "TTREE_NAME" & Me.ID_MENU.ToString
-        th.Start()
         me.FLUSH=lok_flush
+        th.Start()
     End Sub
     Public Sub TTREE_CAPTION(ByVal TREE_CAPTION As String)
         Dim lok_flush As Boolean = Me.FLUSH
@@ -223,8 +223,8 @@ Public Class TCZB_LIBARY_MENU
         UpdateDataTable(Me.ID_MENU, "TREE_CAPTION", TREE_CAPTION)
         Dim th As New Threading.Thread(AddressOf TREE_CAPTIONOnThread)
         th.Name = "TTREE_CAPTION" & Me.ID_MENU.ToString
-        th.Start()
         me.FLUSH=lok_flush
+        th.Start()
     End Sub
     Public Sub TTREE_TAG(ByVal TREE_TAG As String)
         Dim lok_flush As Boolean = Me.FLUSH
@@ -233,8 +233,8 @@ Public Class TCZB_LIBARY_MENU
         UpdateDataTable(Me.ID_MENU, "TREE_TAG", TREE_TAG)
         Dim th As New Threading.Thread(AddressOf TREE_TAGOnThread)
         th.Name = "TTREE_TAG" & Me.ID_MENU.ToString
-        th.Start()
         me.FLUSH=lok_flush
+        th.Start()
     End Sub
     Public Sub TTREE_NOTE1(ByVal TREE_NOTE1 As String)
         Dim lok_flush As Boolean = Me.FLUSH
@@ -243,8 +243,8 @@ Public Class TCZB_LIBARY_MENU
         UpdateDataTable(Me.ID_MENU, "TREE_NOTE1", TREE_NOTE1)
         Dim th As New Threading.Thread(AddressOf TREE_NOTE1OnThread)
         th.Name = "TTREE_NOTE1" & Me.ID_MENU.ToString
-        th.Start()
         me.FLUSH=lok_flush
+        th.Start()
     End Sub
     Public Sub TTREE_NOTE2(ByVal TREE_NOTE2 As String)
         Dim lok_flush As Boolean = Me.FLUSH
@@ -253,8 +253,8 @@ Public Class TCZB_LIBARY_MENU
         UpdateDataTable(Me.ID_MENU, "TREE_NOTE2", TREE_NOTE2)
         Dim th As New Threading.Thread(AddressOf TREE_NOTE2OnThread)
         th.Name = "TTREE_NOTE2" & Me.ID_MENU.ToString
-        th.Start()
         me.FLUSH=lok_flush
+        th.Start()
     End Sub
     Public Sub TTREE_NOTE3(ByVal TREE_NOTE3 As String)
         Dim lok_flush As Boolean = Me.FLUSH
@@ -263,8 +263,8 @@ Public Class TCZB_LIBARY_MENU
         UpdateDataTable(Me.ID_MENU, "TREE_NOTE3", TREE_NOTE3)
         Dim th As New Threading.Thread(AddressOf TREE_NOTE3OnThread)
         th.Name = "TTREE_NOTE3" & Me.ID_MENU.ToString
-        th.Start()
         me.FLUSH=lok_flush
+        th.Start()
     End Sub
     Public Sub TTREE_NOTE4(ByVal TREE_NOTE4 As String)
         Dim lok_flush As Boolean = Me.FLUSH
@@ -273,8 +273,8 @@ Public Class TCZB_LIBARY_MENU
         UpdateDataTable(Me.ID_MENU, "TREE_NOTE4", TREE_NOTE4)
         Dim th As New Threading.Thread(AddressOf TREE_NOTE4OnThread)
         th.Name = "TTREE_NOTE4" & Me.ID_MENU.ToString
-        th.Start()
         me.FLUSH=lok_flush
+        th.Start()
     End Sub
     Public Sub TID_MENU_ROOT(ByVal ID_MENU_ROOT As Integer)
         Dim lok_flush As Boolean = Me.FLUSH
@@ -283,8 +283,8 @@ Public Class TCZB_LIBARY_MENU
         UpdateDataTable(Me.ID_MENU, "ID_MENU_ROOT", ID_MENU_ROOT)
         Dim th As New Threading.Thread(AddressOf ID_MENU_ROOTOnThread)
         th.Name = "TID_MENU_ROOT" & Me.ID_MENU.ToString
-        th.Start()
         me.FLUSH=lok_flush
+        th.Start()
     End Sub
     Public Sub TID_PERSON(ByVal ID_PERSON As Integer)
         Dim lok_flush As Boolean = Me.FLUSH
@@ -293,8 +293,8 @@ Public Class TCZB_LIBARY_MENU
         UpdateDataTable(Me.ID_MENU, "ID_PERSON", ID_PERSON)
         Dim th As New Threading.Thread(AddressOf ID_PERSONOnThread)
         th.Name = "TID_PERSON" & Me.ID_MENU.ToString
-        th.Start()
         me.FLUSH=lok_flush
+        th.Start()
     End Sub
     Public Sub TRANK(ByVal RANK As Integer)
         Dim lok_flush As Boolean = Me.FLUSH
@@ -303,8 +303,8 @@ Public Class TCZB_LIBARY_MENU
         UpdateDataTable(Me.ID_MENU, "RANK", RANK)
         Dim th As New Threading.Thread(AddressOf RANKOnThread)
         th.Name = "TRANK" & Me.ID_MENU.ToString
-        th.Start()
         me.FLUSH=lok_flush
+        th.Start()
     End Sub
 #End Region
 

@@ -183,8 +183,8 @@ Public Class TCZB_LIBARY_MENU_MONEY
         TCZB_LIBARY_MENU_MONEY.arr_N_ALL.Add(RANK)
     End Sub
     Public Sub TID_MONEY(ByVal ID_MONEY As Int32)
-        ' FLUSH is held False while the field, the shared row and the background write are
-        ' updated, then set back to its earlier value rather than True. The setters below follow
+        ' FLUSH is held False while the field and the shared row are updated, then set back to its
+        ' earlier value rather than True before the background write starts. The setters below follow
         ' the same pattern.
         Dim F As Boolean = FLUSH
         FLUSH = False
@@ -192,8 +192,8 @@ Public Class TCZB_LIBARY_MENU_MONEY
         UpdateDataTable(ID_MENU_MONEY, "ID_MONEY", ID_MONEY)
         Dim DupThread = New Threading.Thread(AddressOf ID_MONEYOnThread)
         DupThread.Name = "TID_MONEY" & ID_MENU_MONEY.ToString
-        DupThread.Start()
         FLUSH = F
+        DupThread.Start()
     End Sub
     Public Sub TID_MENU(ByVal ID_MENU As Int32)
         Dim F As Boolean = FLUSH
@@ -202,8 +202,8 @@ Public Class TCZB_LIBARY_MENU_MONEY
         UpdateDataTable(ID_MENU_MONEY, "ID_MENU", ID_MENU)
         Dim DupThread = New Threading.Thread(AddressOf ID_MENUOnThread)
         DupThread.Name = "TID_MENU" & ID_MENU_MONEY.ToString
-        DupThread.Start()
         FLUSH = F
+        DupThread.Start()
     End Sub
     Public Sub TNOTE1(ByVal NOTE1 As String)
         Dim F As Boolean = FLUSH
@@ -212,8 +212,8 @@ Public Class TCZB_LIBARY_MENU_MONEY
         UpdateDataTable(ID_MENU_MONEY, "NOTE1", NOTE1)
         Dim DupThread = New Threading.Thread(AddressOf NOTE1OnThread)
         DupThread.Name = "TNOTE1" & ID_MENU_MONEY.ToString
-        DupThread.Start()
         FLUSH = F
+        DupThread.Start()
     End Sub
     Public Sub TNOTE2(ByVal NOTE2 As String)
         Dim F As Boolean = FLUSH
@@ -222,8 +222,8 @@ Public Class TCZB_LIBARY_MENU_MONEY
         UpdateDataTable(ID_MENU_MONEY, "NOTE2", NOTE2)
         Dim DupThread = New Threading.Thread(AddressOf NOTE2OnThread)
         DupThread.Name = "TNOTE2" & ID_MENU_MONEY.ToString
-        DupThread.Start()
         FLUSH = F
+        DupThread.Start()
     End Sub
     Public Sub TNOTE3(ByVal NOTE3 As String)
         Dim F As Boolean = FLUSH
@@ -232,8 +232,8 @@ Public Class TCZB_LIBARY_MENU_MONEY
         UpdateDataTable(ID_MENU_MONEY, "NOTE3", NOTE3)
         Dim DupThread = New Threading.Thread(AddressOf NOTE3OnThread)
         DupThread.Name = "TNOTE3" & ID_MENU_MONEY.ToString
-        DupThread.Start()
         FLUSH = F
+        DupThread.Start()
     End Sub
     Public Sub TNOTE4(ByVal NOTE4 As String)
         Dim F As Boolean = FLUSH
@@ -242,8 +242,8 @@ Public Class TCZB_LIBARY_MENU_MONEY
         UpdateDataTable(ID_MENU_MONEY, "NOTE4", NOTE4)
         Dim DupThread = New Threading.Thread(AddressOf NOTE4OnThread)
         DupThread.Name = "TNOTE4" & ID_MENU_MONEY.ToString
-        DupThread.Start()
         FLUSH = F
+        DupThread.Start()
     End Sub
     Public Sub TID_PERSON(ByVal ID_PERSON As Int32)
         Dim F As Boolean = FLUSH
@@ -252,8 +252,8 @@ Public Class TCZB_LIBARY_MENU_MONEY
         UpdateDataTable(ID_MENU_MONEY, "ID_PERSON", ID_PERSON)
         Dim DupThread = New Threading.Thread(AddressOf ID_PERSONOnThread)
         DupThread.Name = "TID_PERSON" & ID_MENU_MONEY.ToString
-        DupThread.Start()
         FLUSH = F
+        DupThread.Start()
     End Sub
     Public Sub TRANK(ByVal RANK As Int32)
         Dim F As Boolean = FLUSH
@@ -262,7 +262,7 @@ Public Class TCZB_LIBARY_MENU_MONEY
         UpdateDataTable(ID_MENU_MONEY, "RANK", RANK)
         Dim DupThread = New Threading.Thread(AddressOf RANKOnThread)
         DupThread.Name = "TRANK" & ID_MENU_MONEY.ToString
-        DupThread.Start()
         FLUSH = F
+        DupThread.Start()
     End Sub
 End Class

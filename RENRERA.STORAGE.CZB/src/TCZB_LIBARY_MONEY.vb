@@ -286,9 +286,9 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
 
     '#has been checked
     Public Sub TNOMINAL(ByVal NOMINAL As String)
-        ' FLUSH is held False while the field, the table cell and the write thread are set up. It
+        ' FLUSH is held False while the field and the table cell are set. It
         ' is then put back to the caller's value rather than to True, so a caller that had it
-        ' False keeps it False. The thread is started while FLUSH is still False. Every T setter
+        ' False keeps it False. The thread is started after FLUSH is put back. Every T setter
         ' below follows this same pattern.
         Dim flushBefore As Boolean = FLUSH
         FLUSH = False
@@ -301,8 +301,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         ' the debugger.
         Dim tNOMINALThread As New Threading.Thread(AddressOf NOMINALOnThread)
         tNOMINALThread.Name = "TNOMINAL" & ID_MONEY.ToString
-        tNOMINALThread.Start()
         FLUSH = flushBefore
+        tNOMINALThread.Start()
     End Sub
     '#has been checked
     Public Sub TCREATOR(ByVal CREATOR As String)
@@ -313,8 +313,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "CREATOR", CREATOR)
         Dim tCREATORThread As New Threading.Thread(AddressOf CREATOROnThread)
         tCREATORThread.Name = "TCREATOR" & ID_MONEY.ToString
-        tCREATORThread.Start()
         FLUSH = flushBefore
+        tCREATORThread.Start()
     End Sub
     '#has been checked
     Public Sub TDESIGN(ByVal DESIGN As String)
@@ -325,8 +325,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "DESIGN", DESIGN)
         Dim tDESIGNThread As New Threading.Thread(AddressOf DESIGNOnThread)
         tDESIGNThread.Name = "TDESIGN" & ID_MONEY.ToString
-        tDESIGNThread.Start()
         FLUSH = flushBefore
+        tDESIGNThread.Start()
     End Sub
     '#has been checked
     Public Sub TCOUNTRY(ByVal COUNTRY As String)
@@ -337,8 +337,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "COUNTRY", COUNTRY)
         Dim tCOUNTRYThread As New Threading.Thread(AddressOf COUNTRYOnThread)
         tCOUNTRYThread.Name = "TCOUNTRY" & ID_MONEY.ToString
-        tCOUNTRYThread.Start()
         FLUSH = flushBefore
+        tCOUNTRYThread.Start()
     End Sub
     '#has been checked
     Public Sub TVALID(ByVal VALID As String)
@@ -349,8 +349,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "VALID", VALID)
         Dim tVALIDThread As New Threading.Thread(AddressOf VALIDOnThread)
         tVALIDThread.Name = "TVALID" & ID_MONEY.ToString
-        tVALIDThread.Start()
         FLUSH = flushBefore
+        tVALIDThread.Start()
     End Sub
     '#has been checked
     Public Sub TCODE(ByVal CODE As String)
@@ -361,8 +361,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "CODE", CODE)
         Dim tCODEThread As New Threading.Thread(AddressOf CODEOnThread)
         tCODEThread.Name = "TCODE" & ID_MONEY.ToString
-        tCODEThread.Start()
         FLUSH = flushBefore
+        tCODEThread.Start()
     End Sub
     '#has been checked
     Public Sub TAKTUAL_PRICE(ByVal AKTUAL_PRICE As String)
@@ -373,8 +373,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "AKTUAL_PRICE", AKTUAL_PRICE)
         Dim tAKTUAL_PRICEThread As New Threading.Thread(AddressOf AKTUAL_PRICEOnThread)
         tAKTUAL_PRICEThread.Name = "TAKTUAL_PRICE" & ID_MONEY.ToString
-        tAKTUAL_PRICEThread.Start()
         FLUSH = flushBefore
+        tAKTUAL_PRICEThread.Start()
     End Sub
     '#has been checked
     Public Sub TPURCHASE_PRICE(ByVal PURCHASE_PRICE As String)
@@ -385,8 +385,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "PURCHASE_PRICE", PURCHASE_PRICE)
         Dim tPURCHASE_PRICEThread As New Threading.Thread(AddressOf PURCHASE_PRICEOnThread)
         tPURCHASE_PRICEThread.Name = "TPURCHASE_PRICE" & ID_MONEY.ToString
-        tPURCHASE_PRICEThread.Start()
         FLUSH = flushBefore
+        tPURCHASE_PRICEThread.Start()
     End Sub
     '#has been checked
     Public Sub TNOTE1(ByVal NOTE1 As String)
@@ -397,8 +397,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "NOTE1", NOTE1)
         Dim tNOTE1Thread As New Threading.Thread(AddressOf NOTE1OnThread)
         tNOTE1Thread.Name = "TNOTE1" & ID_MONEY.ToString
-        tNOTE1Thread.Start()
         FLUSH = flushBefore
+        tNOTE1Thread.Start()
     End Sub
     '#has been checked
     Public Sub TNOTE2(ByVal NOTE2 As String)
@@ -409,8 +409,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "NOTE2", NOTE2)
         Dim tNOTE2Thread As New Threading.Thread(AddressOf NOTE2OnThread)
         tNOTE2Thread.Name = "TNOTE2" & ID_MONEY.ToString
-        tNOTE2Thread.Start()
         FLUSH = flushBefore
+        tNOTE2Thread.Start()
     End Sub
     '#has been checked
     Public Sub TNOTE3(ByVal NOTE3 As String)
@@ -421,8 +421,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "NOTE3", NOTE3)
         Dim tNOTE3Thread As New Threading.Thread(AddressOf NOTE3OnThread)
         tNOTE3Thread.Name = "TNOTE3" & ID_MONEY.ToString
-        tNOTE3Thread.Start()
         FLUSH = flushBefore
+        tNOTE3Thread.Start()
     End Sub
     '#has been checked
     Public Sub TNOTE4(ByVal NOTE4 As String)
@@ -433,8 +433,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "NOTE4", NOTE4)
         Dim tNOTE4Thread As New Threading.Thread(AddressOf NOTE4OnThread)
         tNOTE4Thread.Name = "TNOTE4" & ID_MONEY.ToString
-        tNOTE4Thread.Start()
         FLUSH = flushBefore
+        tNOTE4Thread.Start()
     End Sub
     '#has been checked
     Public Sub TID_PERSON(ByVal ID_PERSON As Integer)
@@ -445,8 +445,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "ID_PERSON", ID_PERSON)
         Dim tID_PERSONThread As New Threading.Thread(AddressOf ID_PERSONOnThread)
         tID_PERSONThread.Name = "TID_PERSON" & ID_MONEY.ToString
-        tID_PERSONThread.Start()
         FLUSH = flushBefore
+        tID_PERSONThread.Start()
     End Sub
     '#has been checked
     Public Sub TRESOURCE_FILE1(ByVal RESOURCE_FILE1 As String)
@@ -457,8 +457,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "RESOURCE_FILE1", RESOURCE_FILE1)
         Dim tRESOURCE_FILE1Thread As New Threading.Thread(AddressOf RESOURCE_FILE1OnThread)
         tRESOURCE_FILE1Thread.Name = "TRESOURCE_FILE1" & ID_MONEY.ToString
-        tRESOURCE_FILE1Thread.Start()
         FLUSH = flushBefore
+        tRESOURCE_FILE1Thread.Start()
     End Sub
     '#has been checked
     Public Sub TQUALITY(ByVal QUALITY As String)
@@ -469,8 +469,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "QUALITY", QUALITY)
         Dim tQUALITYThread As New Threading.Thread(AddressOf QUALITYOnThread)
         tQUALITYThread.Name = "TQUALITY" & ID_MONEY.ToString
-        tQUALITYThread.Start()
         FLUSH = flushBefore
+        tQUALITYThread.Start()
     End Sub
     '#has been checked
     Public Sub TRESOURCE_FILE2(ByVal RESOURCE_FILE2 As String)
@@ -481,8 +481,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "RESOURCE_FILE2", RESOURCE_FILE2)
         Dim tRESOURCE_FILE2Thread As New Threading.Thread(AddressOf RESOURCE_FILE2OnThread)
         tRESOURCE_FILE2Thread.Name = "TRESOURCE_FILE2" & ID_MONEY.ToString
-        tRESOURCE_FILE2Thread.Start()
         FLUSH = flushBefore
+        tRESOURCE_FILE2Thread.Start()
     End Sub
     '#has been checked
     Public Sub TRESOURCE_FILE3(ByVal RESOURCE_FILE3 As String)
@@ -493,8 +493,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "RESOURCE_FILE3", RESOURCE_FILE3)
         Dim tRESOURCE_FILE3Thread As New Threading.Thread(AddressOf RESOURCE_FILE3OnThread)
         tRESOURCE_FILE3Thread.Name = "TRESOURCE_FILE3" & ID_MONEY.ToString
-        tRESOURCE_FILE3Thread.Start()
         FLUSH = flushBefore
+        tRESOURCE_FILE3Thread.Start()
     End Sub
     '#has been checked
     Public Sub TRESOURCE_FILE4(ByVal RESOURCE_FILE4 As String)
@@ -505,8 +505,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "RESOURCE_FILE4", RESOURCE_FILE4)
         Dim tRESOURCE_FILE4Thread As New Threading.Thread(AddressOf RESOURCE_FILE4OnThread)
         tRESOURCE_FILE4Thread.Name = "TRESOURCE_FILE4" & ID_MONEY.ToString
-        tRESOURCE_FILE4Thread.Start()
         FLUSH = flushBefore
+        tRESOURCE_FILE4Thread.Start()
     End Sub
     '#has been checked
     Public Sub TCOUNT_MONEY(ByVal COUNT_MONEY As Integer)
@@ -517,8 +517,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "COUNT_MONEY", COUNT_MONEY)
         Dim tCOUNT_MONEYThread As New Threading.Thread(AddressOf COUNT_MONEYOnThread)
         tCOUNT_MONEYThread.Name = "TCOUNT_MONEY" & ID_MONEY.ToString
-        tCOUNT_MONEYThread.Start()
         FLUSH = flushBefore
+        tCOUNT_MONEYThread.Start()
     End Sub
     '#has been checked
     Public Sub TISPICTURE1(ByVal ISPICTURE1 As Integer)
@@ -529,8 +529,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "ISPICTURE1", ISPICTURE1)
         Dim tISPICTURE1Thread As New Threading.Thread(AddressOf ISPICTURE1OnThread)
         tISPICTURE1Thread.Name = "TISPICTURE1" & ID_MONEY.ToString
-        tISPICTURE1Thread.Start()
         FLUSH = flushBefore
+        tISPICTURE1Thread.Start()
     End Sub
     '#has been checked
     Public Sub TISPICTURE2(ByVal ISPICTURE2 As Integer)
@@ -541,8 +541,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "ISPICTURE2", ISPICTURE2)
         Dim tISPICTURE2Thread As New Threading.Thread(AddressOf ISPICTURE2OnThread)
         tISPICTURE2Thread.Name = "TISPICTURE2" & ID_MONEY.ToString
-        tISPICTURE2Thread.Start()
         FLUSH = flushBefore
+        tISPICTURE2Thread.Start()
     End Sub
     '#has been checked
     Public Sub TDATE_INCOMING(ByVal DATE_INCOMING As Date)
@@ -553,8 +553,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "DATE_INCOMING", DATE_INCOMING)
         Dim tDATE_INCOMINGThread As New Threading.Thread(AddressOf DATE_INCOMINGOnThread)
         tDATE_INCOMINGThread.Name = "TDATE_INCOMING" & ID_MONEY.ToString
-        tDATE_INCOMINGThread.Start()
         FLUSH = flushBefore
+        tDATE_INCOMINGThread.Start()
     End Sub
     '#has been checked
     Public Sub TM_WIDTH(ByVal M_WIDTH As Double)
@@ -565,8 +565,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "M_WIDTH", M_WIDTH)
         Dim tM_WIDTHThread As New Threading.Thread(AddressOf M_WIDTHOnThread)
         tM_WIDTHThread.Name = "TM_WIDTH" & ID_MONEY.ToString
-        tM_WIDTHThread.Start()
         FLUSH = flushBefore
+        tM_WIDTHThread.Start()
     End Sub
     '#has been checked
     Public Sub TM_HEIGHT(ByVal M_HEIGHT As Double)
@@ -577,8 +577,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "M_HEIGHT", M_HEIGHT)
         Dim tM_HEIGHTThread As New Threading.Thread(AddressOf M_HEIGHTOnThread)
         tM_HEIGHTThread.Name = "TM_HEIGHT" & ID_MONEY.ToString
-        tM_HEIGHTThread.Start()
         FLUSH = flushBefore
+        tM_HEIGHTThread.Start()
     End Sub
     '#has been checked
     Public Sub TM_WEIGHT(ByVal M_WEIGHT As Double)
@@ -589,8 +589,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "M_WEIGHT", M_WEIGHT)
         Dim tM_WEIGHTThread As New Threading.Thread(AddressOf M_WEIGHTOnThread)
         tM_WEIGHTThread.Name = "TM_WEIGHT" & ID_MONEY.ToString
-        tM_WEIGHTThread.Start()
         FLUSH = flushBefore
+        tM_WEIGHTThread.Start()
     End Sub
     '#has been checked
     Public Sub TM_COMPOSITION(ByVal M_COMPOSITION As String)
@@ -601,8 +601,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "M_COMPOSITION", M_COMPOSITION)
         Dim tM_COMPOSITIONThread As New Threading.Thread(AddressOf M_COMPOSITIONOnThread)
         tM_COMPOSITIONThread.Name = "TM_COMPOSITION" & ID_MONEY.ToString
-        tM_COMPOSITIONThread.Start()
         FLUSH = flushBefore
+        tM_COMPOSITIONThread.Start()
     End Sub
     '#has been checked
     Public Sub TSUPPLIER(ByVal SUPPLIER As String)
@@ -613,8 +613,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "SUPPLIER", SUPPLIER)
         Dim tSUPPLIERThread As New Threading.Thread(AddressOf SUPPLIEROnThread)
         tSUPPLIERThread.Name = "TSUPPLIER" & ID_MONEY.ToString
-        tSUPPLIERThread.Start()
         FLUSH = flushBefore
+        tSUPPLIERThread.Start()
     End Sub
     '#has been checked
     Public Sub TSUPPLIER_CONTACT(ByVal SUPPLIER_CONTACT As String)
@@ -625,8 +625,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "SUPPLIER_CONTACT", SUPPLIER_CONTACT)
         Dim tSUPPLIER_CONTACTThread As New Threading.Thread(AddressOf SUPPLIER_CONTACTOnThread)
         tSUPPLIER_CONTACTThread.Name = "TSUPPLIER_CONTACT" & ID_MONEY.ToString
-        tSUPPLIER_CONTACTThread.Start()
         FLUSH = flushBefore
+        tSUPPLIER_CONTACTThread.Start()
     End Sub
     '#has been checked
     Public Sub TPOCET_KUSOV(ByVal POCET_KUSOV As Integer)
@@ -637,8 +637,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "POCET_KUSOV", POCET_KUSOV)
         Dim tPOCET_KUSOVThread As New Threading.Thread(AddressOf POCET_KUSOVOnThread)
         tPOCET_KUSOVThread.Name = "TPOCET_KUSOV" & ID_MONEY.ToString
-        tPOCET_KUSOVThread.Start()
         FLUSH = flushBefore
+        tPOCET_KUSOVThread.Start()
     End Sub
     '#has been checked
     Public Sub TOBSERVE(ByVal OBSERVE As String)
@@ -649,8 +649,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "OBSERVE", OBSERVE)
         Dim tOBSERVEThread As New Threading.Thread(AddressOf OBSERVEOnThread)
         tOBSERVEThread.Name = "TOBSERVE" & ID_MONEY.ToString
-        tOBSERVEThread.Start()
         FLUSH = flushBefore
+        tOBSERVEThread.Start()
     End Sub
     '#has been checked
     Public Sub TRESERVE(ByVal RESERVE As String)
@@ -661,8 +661,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "RESERVE", RESERVE)
         Dim tRESERVEThread As New Threading.Thread(AddressOf RESERVEOnThread)
         tRESERVEThread.Name = "TRESERVE" & ID_MONEY.ToString
-        tRESERVEThread.Start()
         FLUSH = flushBefore
+        tRESERVEThread.Start()
     End Sub
     '#has been checked
     Public Sub TSTATUS(ByVal STATUS As String)
@@ -673,8 +673,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "STATUS", STATUS)
         Dim tSTATUSThread As New Threading.Thread(AddressOf STATUSOnThread)
         tSTATUSThread.Name = "TSTATUS" & ID_MONEY.ToString
-        tSTATUSThread.Start()
         FLUSH = flushBefore
+        tSTATUSThread.Start()
     End Sub
     '#has been checked
     Public Sub TDIAMETER(ByVal DIAMETER As Double)
@@ -685,8 +685,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "DIAMETER", DIAMETER)
         Dim tDIAMETERThread As New Threading.Thread(AddressOf DIAMETEROnThread)
         tDIAMETERThread.Name = "TDIAMETER" & ID_MONEY.ToString
-        tDIAMETERThread.Start()
         FLUSH = flushBefore
+        tDIAMETERThread.Start()
     End Sub
     '#has been checked
     Public Sub TSELL_DATE(ByVal SELL_DATE As Date)
@@ -697,8 +697,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "SELL_DATE", SELL_DATE)
         Dim tSELL_DATEThread As New Threading.Thread(AddressOf SELL_DATEOnThread)
         tSELL_DATEThread.Name = "TSELL_DATE" & ID_MONEY.ToString
-        tSELL_DATEThread.Start()
         FLUSH = flushBefore
+        tSELL_DATEThread.Start()
     End Sub
     '#has been checked
     Public Sub TSELL_PRIZE(ByVal SELL_PRIZE As Double)
@@ -709,8 +709,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "SELL_PRIZE", SELL_PRIZE)
         Dim tSELL_PRIZEThread As New Threading.Thread(AddressOf SELL_PRIZEOnThread)
         tSELL_PRIZEThread.Name = "TSELL_PRIZE" & ID_MONEY.ToString
-        tSELL_PRIZEThread.Start()
         FLUSH = flushBefore
+        tSELL_PRIZEThread.Start()
     End Sub
     '#has been checked
     Public Sub TSELL_NAME(ByVal SELL_NAME As Integer)
@@ -721,8 +721,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "SELL_NAME", SELL_NAME)
         Dim tSELL_NAMEThread As New Threading.Thread(AddressOf SELL_NAMEOnThread)
         tSELL_NAMEThread.Name = "TSELL_NAME" & ID_MONEY.ToString
-        tSELL_NAMEThread.Start()
         FLUSH = flushBefore
+        tSELL_NAMEThread.Start()
     End Sub
     '#has been checked
     Public Sub TSELL_CONTACT(ByVal SELL_CONTACT As String)
@@ -733,8 +733,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "SELL_CONTACT", SELL_CONTACT)
         Dim tSELL_CONTACTThread As New Threading.Thread(AddressOf SELL_CONTACTOnThread)
         tSELL_CONTACTThread.Name = "TSELL_CONTACT" & ID_MONEY.ToString
-        tSELL_CONTACTThread.Start()
         FLUSH = flushBefore
+        tSELL_CONTACTThread.Start()
     End Sub
     '#has been checked
     Public Sub TRANK(ByVal RANK As Integer)
@@ -745,8 +745,8 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
         UpdateDataTable(ID_MONEY, "RANK", RANK)
         Dim tRANKThread As New Threading.Thread(AddressOf RANKOnThread)
         tRANKThread.Name = "TRANK" & ID_MONEY.ToString
-        tRANKThread.Start()
         FLUSH = flushBefore
+        tRANKThread.Start()
     End Sub
 
 

@@ -297,8 +297,8 @@ Public Class TCMETA_AUDIT
 
         'tTABLE
         Dim oldFlush As Boolean = FLUSH
-        ' FLUSH is held False while the cached row is changed and the save thread is started. It
-        ' is then set back to the value it had before, so the caller's setting is kept.
+        ' FLUSH is held False while the cached row is changed. It is then set back to the value it
+        ' had before the save thread is started, so the caller's setting is kept.
         FLUSH = False
         Me.ID_TASK = ID_TASK
         ' UpdateDataTable matches on ID_AUDIT, so the id must be set and its row must be present
@@ -310,8 +310,8 @@ Public Class TCMETA_AUDIT
         ' value while the save runs.
         Dim t As New Threading.Thread(AddressOf ID_TASKOnThread)
         t.Name = "TID_TASK" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TID_META"
@@ -327,8 +327,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf ID_METAOnThread)
         t.Name = "TID_META" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETANOTE2"
@@ -344,8 +344,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METANOTE2OnThread)
         t.Name = "TMETANOTE2" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETANOTE3"
@@ -361,8 +361,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METANOTE3OnThread)
         t.Name = "TMETANOTE3" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETANOTE4"
@@ -378,8 +378,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METANOTE4OnThread)
         t.Name = "TMETANOTE4" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETADATETIME"
@@ -395,8 +395,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METADATETIMEOnThread)
         t.Name = "TMETADATETIME" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETANOTE1"
@@ -412,8 +412,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METANOTE1OnThread)
         t.Name = "TMETANOTE1" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TIDENTIFIKATOR"
@@ -429,8 +429,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf IDENTIFIKATOROnThread)
         t.Name = "TIDENTIFIKATOR" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETAOBJECT"
@@ -446,8 +446,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METAOBJECTOnThread)
         t.Name = "TMETAOBJECT" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETATABLE"
@@ -463,8 +463,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METATABLEOnThread)
         t.Name = "TMETATABLE" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETAEDITOR"
@@ -480,8 +480,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METAEDITOROnThread)
         t.Name = "TMETAEDITOR" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETADESCRIPTION"
@@ -497,8 +497,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METADESCRIPTIONOnThread)
         t.Name = "TMETADESCRIPTION" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETAFILE"
@@ -514,8 +514,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METAFILEOnThread)
         t.Name = "TMETAFILE" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETAPC"
@@ -531,8 +531,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METAPCOnThread)
         t.Name = "TMETAPC" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETAPCUSER"
@@ -548,8 +548,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METAPCUSEROnThread)
         t.Name = "TMETAPCUSER" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETAPROGRAM"
@@ -565,8 +565,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METAPROGRAMOnThread)
         t.Name = "TMETAPROGRAM" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETAVALUE"
@@ -582,8 +582,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METAVALUEOnThread)
         t.Name = "TMETAVALUE" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TID_OSOBA"
@@ -599,8 +599,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf ID_OSOBAOnThread)
         t.Name = "TID_OSOBA" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETASPRACOVAT"
@@ -616,8 +616,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METASPRACOVATOnThread)
         t.Name = "TMETASPRACOVAT" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETASPRACOVATDATUM"
@@ -633,8 +633,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METASPRACOVATDATUMOnThread)
         t.Name = "TMETASPRACOVATDATUM" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETASPRACOVANE"
@@ -650,8 +650,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METASPRACOVANEOnThread)
         t.Name = "TMETASPRACOVANE" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETASPRACOVANEDATUM"
@@ -667,8 +667,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METASPRACOVANEDATUMOnThread)
         t.Name = "TMETASPRACOVANEDATUM" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETASPRACOVATOSOBA"
@@ -684,8 +684,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METASPRACOVATOSOBAOnThread)
         t.Name = "TMETASPRACOVATOSOBA" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETAPRIORITA"
@@ -701,8 +701,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METAPRIORITAOnThread)
         t.Name = "TMETAPRIORITA" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETAZADAL"
@@ -718,8 +718,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METAZADALOnThread)
         t.Name = "TMETAZADAL" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETASPRACOVATDATUMTICKS"
@@ -735,8 +735,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METASPRACOVATDATUMTICKSOnThread)
         t.Name = "TMETASPRACOVATDATUMTICKS" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #Region "TCMETA_AUDIT.TMETADATETIMETICKS"
@@ -752,8 +752,8 @@ Public Class TCMETA_AUDIT
 
         Dim t As New Threading.Thread(AddressOf METADATETIMETICKSOnThread)
         t.Name = "TMETADATETIMETICKS" & Me.ID_AUDIT.ToString
-        t.Start()
         FLUSH = oldFlush
+        t.Start()
     End Sub
 #End Region
 #End Region

@@ -216,8 +216,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METAFILE", METAFILE)
         Dim myThread As New System.Threading.Thread(AddressOf METAFILEOnThread)
         myThread.Name = "TMETAFILE" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETATYPE(ByVal METATYPE As String)
         Dim aLast As Boolean = FLUSH
@@ -226,8 +226,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METATYPE", METATYPE)
         Dim myThread As New System.Threading.Thread(AddressOf METATYPEOnThread)
         myThread.Name = "TMETATYPE" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETAVERSION(ByVal METAVERSION As String)
         Dim aLast As Boolean = FLUSH
@@ -236,8 +236,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METAVERSION", METAVERSION)
         Dim myThread As New System.Threading.Thread(AddressOf METAVERSIONOnThread)
         myThread.Name = "TMETAVERSION" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETADATETIME(ByVal METADATETIME As DateTime)
         Dim aLast As Boolean = FLUSH
@@ -246,8 +246,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METADATETIME", METADATETIME)
         Dim myThread As New System.Threading.Thread(AddressOf METADATETIMEOnThread)
         myThread.Name = "TMETADATETIME" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETACREATOR(ByVal METACREATOR As String)
         Dim aLast As Boolean = FLUSH
@@ -256,8 +256,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METACREATOR", METACREATOR)
         Dim myThread As New System.Threading.Thread(AddressOf METACREATOROnThread)
         myThread.Name = "TMETACREATOR" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETAEDITOR(ByVal METAEDITOR As String)
         Dim aLast As Boolean = FLUSH
@@ -266,8 +266,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METAEDITOR", METAEDITOR)
         Dim myThread As New System.Threading.Thread(AddressOf METAEDITOROnThread)
         myThread.Name = "TMETAEDITOR" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETANOTE1(ByVal METANOTE1 As String)
         Dim aLast As Boolean = FLUSH
@@ -276,8 +276,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METANOTE1", METANOTE1)
         Dim myThread As New System.Threading.Thread(AddressOf METANOTE1OnThread)
         myThread.Name = "TMETANOTE1" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETANOTE2(ByVal METANOTE2 As String)
         Dim aLast As Boolean = FLUSH
@@ -286,8 +286,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METANOTE2", METANOTE2)
         Dim myThread As New System.Threading.Thread(AddressOf METANOTE2OnThread)
         myThread.Name = "TMETANOTE2" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETANOTE3(ByVal METANOTE3 As String)
         Dim aLast As Boolean = FLUSH
@@ -296,8 +296,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METANOTE3", METANOTE3)
         Dim myThread As New System.Threading.Thread(AddressOf METANOTE3OnThread)
         myThread.Name = "TMETANOTE3" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETANOTE4(ByVal METANOTE4 As String)
         Dim aLast As Boolean = FLUSH
@@ -306,8 +306,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METANOTE4", METANOTE4)
         Dim myThread As New System.Threading.Thread(AddressOf METANOTE4OnThread)
         myThread.Name = "TMETANOTE4" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETACREATEDATE(ByVal METACREATEDATE As DateTime)
         Dim aLast As Boolean = FLUSH
@@ -316,8 +316,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METACREATEDATE", METACREATEDATE)
         Dim myThread As New System.Threading.Thread(AddressOf METACREATEDATEOnThread)
         myThread.Name = "TMETACREATEDATE" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETAUPDATEDATE(ByVal METAUPDATEDATE As DateTime)
         Dim aLast As Boolean = FLUSH
@@ -326,8 +326,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METAUPDATEDATE", METAUPDATEDATE)
         Dim myThread As New System.Threading.Thread(AddressOf METAUPDATEDATEOnThread)
         myThread.Name = "TMETAUPDATEDATE" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETATICKS(ByVal METATICKS As Long)
         Dim aLast As Boolean = FLUSH
@@ -336,8 +336,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METATICKS", METATICKS)
         Dim myThread As New System.Threading.Thread(AddressOf METATICKSOnThread)
         myThread.Name = "TMETATICKS" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETADIR(ByVal METADIR As String)
         Dim aLast As Boolean = FLUSH
@@ -346,8 +346,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METADIR", METADIR)
         Dim myThread As New System.Threading.Thread(AddressOf METADIROnThread)
         myThread.Name = "TMETADIR" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETAFILEORIG(ByVal METAFILEORIG As String)
         Dim aLast As Boolean = FLUSH
@@ -356,8 +356,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METAFILEORIG", METAFILEORIG)
         Dim myThread As New System.Threading.Thread(AddressOf METAFILEORIGOnThread)
         myThread.Name = "TMETAFILEORIG" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETADIRORIG(ByVal METADIRORIG As String)
         Dim aLast As Boolean = FLUSH
@@ -366,8 +366,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "METADIRORIG", METADIRORIG)
         Dim myThread As New System.Threading.Thread(AddressOf METADIRORIGOnThread)
         myThread.Name = "TMETADIRORIG" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TID_PERSON(ByVal ID_PERSON As Int32)
         Dim aLast As Boolean = FLUSH
@@ -376,8 +376,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "ID_PERSON", ID_PERSON)
         Dim myThread As New System.Threading.Thread(AddressOf ID_PERSONOnThread)
         myThread.Name = "TID_PERSON" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
     Public Sub TMETA_SPECIAL_FOLDER(ByVal META_SPECIAL_FOLDER As String)
         Dim aLast As Boolean = FLUSH
@@ -386,8 +386,8 @@ Public Class TCMETA_OBJECT
         UpdateDataTable(ID_META, "META_SPECIAL_FOLDER", META_SPECIAL_FOLDER)
         Dim myThread As New System.Threading.Thread(AddressOf META_SPECIAL_FOLDEROnThread)
         myThread.Name = "TMETA_SPECIAL_FOLDER" & ID_META.ToString
-        myThread.Start()
         FLUSH = aLast
+        myThread.Start()
     End Sub
 #End Region
 End Class

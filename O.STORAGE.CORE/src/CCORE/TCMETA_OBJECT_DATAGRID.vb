@@ -211,16 +211,16 @@ arr_N_ALL.Add(Me.METAHEADERTEXT_RU)
 End Sub
 
 Public Sub TNAMEFORM(ByVal NAMEFORM As String) 
-' FLUSH is held False while the field and the cached cell are set and the save thread is started,
-' then put back to the caller's value. The thread may still be running after FLUSH is restored.
+' FLUSH is held False while the field and the cached cell are set, then put back to the caller's
+' value before the save thread is started.
 Dim flushInit As Boolean = FLUSH
 FLUSH = False
 Me.NAMEFORM = NAMEFORM
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "NAMEFORM", NAMEFORM) 
 Dim newThread As New System.Threading.Thread(AddressOf NAMEFORMOnThread)
 newThread.Name = "TNAMEFORM" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TNAMEDATAGRID(ByVal NAMEDATAGRID As String) 
@@ -230,8 +230,8 @@ Me.NAMEDATAGRID = NAMEDATAGRID
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "NAMEDATAGRID", NAMEDATAGRID) 
 Dim newThread As New System.Threading.Thread(AddressOf NAMEDATAGRIDOnThread)
 newThread.Name = "TNAMEDATAGRID" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TNAMEGRIDCOLUMN(ByVal NAMEGRIDCOLUMN As String) 
@@ -241,8 +241,8 @@ Me.NAMEGRIDCOLUMN = NAMEGRIDCOLUMN
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "NAMEGRIDCOLUMN", NAMEGRIDCOLUMN) 
 Dim newThread As New System.Threading.Thread(AddressOf NAMEGRIDCOLUMNOnThread)
 newThread.Name = "TNAMEGRIDCOLUMN" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TCOLSTATUS(ByVal COLSTATUS As Int32) 
@@ -252,8 +252,8 @@ Me.COLSTATUS = COLSTATUS
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "COLSTATUS", COLSTATUS) 
 Dim newThread As New System.Threading.Thread(AddressOf COLSTATUSOnThread)
 newThread.Name = "TCOLSTATUS" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TID_PERSON(ByVal ID_PERSON As Int32) 
@@ -263,8 +263,8 @@ Me.ID_PERSON = ID_PERSON
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "ID_PERSON", ID_PERSON) 
 Dim newThread As New System.Threading.Thread(AddressOf ID_PERSONOnThread)
 newThread.Name = "TID_PERSON" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TCOLORDER(ByVal COLORDER As Int32) 
@@ -274,8 +274,8 @@ Me.COLORDER = COLORDER
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "COLORDER", COLORDER) 
 Dim newThread As New System.Threading.Thread(AddressOf COLORDEROnThread)
 newThread.Name = "TCOLORDER" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TCOLSORT(ByVal COLSORT As Int32) 
@@ -285,8 +285,8 @@ Me.COLSORT = COLSORT
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "COLSORT", COLSORT) 
 Dim newThread As New System.Threading.Thread(AddressOf COLSORTOnThread)
 newThread.Name = "TCOLSORT" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TCOLFROZEN(ByVal COLFROZEN As Int32) 
@@ -296,8 +296,8 @@ Me.COLFROZEN = COLFROZEN
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "COLFROZEN", COLFROZEN) 
 Dim newThread As New System.Threading.Thread(AddressOf COLFROZENOnThread)
 newThread.Name = "TCOLFROZEN" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETAHEADERTEXT(ByVal METAHEADERTEXT As String) 
@@ -307,8 +307,8 @@ Me.METAHEADERTEXT = METAHEADERTEXT
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METAHEADERTEXT", METAHEADERTEXT) 
 Dim newThread As New System.Threading.Thread(AddressOf METAHEADERTEXTOnThread)
 newThread.Name = "TMETAHEADERTEXT" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETADATAPROPERTYNAME(ByVal METADATAPROPERTYNAME As String) 
@@ -318,8 +318,8 @@ Me.METADATAPROPERTYNAME = METADATAPROPERTYNAME
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METADATAPROPERTYNAME", METADATAPROPERTYNAME) 
 Dim newThread As New System.Threading.Thread(AddressOf METADATAPROPERTYNAMEOnThread)
 newThread.Name = "TMETADATAPROPERTYNAME" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETATYPEWATCH(ByVal METATYPEWATCH As String) 
@@ -329,8 +329,8 @@ Me.METATYPEWATCH = METATYPEWATCH
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METATYPEWATCH", METATYPEWATCH) 
 Dim newThread As New System.Threading.Thread(AddressOf METATYPEWATCHOnThread)
 newThread.Name = "TMETATYPEWATCH" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETATYPE(ByVal METATYPE As String) 
@@ -340,8 +340,8 @@ Me.METATYPE = METATYPE
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METATYPE", METATYPE) 
 Dim newThread As New System.Threading.Thread(AddressOf METATYPEOnThread)
 newThread.Name = "TMETATYPE" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETAAUTOSIZE(ByVal METAAUTOSIZE As Int32) 
@@ -351,8 +351,8 @@ Me.METAAUTOSIZE = METAAUTOSIZE
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METAAUTOSIZE", METAAUTOSIZE) 
 Dim newThread As New System.Threading.Thread(AddressOf METAAUTOSIZEOnThread)
 newThread.Name = "TMETAAUTOSIZE" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETAALLIGMENT(ByVal METAALLIGMENT As Int32) 
@@ -362,8 +362,8 @@ Me.METAALLIGMENT = METAALLIGMENT
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METAALLIGMENT", METAALLIGMENT) 
 Dim newThread As New System.Threading.Thread(AddressOf METAALLIGMENTOnThread)
 newThread.Name = "TMETAALLIGMENT" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TR(ByVal R As Int32) 
@@ -373,8 +373,8 @@ Me.R = R
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "R", R) 
 Dim newThread As New System.Threading.Thread(AddressOf ROnThread)
 newThread.Name = "TR" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TG(ByVal G As Int32) 
@@ -384,8 +384,8 @@ Me.G = G
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "G", G) 
 Dim newThread As New System.Threading.Thread(AddressOf GOnThread)
 newThread.Name = "TG" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TB(ByVal B As Int32) 
@@ -395,8 +395,8 @@ Me.B = B
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "B", B) 
 Dim newThread As New System.Threading.Thread(AddressOf BOnThread)
 newThread.Name = "TB" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETAHEADERTEXT_ENG(ByVal METAHEADERTEXT_ENG As String) 
@@ -406,8 +406,8 @@ Me.METAHEADERTEXT_ENG = METAHEADERTEXT_ENG
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METAHEADERTEXT_ENG", METAHEADERTEXT_ENG) 
 Dim newThread As New System.Threading.Thread(AddressOf METAHEADERTEXT_ENGOnThread)
 newThread.Name = "TMETAHEADERTEXT_ENG" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETAHEADERTEXT_GE(ByVal METAHEADERTEXT_GE As String) 
@@ -417,8 +417,8 @@ Me.METAHEADERTEXT_GE = METAHEADERTEXT_GE
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METAHEADERTEXT_GE", METAHEADERTEXT_GE) 
 Dim newThread As New System.Threading.Thread(AddressOf METAHEADERTEXT_GEOnThread)
 newThread.Name = "TMETAHEADERTEXT_GE" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETAHEADERTEXT_CZ(ByVal METAHEADERTEXT_CZ As String) 
@@ -428,8 +428,8 @@ Me.METAHEADERTEXT_CZ = METAHEADERTEXT_CZ
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METAHEADERTEXT_CZ", METAHEADERTEXT_CZ) 
 Dim newThread As New System.Threading.Thread(AddressOf METAHEADERTEXT_CZOnThread)
 newThread.Name = "TMETAHEADERTEXT_CZ" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETAHEADERTEXT_PL(ByVal METAHEADERTEXT_PL As String) 
@@ -439,8 +439,8 @@ Me.METAHEADERTEXT_PL = METAHEADERTEXT_PL
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METAHEADERTEXT_PL", METAHEADERTEXT_PL) 
 Dim newThread As New System.Threading.Thread(AddressOf METAHEADERTEXT_PLOnThread)
 newThread.Name = "TMETAHEADERTEXT_PL" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETAHEADERTEXT_ES(ByVal METAHEADERTEXT_ES As String) 
@@ -450,8 +450,8 @@ Me.METAHEADERTEXT_ES = METAHEADERTEXT_ES
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METAHEADERTEXT_ES", METAHEADERTEXT_ES) 
 Dim newThread As New System.Threading.Thread(AddressOf METAHEADERTEXT_ESOnThread)
 newThread.Name = "TMETAHEADERTEXT_ES" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 
 Public Sub TMETAHEADERTEXT_RU(ByVal METAHEADERTEXT_RU As String) 
@@ -461,8 +461,8 @@ Me.METAHEADERTEXT_RU = METAHEADERTEXT_RU
 Me.UpdateDataTable (Me.ID_META_DATAGRID, "METAHEADERTEXT_RU", METAHEADERTEXT_RU) 
 Dim newThread As New System.Threading.Thread(AddressOf METAHEADERTEXT_RUOnThread)
 newThread.Name = "TMETAHEADERTEXT_RU" & Me.ID_META_DATAGRID.ToString
-newThread.Start()
 FLUSH = flushInit
+newThread.Start()
 End Sub
 End Class
 End Namespace

@@ -179,16 +179,16 @@ Public Class TCMETA_OBJECT_PRINT
 
     Public Sub TMETAOBJECT(ByVal METAOBJECT As String)
 
-        ' FLUSH is held False while the field is set, the cached row is changed and the sync
-        ' thread is started. Then the caller's value is put back.
+        ' FLUSH is held False while the field is set and the cached row is changed. Then the
+        ' caller's value is put back and the sync thread is started.
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METAOBJECT = METAOBJECT
         ' The cache is changed right away. The server write follows on a separate thread, so rapid
         ' changes to several fields start threads that may finish in any order.
         UpdateDataTable(ID_META, "METAOBJECT", METAOBJECT)
         ' The thread name carries the field and the ID_META so each sync thread can be told apart.
-        Dim vlakno As New Thread(AddressOf METAOBJECTOnThread) : vlakno.Name = "TMETAOBJECT" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METAOBJECTOnThread) : vlakno.Name = "TMETAOBJECT" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETANAME(ByVal METANAME As String)
@@ -196,8 +196,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METANAME = METANAME
         UpdateDataTable(ID_META, "METANAME", METANAME)
-        Dim vlakno As New Thread(AddressOf METANAMEOnThread) : vlakno.Name = "TMETANAME" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METANAMEOnThread) : vlakno.Name = "TMETANAME" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETAFILE(ByVal METAFILE As String)
@@ -205,8 +205,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METAFILE = METAFILE
         UpdateDataTable(ID_META, "METAFILE", METAFILE)
-        Dim vlakno As New Thread(AddressOf METAFILEOnThread) : vlakno.Name = "TMETAFILE" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METAFILEOnThread) : vlakno.Name = "TMETAFILE" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETATYPE(ByVal METATYPE As String)
@@ -214,8 +214,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METATYPE = METATYPE
         UpdateDataTable(ID_META, "METATYPE", METATYPE)
-        Dim vlakno As New Thread(AddressOf METATYPEOnThread) : vlakno.Name = "TMETATYPE" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METATYPEOnThread) : vlakno.Name = "TMETATYPE" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETAVERSION(ByVal METAVERSION As String)
@@ -223,8 +223,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METAVERSION = METAVERSION
         UpdateDataTable(ID_META, "METAVERSION", METAVERSION)
-        Dim vlakno As New Thread(AddressOf METAVERSIONOnThread) : vlakno.Name = "TMETAVERSION" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METAVERSIONOnThread) : vlakno.Name = "TMETAVERSION" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETADATETIME(ByVal METADATETIME As DateTime)
@@ -232,8 +232,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METADATETIME = METADATETIME
         UpdateDataTable(ID_META, "METADATETIME", METADATETIME)
-        Dim vlakno As New Thread(AddressOf METADATETIMEOnThread) : vlakno.Name = "TMETADATETIME" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METADATETIMEOnThread) : vlakno.Name = "TMETADATETIME" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETACREATOR(ByVal METACREATOR As String)
@@ -241,8 +241,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METACREATOR = METACREATOR
         UpdateDataTable(ID_META, "METACREATOR", METACREATOR)
-        Dim vlakno As New Thread(AddressOf METACREATOROnThread) : vlakno.Name = "TMETACREATOR" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METACREATOROnThread) : vlakno.Name = "TMETACREATOR" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETAEDITOR(ByVal METAEDITOR As String)
@@ -250,8 +250,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METAEDITOR = METAEDITOR
         UpdateDataTable(ID_META, "METAEDITOR", METAEDITOR)
-        Dim vlakno As New Thread(AddressOf METAEDITOROnThread) : vlakno.Name = "TMETAEDITOR" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METAEDITOROnThread) : vlakno.Name = "TMETAEDITOR" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETANOTE1(ByVal METANOTE1 As String)
@@ -259,8 +259,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METANOTE1 = METANOTE1
         UpdateDataTable(ID_META, "METANOTE1", METANOTE1)
-        Dim vlakno As New Thread(AddressOf METANOTE1OnThread) : vlakno.Name = "TMETANOTE1" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METANOTE1OnThread) : vlakno.Name = "TMETANOTE1" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETANOTE2(ByVal METANOTE2 As String)
@@ -268,8 +268,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METANOTE2 = METANOTE2
         UpdateDataTable(ID_META, "METANOTE2", METANOTE2)
-        Dim vlakno As New Thread(AddressOf METANOTE2OnThread) : vlakno.Name = "TMETANOTE2" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METANOTE2OnThread) : vlakno.Name = "TMETANOTE2" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETANOTE3(ByVal METANOTE3 As String)
@@ -277,8 +277,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METANOTE3 = METANOTE3
         UpdateDataTable(ID_META, "METANOTE3", METANOTE3)
-        Dim vlakno As New Thread(AddressOf METANOTE3OnThread) : vlakno.Name = "TMETANOTE3" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METANOTE3OnThread) : vlakno.Name = "TMETANOTE3" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETANOTE4(ByVal METANOTE4 As String)
@@ -286,8 +286,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METANOTE4 = METANOTE4
         UpdateDataTable(ID_META, "METANOTE4", METANOTE4)
-        Dim vlakno As New Thread(AddressOf METANOTE4OnThread) : vlakno.Name = "TMETANOTE4" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METANOTE4OnThread) : vlakno.Name = "TMETANOTE4" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETADELETE(ByVal METADELETE As String)
@@ -295,8 +295,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METADELETE = METADELETE
         UpdateDataTable(ID_META, "METADELETE", METADELETE)
-        Dim vlakno As New Thread(AddressOf METADELETEOnThread) : vlakno.Name = "TMETADELETE" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METADELETEOnThread) : vlakno.Name = "TMETADELETE" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETACREATEDATE(ByVal METACREATEDATE As DateTime)
@@ -304,8 +304,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METACREATEDATE = METACREATEDATE
         UpdateDataTable(ID_META, "METACREATEDATE", METACREATEDATE)
-        Dim vlakno As New Thread(AddressOf METACREATEDATEOnThread) : vlakno.Name = "TMETACREATEDATE" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METACREATEDATEOnThread) : vlakno.Name = "TMETACREATEDATE" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETAUPDATEDATE(ByVal METAUPDATEDATE As DateTime)
@@ -313,8 +313,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METAUPDATEDATE = METAUPDATEDATE
         UpdateDataTable(ID_META, "METAUPDATEDATE", METAUPDATEDATE)
-        Dim vlakno As New Thread(AddressOf METAUPDATEDATEOnThread) : vlakno.Name = "TMETAUPDATEDATE" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METAUPDATEDATEOnThread) : vlakno.Name = "TMETAUPDATEDATE" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETATICKS(ByVal METATICKS As Long)
@@ -322,8 +322,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METATICKS = METATICKS
         UpdateDataTable(ID_META, "METATICKS", METATICKS)
-        Dim vlakno As New Thread(AddressOf METATICKSOnThread) : vlakno.Name = "TMETATICKS" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METATICKSOnThread) : vlakno.Name = "TMETATICKS" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETADIR(ByVal METADIR As String)
@@ -331,8 +331,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METADIR = METADIR
         UpdateDataTable(ID_META, "METADIR", METADIR)
-        Dim vlakno As New Thread(AddressOf METADIROnThread) : vlakno.Name = "TMETADIR" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METADIROnThread) : vlakno.Name = "TMETADIR" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETAWINPC(ByVal METAWINPC As String)
@@ -340,8 +340,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METAWINPC = METAWINPC
         UpdateDataTable(ID_META, "METAWINPC", METAWINPC)
-        Dim vlakno As New Thread(AddressOf METAWINPCOnThread) : vlakno.Name = "TMETAWINPC" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METAWINPCOnThread) : vlakno.Name = "TMETAWINPC" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETAWINOS(ByVal METAWINOS As String)
@@ -349,8 +349,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METAWINOS = METAWINOS
         UpdateDataTable(ID_META, "METAWINOS", METAWINOS)
-        Dim vlakno As New Thread(AddressOf METAWINOSOnThread) : vlakno.Name = "TMETAWINOS" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METAWINOSOnThread) : vlakno.Name = "TMETAWINOS" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETAWINUSER(ByVal METAWINUSER As String)
@@ -358,8 +358,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METAWINUSER = METAWINUSER
         UpdateDataTable(ID_META, "METAWINUSER", METAWINUSER)
-        Dim vlakno As New Thread(AddressOf METAWINUSEROnThread) : vlakno.Name = "TMETAWINUSER" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METAWINUSEROnThread) : vlakno.Name = "TMETAWINUSER" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETAFILEORIG(ByVal METAFILEORIG As String)
@@ -367,8 +367,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METAFILEORIG = METAFILEORIG
         UpdateDataTable(ID_META, "METAFILEORIG", METAFILEORIG)
-        Dim vlakno As New Thread(AddressOf METAFILEORIGOnThread) : vlakno.Name = "TMETAFILEORIG" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METAFILEORIGOnThread) : vlakno.Name = "TMETAFILEORIG" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETADIRORIG(ByVal METADIRORIG As String)
@@ -376,8 +376,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.METADIRORIG = METADIRORIG
         UpdateDataTable(ID_META, "METADIRORIG", METADIRORIG)
-        Dim vlakno As New Thread(AddressOf METADIRORIGOnThread) : vlakno.Name = "TMETADIRORIG" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf METADIRORIGOnThread) : vlakno.Name = "TMETADIRORIG" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TID_PERSON(ByVal ID_PERSON As Integer)
@@ -385,8 +385,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.ID_PERSON = ID_PERSON
         UpdateDataTable(ID_META, "ID_PERSON", ID_PERSON)
-        Dim vlakno As New Thread(AddressOf ID_PERSONOnThread) : vlakno.Name = "TID_PERSON" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf ID_PERSONOnThread) : vlakno.Name = "TID_PERSON" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
     Public Sub TMETA_SPECIAL_FOLDER(ByVal META_SPECIAL_FOLDER As String)
@@ -394,8 +394,8 @@ Public Class TCMETA_OBJECT_PRINT
         Dim flush_def As Boolean = FLUSH : FLUSH = False
         Me.META_SPECIAL_FOLDER = META_SPECIAL_FOLDER
         UpdateDataTable(ID_META, "META_SPECIAL_FOLDER", META_SPECIAL_FOLDER)
-        Dim vlakno As New Thread(AddressOf META_SPECIAL_FOLDEROnThread) : vlakno.Name = "TMETA_SPECIAL_FOLDER" & ID_META.ToString : vlakno.Start()
-        FLUSH = flush_def
+        Dim vlakno As New Thread(AddressOf META_SPECIAL_FOLDEROnThread) : vlakno.Name = "TMETA_SPECIAL_FOLDER" & ID_META.ToString
+        FLUSH = flush_def : vlakno.Start()
 
     End Sub
 

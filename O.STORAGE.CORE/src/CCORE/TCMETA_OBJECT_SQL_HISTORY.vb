@@ -175,16 +175,16 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
 
 #Region "Set to loacal and Read from server,Write to server"
     Public Overloads Sub TXSQL(ByVal XSQL As String)
-        ' FLUSH is held False while the field and cached row change and the thread starts, then
-        ' restored.
+        ' FLUSH is held False while the field and cached row change, then restored before the
+        ' thread starts.
         Dim cFLUSH As Boolean = Me.FLUSH
         Me.FLUSH = False
         Me.XSQL = XSQL
         UpdateDataTable(ID_SQL, "XSQL", XSQL)
         Dim x As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.XSQLOnThread)
         x.Name = "TXSQL" & Me.ID_SQL.ToString
-        x.Start()
         Me.FLUSH = cFLUSH
+        x.Start()
     End Sub
     Public Overloads Sub TXDATE(ByVal XDATE As System.DateTime)
         Dim cFLUSH As Boolean = Me.FLUSH
@@ -193,8 +193,8 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
         UpdateDataTable(ID_SQL, "XDATE", XDATE)
         Dim x As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.XDATEOnThread)
         x.Name = "TXDATE" & Me.ID_SQL.ToString
-        x.Start()
         Me.FLUSH = cFLUSH
+        x.Start()
     End Sub
     Public Overloads Sub TPOZN1(ByVal POZN1 As String)
         Dim cFLUSH As Boolean = Me.FLUSH
@@ -203,8 +203,8 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
         UpdateDataTable(ID_SQL, "POZN1", POZN1)
         Dim x As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.POZN1OnThread)
         x.Name = "TPOZN1" & Me.ID_SQL.ToString
-        x.Start()
         Me.FLUSH = cFLUSH
+        x.Start()
     End Sub
     Public Overloads Sub TPOZN2(ByVal POZN2 As String)
         Dim cFLUSH As Boolean = Me.FLUSH
@@ -213,8 +213,8 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
         UpdateDataTable(ID_SQL, "POZN2", POZN2)
         Dim x As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.POZN2OnThread)
         x.Name = "TPOZN2" & Me.ID_SQL.ToString
-        x.Start()
         Me.FLUSH = cFLUSH
+        x.Start()
     End Sub
     Public Overloads Sub TPOZN3(ByVal POZN3 As String)
         Dim cFLUSH As Boolean = Me.FLUSH
@@ -223,8 +223,8 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
         UpdateDataTable(ID_SQL, "POZN3", POZN3)
         Dim x As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.POZN3OnThread)
         x.Name = "TPOZN3" & Me.ID_SQL.ToString
-        x.Start()
         Me.FLUSH = cFLUSH
+        x.Start()
     End Sub
     Public Overloads Sub TPOZN4(ByVal POZN4 As String)
         Dim cFLUSH As Boolean = Me.FLUSH
@@ -233,8 +233,8 @@ Public Class TCMETA_OBJECT_SQL_HISTORY
         UpdateDataTable(ID_SQL, "POZN4", POZN4)
         Dim x As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.POZN4OnThread)
         x.Name = "TPOZN4" & Me.ID_SQL.ToString
-        x.Start()
         Me.FLUSH = cFLUSH
+        x.Start()
     End Sub
 #End Region
 

@@ -157,16 +157,16 @@ Public Class TCMETA_OPTION
     End Sub
 #Region "Property Set"
     Public Sub TMYVALUE(ByVal MYVALUE As String)
-        ' FLUSH is held False while the field and table change and the save thread starts, then
-        ' restored.
+        ' FLUSH is held False while the field and table change, then restored before the save
+        ' thread starts.
         Dim xFLUSH As Boolean = FLUSH
         FLUSH = False
         Me.MYVALUE = MYVALUE
         UpdateDataTable(MYNAME, "MYVALUE", MYVALUE)
         Dim t8 As New Threading.Thread(AddressOf MYVALUEOnThread)
         t8.Name = "TMYVALUE" & MYNAME.ToString()
-        t8.Start()
         FLUSH = xFLUSH
+        t8.Start()
     End Sub
     Public Sub TNOTE1(ByVal NOTE1 As String)
         Dim xFLUSH As Boolean = FLUSH
@@ -175,8 +175,8 @@ Public Class TCMETA_OPTION
         UpdateDataTable(MYNAME, "NOTE1", NOTE1)
         Dim t8 As New Threading.Thread(AddressOf NOTE1OnThread)
         t8.Name = "TNOTE1" & MYNAME.ToString()
-        t8.Start()
         FLUSH = xFLUSH
+        t8.Start()
     End Sub
     Public Sub TNOTE2(ByVal NOTE2 As String)
         Dim xFLUSH As Boolean = FLUSH
@@ -185,8 +185,8 @@ Public Class TCMETA_OPTION
         UpdateDataTable(MYNAME, "NOTE2", NOTE2)
         Dim t8 As New Threading.Thread(AddressOf NOTE2OnThread)
         t8.Name = "TNOTE2" & MYNAME.ToString()
-        t8.Start()
         FLUSH = xFLUSH
+        t8.Start()
     End Sub
     Public Sub TNOTE3(ByVal NOTE3 As String)
         Dim xFLUSH As Boolean = FLUSH
@@ -195,8 +195,8 @@ Public Class TCMETA_OPTION
         UpdateDataTable(MYNAME, "NOTE3", NOTE3)
         Dim t8 As New Threading.Thread(AddressOf NOTE3OnThread)
         t8.Name = "TNOTE3" & MYNAME.ToString()
-        t8.Start()
         FLUSH = xFLUSH
+        t8.Start()
     End Sub
     Public Sub TNOTE4(ByVal NOTE4 As String)
         Dim xFLUSH As Boolean = FLUSH
@@ -205,8 +205,8 @@ Public Class TCMETA_OPTION
         UpdateDataTable(MYNAME, "NOTE4", NOTE4)
         Dim t8 As New Threading.Thread(AddressOf NOTE4OnThread)
         t8.Name = "TNOTE4" & MYNAME.ToString()
-        t8.Start()
         FLUSH = xFLUSH
+        t8.Start()
     End Sub
 #End Region
 End Class

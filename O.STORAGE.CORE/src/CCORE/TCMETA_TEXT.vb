@@ -172,8 +172,8 @@ Public Shared tTable As New DataTable
         arr_N_ALL.Add(Me.TEXTFORM)
     End Sub
     Sub TTEXTNAME(ByVal TEXTNAME As String)
-        ' FLUSH is held False while the property and shared row are set and the thread is started,
-        ' then put back to its prior value.
+        ' FLUSH is held False while the property and shared row are set, then put back to its prior
+        ' value before the thread is started.
         Dim _FLUSH As Boolean = FLUSH
         FLUSH = False
         Me.TEXTNAME = TEXTNAME
@@ -182,8 +182,8 @@ Public Shared tTable As New DataTable
 
         myThread = New Threading.Thread(New ThreadStart(AddressOf TEXTNAMEOnThread))
         myThread.Name = "TTEXTNAME" & Me.ID_TEXT.ToString
-        myThread.Start()
         FLUSH = _FLUSH
+        myThread.Start()
 
 
     End Sub
@@ -196,8 +196,8 @@ Public Shared tTable As New DataTable
 
         myThread = New Threading.Thread(New ThreadStart(AddressOf TEXTCONTROLOnThread))
         myThread.Name = "TTEXTCONTROL" & Me.ID_TEXT.ToString
-        myThread.Start()
         FLUSH = _FLUSH
+        myThread.Start()
 
 
     End Sub
@@ -210,8 +210,8 @@ Public Shared tTable As New DataTable
 
         myThread = New Threading.Thread(New ThreadStart(AddressOf TEXTFORMOnThread))
         myThread.Name = "TTEXTFORM" & Me.ID_TEXT.ToString
-        myThread.Start()
         FLUSH = _FLUSH
+        myThread.Start()
 
 
     End Sub
