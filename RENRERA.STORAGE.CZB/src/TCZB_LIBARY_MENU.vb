@@ -44,10 +44,10 @@ Public Class TCZB_LIBARY_MENU
         th.Start()
     End Sub
     Public Sub TUPDATE()
+        Me.UpdateRow()
         Dim th As New Threading.Thread(AddressOf UPDATEOnThread)
         th.Name = "TUPDATE" & ID_MENU.ToString
         th.Start()
-        Me.UpdateRow()
     End Sub
 #End Region
 #Region "MODELOVA METODA LOADTABLE - def. LOADTABE QREFRESH "

@@ -40,10 +40,10 @@ Public Class TCZB_LIBARY_MENU_MONEY
 
     Public Sub TUPDATE()
 
+        UpdateRow()
         Dim DupThread = New Threading.Thread(AddressOf UPDATEOnThread)
         DupThread.Name = "TUPDATE" & ID_MENU_MONEY.ToString
         DupThread.Start()
-        UpdateRow()
 
     End Sub
     Public Function LoadTable(ByVal refresh As Boolean) As DataTable

@@ -56,13 +56,12 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
 
     Public Sub TUPDATE()
 
-        ' The write thread is started before UpdateRow refreshes the in-memory row, so the two run
-        ' at the same time.
+        ' UpdateRow refreshes the in-memory row, and its stamp, before the write thread is started.
+        UpdateRow()
+
         Dim tUPDATEThread As New Threading.Thread(AddressOf UPDATEOnThread)
         tUPDATEThread.Name = "TUPDATE" & ID_MONEY.ToString
         tUPDATEThread.Start()
-
-        UpdateRow()
     End Sub
 
     Public Function LoadTable(ByVal refresh As Boolean) As System.Data.DataTable

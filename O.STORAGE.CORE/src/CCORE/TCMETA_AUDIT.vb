@@ -58,12 +58,11 @@ Public Class TCMETA_AUDIT
     End Sub
 
     Public Sub TUPDATE()
+        ' As in TADD and TDELETE, the cached row changes before the save thread starts.
+        Me.UpdateRow()
         Dim t As New Threading.Thread(AddressOf UPDATEOnThread)
         t.Name = "TUPDATE" & Me.ID_AUDIT.ToString
         t.Start()
-        ' Unlike TADD and TDELETE, the save thread starts before the cached row changes, so the
-        ' save and UpdateRow run at the same time.
-        Me.UpdateRow()
     End Sub
 
 #End Region

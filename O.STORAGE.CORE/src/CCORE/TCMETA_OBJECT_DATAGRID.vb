@@ -52,11 +52,11 @@ End Sub
 
 
 Public Sub TUPDATE() 
-' The save thread is started before the cached row is rewritten from this object's fields.
+' The cached row is rewritten from this object's fields before the save thread is started.
+Me.UpdateRow() 
 Dim newThread As New System.Threading.Thread(AddressOf UPDATEOnThread)
 newThread.Name = "TUPDATE" & Me.ID_META_DATAGRID.ToString
 newThread.Start()
-Me.UpdateRow() 
 End Sub
 
 
