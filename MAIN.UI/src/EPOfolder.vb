@@ -810,7 +810,7 @@ Public Class EPOfolder
 
     ''' <summary>
     ''' Rebuilds the roots for the saved drive first, so the saved paths have nodes to match
-    ''' against. The config rows are appended to aEPOtreeConfig, which is not cleared between loads.
+    ''' against. aEPOtreeConfig is cleared and then holds the config rows of this load.
     ''' </summary>
     Public Function LoadTREE(ByVal fullPathFileName As String) As Boolean
         Dim ds As New DataSet
@@ -838,6 +838,7 @@ Public Class EPOfolder
             Next
             Me.DriveList1.Text = .Tables("Drive").Rows(0).Item("Current")
             Me.DrivesList_SelectedIndexChanged(Nothing, Nothing)
+            aEPOtreeConfig.Clear()
             tb = ds.Tables("Configuration_TREE")
             For Each dr In tb.Rows
                 oEPOTREEconfig = New LORVATROTreeConfig

@@ -706,7 +706,10 @@ Public Class EPOrichtextBoxXML2
         g.FillRectangle(brush, ret6)
         Dim ret7 As New Rectangle(CInt(diameter / 2 + Dep), CInt(elipseH + diameter / 2 - Dep), CInt(elipseW - 2 * Dep), CInt(diameter / 2))
         g.FillRectangle(brush, ret7)
-
+        g.Dispose()
+        brush.Dispose()
+        brushSfumyBottom.Dispose()
+        brushSfumyTop.Dispose()
 
     End Sub
 
