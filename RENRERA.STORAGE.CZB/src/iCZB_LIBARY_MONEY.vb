@@ -139,9 +139,12 @@ Public Class iCZB_LIBARY_MONEY
         strSQL &= " SET  " & Column & "=?"
         strSQL &= " WHERE  ID_MONEY =" & IdMoney.ToString
         '--- Copies Data to the ByteArray 
-        reader.Read(imageData, 0, fStream.Length)
-        newImage = Image.FromStream(fStream)
-        reader.Close()
+        Try
+            reader.Read(imageData, 0, fStream.Length)
+            newImage = Image.FromStream(New System.IO.MemoryStream(imageData))
+        Finally
+            reader.Close()
+        End Try
         '--- Sets the update command text 
         prikaz.CommandText = strSQL
         '--- Clears the Parameter 

@@ -27,10 +27,6 @@ Namespace Global.O.STORAGE.CODEBOOK
         ''' </summary>
         Private Shared pUserID As Integer = -1
 
-        ''' <summary>
-        ''' Command and CommandCiselnik return the same command object, and each getter rebinds its
-        ''' connection. Do not keep the command from one while reading the other.
-        ''' </summary>
         Public Shared ReadOnly Property Command() As OleDbCommand
             Get
                 If pOledbConn Is Nothing Then Call Open()
@@ -56,8 +52,8 @@ Namespace Global.O.STORAGE.CODEBOOK
         Public Shared ReadOnly Property CommandCiselnik() As OleDbCommand
             Get
                 If pOledbConnCiselnik Is Nothing Then Call OpenCiselnik()
-                pprikaz.Connection = pOledbConnCiselnik
-                Return pprikaz
+                pprikazCiselnik.Connection = pOledbConnCiselnik
+                Return pprikazCiselnik
             End Get
         End Property
         Public Shared Property UserID() As Integer
