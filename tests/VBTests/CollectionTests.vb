@@ -111,6 +111,22 @@ Public Class CollectionTests
         Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(file & ".out"))
     End Sub
 
+    ''' <summary>DELETE(id) deletes the row it is given and keeps the instance's own, also after FILL left a parameter on the command.</summary>
+    <Fact>
+    Public Sub DeleteByIdRemovesThatRowAndKeepsTheOwnOne()
+        Dim a As Integer = AddMenu("A", 0), b As Integer = AddMenu("B", 0)
+        Dim menu As New CZB_LIBARY_MENU(CStr(a))
+        Assert.True(menu.DELETE(CStr(b)))
+        Assert.False(menu.EXISTS(CStr(b)))
+        Assert.True(menu.EXISTS(CStr(a)))
+        Dim x As Integer = AddMoney("1 Kčs", a), y As Integer = AddMoney("2 Kčs", a)
+        Dim money As New CZB_LIBARY_MONEY(CStr(x))
+        Assert.True(money.FILL())
+        Assert.True(money.DELETE(CStr(y)))
+        Assert.False(money.EXISTS(CStr(y)))
+        Assert.True(money.EXISTS(CStr(x)))
+    End Sub
+
     ''' <summary>A NULL picture column is a missing value: Nothing, no error box.</summary>
     <Fact>
     Public Sub DownloadFileOfEmptyPictureReturnsNothing()

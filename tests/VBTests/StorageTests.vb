@@ -131,6 +131,29 @@ Public Class StorageTests
         CacheJobs(GetType(TCMETA_TEXT), "ID_TEXT", "TEXTNAME", "Meno", "Priezvisko")
     End Sub
 
+    ''' <summary>
+    ''' A TUPDATE of a record that is not cached leaves the cached rows alone (also an empty cache),
+    ''' and an id above Int16's range is cached, updated and deleted like any other.
+    ''' </summary>
+    <Fact>
+    Public Sub CachesTakeIdsAboveInt16AndUpdateOnlyTheirOwnRow()
+        For Each c In {(GetType(TCC_BANKY), "ID_BANKY", "NAZ_BANKY", "Tatra banka", "VÚB"), (GetType(TCC_KS), "ID_KS", "NAZ_KS", "tovar", "služby"),
+                       (GetType(TCC_RUCENIE), "ID_RUCENIE", "NAZOV", "neobmedzené", "obmedzené"), (GetType(TCC_SESSION), "ID_SESSION", "NOTE1", "ráno", "večer"),
+                       (GetType(TCC_SPOSOB_PLATBA), "ID_SPOSOB_PLATBA", "N_SPOSOB_PLATBA", "hotovosť", "prevod"), (GetType(TCC_STATE), "ID_STATE", "XSTATE", "Slovakia", "Czechia"),
+                       (GetType(TCC_ZARADENIE), "ID_ZARADENIE", "NAZOV", "referent", "vedúci"), (GetType(TCMETA_AUDIT), "ID_AUDIT", "METAOBJECT", "osoba", "firma"),
+                       (GetType(TCMETA_OBJECT), "ID_META", "METAFILE", "a.exe", "b.exe"), (GetType(TCMETA_OBJECT_DATAGRID), "ID_META_DATAGRID", "NAMEFORM", "frmA", "frmB"),
+                       (GetType(TCMETA_OBJECT_PRINT), "ID_META", "METANAME", "Zmluva", "Faktúra"), (GetType(TCMETA_OBJECT_SQL_HISTORY), "ID_SQL", "XSQL", "SELECT 1", "SELECT 2"),
+                       (GetType(TCMETA_TEXT), "ID_TEXT", "TEXTNAME", "Meno", "Priezvisko")}
+            Dim stranger As Object = Activator.CreateInstance(c.Item1)
+            Dim cache As DataTable = stranger.LoadTable(True)
+            c.Item1.GetField(c.Item2).SetValue(stranger, 40001)
+            CallByName(stranger, c.Item3, CallType.Let, c.Item4)
+            stranger.TUPDATE()
+            Assert.Empty(cache.Select(c.Item2 & "=40001"))
+            CacheJobs(c.Item1, c.Item2, c.Item3, c.Item4, c.Item5, 40000)
+        Next
+    End Sub
+
     ''' <summary>The next id is max+1; after an ADD with it, max returns that id.</summary>
     <Fact>
     Public Sub NewIdIsMaxPlusOne()

@@ -257,6 +257,18 @@ Public Class UITests
         End Using
     End Sub
 
+    ''' <summary>Dragging the right edge of a frmUI form changes its width and keeps its height.</summary>
+    <Fact>
+    Public Sub FormRightEdgeDragChangesOnlyTheWidth()
+        Using f As New frmUI
+            Dim h As Integer = f.Height
+            Raise(f, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, f.Width - 3, 150, 0))
+            Raise(f, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, f.Width - 3, 150, 0))
+            Raise(f, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 600, 150, 0))
+            Assert.Equal(New Size(600, h), f.Size)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub MaskedBoxIsActiveWhileItHasTheFocus()
         Dim tel As New LORVATROMaskedTextBoxTel, tm As New LORVATROMaskedTime With {.Top = 40}
