@@ -257,6 +257,30 @@ Public Class UITests
         End Using
     End Sub
 
+    ''' <summary>A file over 2 GB is listed in its place with its size in kB.</summary>
+    <Fact>
+    Public Sub FolderBrowserListsAFileOverTwoGigabytes()
+        Dim d As String = TempDir()
+        File.WriteAllText(Path.Combine(d, "a.txt"), "a")
+        Using s As New FileStream(Path.Combine(d, "big.bin"), FileMode.Create)
+            s.SetLength(3L << 30)
+        End Using
+        File.WriteAllText(Path.Combine(d, "z.txt"), "z")
+        Dim cwd As String = Environment.CurrentDirectory
+        Dim br As New LORVATROBrowser
+        Try
+            Using f As Form = Shown(br)
+                SelectFolder(Ctl(Of TreeView)(br, "TreeView1"), d)
+                Dim list As ListView = Ctl(Of ListView)(br, "ListView1")
+                Assert.Equal({"a.txt", "big.bin", "z.txt"}, list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+                Assert.Equal("3145728", list.Items(1).SubItems(1).Text)
+            End Using
+        Finally
+            Environment.CurrentDirectory = cwd
+            Directory.Delete(d, True)
+        End Try
+    End Sub
+
     ''' <summary>Dragging the right edge of a frmUI form changes its width and keeps its height.</summary>
     <Fact>
     Public Sub FormRightEdgeDragChangesOnlyTheWidth()
