@@ -1611,10 +1611,10 @@ Partial Public Class CMETA_AUDIT
         Return DELETE(False)
     End Function
     Public Overloads Function DELETE(ByVal ID_AUDIT As String) As Boolean
-        Dim x As Object = Me.ID_AUDIT
+        Dim prevID_AUDIT As Object = Me.ID_AUDIT
         Me.ID_AUDIT = ID_AUDIT
         Dim ok As Boolean = DELETE(False)
-        Me.ID_AUDIT = x
+        Me.ID_AUDIT = prevID_AUDIT
         Return ok
     End Function
 

@@ -1524,12 +1524,12 @@ Partial Public Class CMETA_OBJECT_DATAGRID
     End Function
 
     Public Function DELETE(ByVal ID_META_DATAGRID As String) As Boolean
-        Dim idKEEP As Object = Me.ID_META_DATAGRID
+        Dim prevID_META_DATAGRID As Object = Me.ID_META_DATAGRID
         Me.ID_META_DATAGRID = ID_META_DATAGRID
         Try
             Return DELETE(False)
         Finally
-            Me.ID_META_DATAGRID = idKEEP
+            Me.ID_META_DATAGRID = prevID_META_DATAGRID
         End Try
     End Function
 
