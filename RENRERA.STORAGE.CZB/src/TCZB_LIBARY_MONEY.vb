@@ -80,8 +80,9 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
     End Function
 
     ''' <summary>
-    ''' With refresh True the record is read from the database into a new table; otherwise it is
-    ''' copied out of tTable. Either way the caller gets a table separate from tTable.
+    ''' With refresh True the record is read from the database into a new table and its rows are
+    ''' also added to tTable; otherwise it is copied out of tTable. Either way the caller gets a
+    ''' table separate from tTable.
     ''' </summary>
     Public Function LoadTable(ByVal xID_MONEY As Integer, ByVal refresh As Boolean) As System.Data.DataTable
         Dim t As New System.Data.DataTable
@@ -90,14 +91,12 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
             strSQL = "SELECT * FROM ZB_LIBARY_MONEY  WHERE ID_MONEY = " & xID_MONEY.ToString()
             prikaz.CommandText = strSQL
             myDao.SelectCommand = prikaz
-            Dim tLoaded As New System.Data.DataTable
-            myDao.Fill(tLoaded)
-            ConvertTableHTML_back(tLoaded, True)
-            t = tLoaded.Clone
+            myDao.Fill(t)
+            ConvertTableHTML_back(t, True)
 
-            For i As Integer = 0 To tLoaded.Rows.Count - 1
-                Dim r As System.Data.DataRow = tLoaded.Rows(i)
-                t.ImportRow(r)
+            For i As Integer = 0 To t.Rows.Count - 1
+                Dim r As System.Data.DataRow = t.Rows(i)
+                tTable.ImportRow(r)
             Next
             Return t
         Else
@@ -136,10 +135,7 @@ Partial Public Class TCZB_LIBARY_MONEY : Inherits CZB_LIBARY_MONEY
     ''' </summary>
     Public Function UpdateLocalTable(ByVal xID_MONEY As Integer) As Boolean
         DeleteLocalTable(xID_MONEY)
-        Dim tReloaded As System.Data.DataTable = LoadTable(xID_MONEY, True)
-        For Each r As System.Data.DataRow In tReloaded.Rows
-            tTable.ImportRow(r)
-        Next
+        LoadTable(xID_MONEY, True)
         Return True
     End Function
 

@@ -94,22 +94,20 @@ Public Class TCMETA_AUDIT
 #Region "TCMETA_AUDIT.LoadTable(xID_AUDIT,refresh)"
     Public Function LoadTable(ByVal xID_AUDIT As Integer, ByVal refresh As Boolean) As DataTable
 
-        ' This lookup never writes into tTable; only LoadTable(True) fills the cache.
+        ' With refresh the loaded record also goes into tTable; without it the cache is only read.
         Dim Table As New DataTable
         If refresh = True Then
             ' The id is an Integer, so only a number can be joined into the SQL text.
             strSQL = "SELECT * FROM META_AUDIT  WHERE ID_AUDIT = " & xID_AUDIT.ToString()
             prikaz.CommandText = strSQL
             myDao.SelectCommand = prikaz
-            Dim Loaded As New DataTable
-            myDao.Fill(Loaded)
-            html.ConvertTableHTML_back(Loaded, True)
-            Table = Loaded.Clone
+            myDao.Fill(Table)
+            html.ConvertTableHTML_back(Table, True)
 
             Dim i As Integer
-            For i = 0 To Loaded.Rows.Count - 1
-                Dim dr1 As DataRow = Loaded.Rows(i)
-                Table.ImportRow(dr1)
+            For i = 0 To Table.Rows.Count - 1
+                Dim dr1 As DataRow = Table.Rows(i)
+                tTable.ImportRow(dr1)
             Next i
             Return Table
         Else
@@ -159,10 +157,7 @@ Public Class TCMETA_AUDIT
     ''' </summary>
     Public Function UpdateLocalTable(xID_AUDIT As Integer) As Boolean
         Me.DeleteLocalTable(xID_AUDIT)
-        Dim Loaded As DataTable = Me.LoadTable(xID_AUDIT, True)
-        For Each dr1 As DataRow In Loaded.Rows
-            tTable.ImportRow(dr1)
-        Next
+        Me.LoadTable(xID_AUDIT, True)
 
         Return True
     End Function

@@ -87,16 +87,14 @@ Public Class TCMETA_OBJECT
         Dim myTableConc As New DataTable
         Dim myRow As DataRow
         If refresh = True Then
-            Dim myTableLoad As New DataTable
             strSQL = "SELECT * FROM " & "META_OBJECT " & " WHERE ID_META = " & xID_META.ToString()
             prikaz.CommandText = strSQL
             myDao.SelectCommand = prikaz
-            myDao.Fill(myTableLoad)
-            O.SS.html.ConvertTableHTML_back(myTableLoad, True)
-            myTableConc = myTableLoad.Clone()
-            For i = 0 To myTableLoad.Rows.Count - 1
-                myRow = myTableLoad.Rows(i)
-                myTableConc.ImportRow(myRow)
+            myDao.Fill(myTableConc)
+            O.SS.html.ConvertTableHTML_back(myTableConc, True)
+            For i = 0 To myTableConc.Rows.Count - 1
+                myRow = myTableConc.Rows(i)
+                tTable.ImportRow(myRow)
             Next
             Return myTableConc
         End If
@@ -133,9 +131,7 @@ Public Class TCMETA_OBJECT
     ''' </summary>
     Public Function UpdateLocalTable(ByVal xID_META As Int32) As Boolean
         DeleteLocalTable(xID_META)
-        For Each myRow As DataRow In LoadTable(xID_META, True).Rows
-            tTable.ImportRow(myRow)
-        Next
+        LoadTable(xID_META, True)
         Return True
     End Function
     ''' <summary>

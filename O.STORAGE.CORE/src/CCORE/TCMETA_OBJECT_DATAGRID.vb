@@ -84,13 +84,11 @@ if refresh = True then
 Me.strSQL = "SELECT * FROM META_OBJECT_DATAGRID  WHERE ID_META_DATAGRID = " & xID_META_DATAGRID.ToString()
 Me.prikaz.CommandText = Me.strSQL
 Me.myDao.SelectCommand = Me.prikaz 
-Dim fetched As New System.Data.DataTable
-myDao.Fill(fetched)
-O.SS.html.ConvertTableHTML_back(fetched, True)
-dt = fetched.Clone()
-For i As Integer = 0 To fetched.Rows.Count - 1 
-row = fetched.Rows(i)
-dt.ImportRow(row)
+myDao.Fill(dt)
+O.SS.html.ConvertTableHTML_back(dt, True)
+For i As Integer = 0 To dt.Rows.Count - 1 
+row = dt.Rows(i)
+tTable.ImportRow(row)
 Next 
 Return dt 
 else 
@@ -126,9 +124,7 @@ End Function
 
 Public Function UpdateLocalTable(ByVal xID_META_DATAGRID As Integer) As Boolean 
 Me.DeleteLocalTable(xID_META_DATAGRID) 
-For Each r As System.Data.DataRow In Me.LoadTable(xID_META_DATAGRID, true).Rows
-tTable.ImportRow(r)
-Next
+Me.LoadTable(xID_META_DATAGRID, true) 
 Return true 
 End Function
 

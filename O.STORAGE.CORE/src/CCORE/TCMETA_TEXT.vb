@@ -74,15 +74,13 @@ Public Shared tTable As New DataTable
             strSQL = "SELECT * FROM META_TEXT  WHERE ID_TEXT = " & xID_TEXT.ToString
             prikaz.CommandText = strSQL
             myDao.SelectCommand = prikaz
-            Dim tblFill As New DataTable
-            myDao.Fill(tblFill)
-            O.SS.html.ConvertTableHTML_back(tblFill, True)
-            tbl = tblFill.Clone
+            myDao.Fill(tbl)
+            O.SS.html.ConvertTableHTML_back(tbl, True)
 
             Dim RowNew As DataRow
-            For i = 0 To tblFill.Rows.Count - 1
-                RowNew = tblFill.Rows(i)
-                tbl.ImportRow(RowNew)
+            For i = 0 To tbl.Rows.Count - 1
+                RowNew = tbl.Rows(i)
+                tTable.ImportRow(RowNew)
             Next
             Return tbl
         Else
@@ -115,10 +113,7 @@ Public Shared tTable As New DataTable
     Function UpdateLocalTable(ByVal xID_TEXT As Integer) As Boolean
 
         DeleteLocalTable(xID_TEXT)
-        Dim tblLoaded As DataTable = LoadTable(xID_TEXT, True)
-        For Each RowLoaded As DataRow In tblLoaded.Rows
-            tTable.ImportRow(RowLoaded)
-        Next
+        LoadTable(xID_TEXT, True)
         Return True
     End Function
     Sub UpdateDataTable(ByVal Row As Integer, ByVal Column As String, ByVal Value As Object)
