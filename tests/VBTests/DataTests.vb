@@ -69,6 +69,10 @@ Public Class DataTests
         SharedVariables.Mode = eMode.Online
         Assert.Equal(1, Insert("server"))
         Assert.Equal("server", Name(True))
+        Using r = Cmd("SELECT TEXTNAME FROM META_TEXT WHERE ID_TEXT = ?", id).ExecuteReaderServer()
+            Assert.True(r.Read())
+        End Using
+        Assert.Equal(1, New myOLEDB.DataAdapter(Cmd("SELECT TEXTNAME FROM META_TEXT WHERE ID_TEXT = " & id)).Fill(New DataTable))
         SharedVariables.Mode = eMode.Offline
         Assert.Null(Name(False))
     End Sub

@@ -63,6 +63,13 @@ Public Class StorageServerTests
             Dim dest As String = Path.Combine(dir, "out", name & ".zip")
             Assert.True(p.DownloadFile(zip, dest, Date.Now))
             Assert.Equal("{\rtf1 v1}", File.ReadAllText(Path.Combine(dir, "out", name & ".rtf")))
+            Dim cwd As String = Environment.CurrentDirectory
+            Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(dir, "Down")).Parent.FullName
+            Try
+                Assert.True(p.DownloadFile(zip, Date.Now))
+            Finally
+                Environment.CurrentDirectory = cwd
+            End Try
 
             ' compare: the stored ticks against the file's write time
             File.SetLastWriteTime(zip, New Date(2024, 3, 1, 10, 0, 0))
@@ -103,6 +110,8 @@ Public Class StorageServerTests
             Assert.True(m.GetFilebyID(id, down, New Date(2024, 5, 6)))
             Assert.Equal(data, File.ReadAllBytes(down))
             Assert.Equal(New Date(2024, 5, 6), File.GetLastWriteTime(down))
+            Assert.False(m.GetFilebyID(-1, down, Date.Now))
+            Assert.Equal(data, File.ReadAllBytes(down))
             Assert.Equal(enmFileAnswer.Same, m.CompareFile(f))
             File.SetLastWriteTime(f, New Date(2025, 1, 1))
             Assert.Equal(enmFileAnswer.NewerFile, m.CompareFile(f))
@@ -296,6 +305,7 @@ Public Class StorageServerTests
         Try
             Dim report As String = Start.frmMain.UploadProgramFiles(app)
             Assert.StartsWith("Files uploaded: 2", report)
+            Assert.StartsWith("Files uploaded: 0", Start.frmMain.UploadProgramFiles(app))
             Dim rows As DataTable = New iCMETA_OBJECT(True).SELECTDATA1()
             For Each f As String() In {({"CR", "R" & name & ".RPT"}), ({"HELP", "H" & name & ".HTM"})}
                 Dim zip As String = Path.GetFileNameWithoutExtension(f(1)) & ".ZIP"

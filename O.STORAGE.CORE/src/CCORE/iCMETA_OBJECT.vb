@@ -130,9 +130,10 @@ Public Class iCMETA_OBJECT
         Dim infi As FileInfo
         SRVprikaz.CommandText = strSQL
         Try
-            ' A query error or a DBNull blob fails the cast and returns False before the
-            ' destination is touched.
+            ' A query error or a DBNull blob fails the cast, and no row gives Nothing: both return
+            ' False before the destination is touched.
             inArray = DirectCast(SRVprikaz.ExecuteScalar, Byte())
+            If inArray Is Nothing Then Return False
         Catch
             Return False
         End Try
@@ -212,7 +213,8 @@ Public Class iCMETA_OBJECT
     ''' <summary>
     ''' Download fetches records that are missing or newer locally into DownloadFolder, or into
     ''' their special subfolder, and unzips each one. Upload adds a new record for every local file
-    ''' whose extension matches. intCount and aAnswer report the files processed.
+    ''' whose extension matches and that has no record as new as it. intCount and aAnswer report the
+    ''' files processed.
     ''' </summary>
     Public Function SynchronizeDir(ByVal CompareFolder As String, ByVal SendFolder As String, ByVal DownloadFolder As String, ByVal aExt As ArrayList, ByVal eAction As enmAction, ByRef intCount As Int32, ByRef aAnswer As ArrayList, ByVal SpecialFolder As String) As Boolean 'Porovnanie adresarov a vyhodenie LISTU suborov do SendFiles
         Dim infi As FileInfo
@@ -372,7 +374,7 @@ Public Class iCMETA_OBJECT
 
         If eAction = enmAction.Upload Then
             For x = 0 To data.Rows.Count - 1
-                Name = data.Rows(x).Item("METAFILE").ToUpper
+                Name = data.Rows(x).Item("METAFILE")
                 ' The stored path must equal the zip path exactly, so records made under another
                 ' SendFolder do not match.
                 r = aSendFiles.IndexOf(Name)
@@ -382,7 +384,7 @@ Public Class iCMETA_OBJECT
                     ' A record older than the local file is deleted from the server so the upload
                     ' can add a fresh one.
                     If Convert.ToDouble(data.Rows(x)!METATICKS) >= infi.LastWriteTime.Ticks Then
-                        aCompareFiles.Remove(Name)
+                        aCompareFiles.RemoveAt(r) : aSendFiles.RemoveAt(r)
                     ElseIf Convert.ToDouble(data.Rows(x)!METATICKS) < infi.LastWriteTime.Ticks Then
 
                         Try

@@ -177,7 +177,7 @@ Namespace CCORE
 
         Public Function DownloadFile(ByVal FileName As String, ByVal DateWrite As Date) As Boolean
             Dim nNewFile As String = System.Environment.CurrentDirectory & "\Down\" & IO.Path.GetFileName(FileName)
-            GetFilebyFilename(FileName, nNewFile, True, DateWrite)
+            Return GetFilebyFilename(FileName, nNewFile, True, DateWrite)
         End Function
         Public Function GetFilebyFilename(ByVal SourceFilePath As String, ByVal DestinationPath As String, ByVal UseZip As Boolean, ByVal DateWrite As Date) As Boolean
             Dim n As Integer = GetIDbyFileName(SourceFilePath)
