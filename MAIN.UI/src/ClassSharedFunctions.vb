@@ -48,7 +48,8 @@ Public Class ClassSharedFunctions
                 Dim chnew As String = ChrW(CInt(stel))
                 text = text.Replace(ch, chnew)
             Catch
-                text = "0"
+                ' A body that is no character code stays in the text as it is.
+                Continue For
             End Try
         Next
         ' Named entities are decoded only after the numbered ones.

@@ -486,7 +486,7 @@ Public Class EPOfolder
     Public Function deleteSubNodes() As Boolean
         Dim SubNode As TreeNode
         Dim nd As TreeNode = Me.TreeView1.SelectedNode
-        For Each SubNode In nd.Nodes
+        For Each SubNode In New ArrayList(nd.Nodes)
             SubNode.Remove()
         Next
     End Function

@@ -333,13 +333,14 @@ Partial Public Class EPOnumbox
         Text = TextBox.Text
     End Sub
     ''' <summary>
-    ''' Parses with the current culture. Empty text or a lone "-" gives 0.0.
+    ''' Reads and writes "." as the decimal separator, the one typing inserts, whatever the culture.
+    ''' Empty text or a lone "-" gives 0.0.
     ''' </summary>
     Public Property Value() As Double
         Get
             Try
                 Dim dblValue As Double
-                dblValue = Convert.ToDouble(TextBox.Text)
+                dblValue = Convert.ToDouble(TextBox.Text, Globalization.CultureInfo.InvariantCulture)
                 Return dblValue
             Catch
                 Return 0.0
@@ -348,7 +349,7 @@ Partial Public Class EPOnumbox
         Set(ByVal Value As Double)
             If Not Me.DesignMode Then
                 ' Convert.ToString drops trailing zeros, so 2.5 shows as "2.5", not "2.50".
-                TextBox.Text = Convert.ToString(Math.Round(Value, Me.m_decimalSpace))
+                TextBox.Text = Convert.ToString(Math.Round(Value, Me.m_decimalSpace), Globalization.CultureInfo.InvariantCulture)
             End If
         End Set
     End Property

@@ -93,10 +93,9 @@ Public Class EPOrichtextBoxXML2
             pFileName2_orig = pXMLEPOTab.FileNameXML
             pFileName1 = pXMLEPOTab.FileNameSend
             pFileName1_orig = pXMLEPOTab.FileNameSend
-            ' CreateTransformedName runs while the arguments are evaluated, before
-            ' ApplyTransformation checks its input. So the old output file is deleted and
-            ' pFileName1 points at it even when no transformation follows.
-            ApplyTransformation(pFileName2, txtXSLT.Text, CreateTransformedName)
+            ' Transforms only a tab that uses XSLT and names a stylesheet, as the XSLT setter does;
+            ' otherwise the send file stays the tab's own.
+            If XSLT And txtXSLT.TextLength > 0 Then ApplyTransformation(pFileName2, txtXSLT.Text, CreateTransformedName)
             Return True
         Catch
             Return False

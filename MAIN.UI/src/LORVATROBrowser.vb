@@ -846,6 +846,8 @@ Public Class LORVATROBrowser
             End If
         End If
 
+        ' Deleted files leave their folder's node in the tree; only a deleted folder is removed.
+        If aFolderOrFiles.Count > 0 Then Exit Sub
         Try
             Dim node As TreeNode = TreeView1.SelectedNode
             ' A top-level node has no parent, so Collapse throws and the node stays in the tree.

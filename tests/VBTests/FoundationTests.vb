@@ -22,6 +22,7 @@ Public Class FoundationTests
         t.Rows.Add(stored)
         O.SS.html.ConvertTableHTML_back(t)
         Assert.Equal(text, t.Rows(0)(0))
+        Assert.Equal("a &#x41; é", MAIN.UI.ClassSharedFunctions.ConvertToHTML_back("a &#x41; &#233;"))
     End Sub
 
 End Class

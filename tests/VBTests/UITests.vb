@@ -105,6 +105,10 @@ Public Class UITests
             Assert.Contains("<r>edited</r>", File.ReadAllText(outFile))
             Assert.True(ed.Save1(Path.Combine(d, "copy.xml")))
             Assert.Contains("<r>edited</r>", File.ReadAllText(Path.Combine(d, "copy.xml")))
+            ' A tab that doesn't use XSLT keeps its own send file.
+            Dim order As String = Path.Combine(d, "order.xml")
+            Assert.True(ed.XMLEPOTabSet(New SharedClassClasses.XMLEPOTab With {.UseXSL = False, .FileNameXSL = xsl, .FileNameXML = order, .FileNameSend = order}))
+            Assert.Equal(order, ed.FileName1)
         End Using
     End Sub
 
@@ -168,6 +172,17 @@ Public Class UITests
     Public Sub FolderBrowserCreatesSavesStateAndDeletesAfterYes()
         Dim br As New LORVATROBrowser With {.Name = "LORVATROBrowserJob"}
         FolderJob(br, Sub() br.ContextMenu.MenuItems(0).PerformClick(), Sub() br.ContextMenu.MenuItems(1).PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub FolderTreeDeleteSubNodesRemovesEveryChild()
+        Dim fo As New EPOfolder
+        Dim tree As TreeView = Ctl(Of TreeView)(fo, "TreeView1")
+        Dim n As TreeNode = tree.Nodes.Add("root")
+        n.Nodes.Add("a") : n.Nodes.Add("b") : n.Nodes.Add("c")
+        tree.SelectedNode = n
+        fo.deleteSubNodes()
+        Assert.Equal(0, n.Nodes.Count)
     End Sub
 
     <Fact>
@@ -248,6 +263,15 @@ Public Class UITests
             num.TextBox.Text = "1.239"
             Raise(num.TextBox, "OnKeyUp", New KeyEventArgs(Keys.D9))
             Assert.Equal("1.23", num.Caption)
+            Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sk-SK")
+            Try
+                Assert.Equal(1.23, num.Value)
+                num.Value = 2.5
+                Assert.Equal(2.5, num.Value)
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+            End Try
             Assert.Equal("800101¤1234", Typed(rc.TextBox, "800101x1234"))
             Assert.True(rc.TextBox.MaskFull)
             Assert.Equal("0 905 123 456", Typed(tel.TextBox, "09a05123456"))
@@ -274,6 +298,12 @@ Public Class UITests
                 Dim list As ListView = Ctl(Of ListView)(br, "ListView1")
                 Assert.Equal({"a.txt", "big.bin", "z.txt"}, list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
                 Assert.Equal("3145728", list.Items(1).SubItems(1).Text)
+                ' Deleting a selected file keeps the folder's node.
+                Dim n As TreeNode = Ctl(Of TreeView)(br, "TreeView1").SelectedNode
+                list.Items(0).Selected = True
+                Answer(Of msgboxLORVATRO)(Sub(m) Click(Ctl(Of Control)(m, "btnOK")))
+                br.ContextMenu.MenuItems(1).PerformClick()
+                Assert.NotNull(n.TreeView)
             End Using
         Finally
             Environment.CurrentDirectory = cwd
