@@ -6,7 +6,7 @@
   
   public class html {
   
-      public static string ConvertToHTML_(string text) {
+      public static string ConvertToHTML_(string text, bool CheckEncrypt = true) {
           if (text == null) return null;
           int i;
           var newc = "";
@@ -20,7 +20,7 @@
                   text = text.Replace(Conversions.ToString(c), newc);
               }
           }
-          if (SharedVariables.UseEncryption) text = EncryptEngine.ConvertToEncrypted(text);
+          if (CheckEncrypt) if (SharedVariables.UseEncryption) text = EncryptEngine.ConvertToEncrypted(text);
           return text;
       }
   
@@ -90,10 +90,8 @@
                               myTable.Rows[i][j] = txt;
                           }
                       }
-                      if (!(txt.IndexOf("&#") == -1)) {
-                          txt = ConvertToHTML_back(txt, false);
-                          myTable.Rows[i][j] = txt;
-                      }
+                      txt = ConvertToHTML_(txt, false);
+                      myTable.Rows[i][j] = txt;
                   }
               }
           }

@@ -816,9 +816,9 @@ namespace Office.UI
             // Compares against the culture's full name. Only these five names pick their own key
             // and anything else falls back to "ENG". A missing key or a null table throws a
             // NullReferenceException, which callers catch.
-            if (SharedVariables.Culture.ToString() == "ge-GE")
+            if (SharedVariables.Culture.ToString() == "de-DE")
                 HeaderText = ht["GER"].ToString();
-            else if (SharedVariables.Culture.ToString() == "cz-CZ")
+            else if (SharedVariables.Culture.ToString() == "cs-CZ")
                 HeaderText = ht["CZ"].ToString();
             else if (SharedVariables.Culture.ToString() == "pl-PL")
                 HeaderText = ht["PL"].ToString();

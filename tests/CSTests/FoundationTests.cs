@@ -13,6 +13,11 @@ public class FoundationTests
             Assert.Equal("č<ž>", O.SS.html.ConvertToHTML_back(stored));
             Assert.Equal("R&#D č", O.SS.html.ConvertToHTML_back("R&#D &#269;"));
             Assert.Equal("R&#D", O.SS.html.ConvertToHTML_back("R&#D"));
+            var t = new System.Data.DataTable();
+            t.Columns.Add("A");
+            t.Rows.Add("č<ž>");
+            O.SS.html.ConvertTableHTML(ref t, false);
+            Assert.Equal(stored, t.Rows[0][0]);
         }
         finally { O.SS.SharedVariables.UseEncryption = true; }
     }

@@ -54,6 +54,16 @@ public class OfficeUITests : IDisposable
 
     internal static void Key(Control c, Keys k) { Call(c, "OnKeyDown", new KeyEventArgs(k)); }
 
+    [Fact]
+    public void GridHeaderTakesTheCaptionOfTheGermanOrCzechCulture()
+    {
+        var ht = new System.Collections.Hashtable { { "GER", "Name" }, { "CZ", "Jméno" }, { "ENG", "Name (en)" } };
+        MAIN.VAR.SharedVariables.Culture = new System.Globalization.CultureInfo("de-DE");
+        Assert.Equal("Name", Call(new GridView(), "FindLanguageHeaderText", ht));
+        MAIN.VAR.SharedVariables.Culture = new System.Globalization.CultureInfo("cs-CZ");
+        Assert.Equal("Jméno", Call(new GridView(), "FindLanguageHeaderText", ht));
+    }
+
     /// <summary>Runs act on the next visible window that match picks, once the message loop idles.</summary>
     internal static void Answer(Func<Form, bool> match, Action<Form> act)
     {
