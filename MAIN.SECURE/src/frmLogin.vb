@@ -15,8 +15,8 @@ Partial Public Class frmLogin
         If Check() = False Then
             Exit Sub
         End If
-        'Pour v1 le password est à planter en "dur"
-        If txtPassword.Text = "<ADMIN_PASSWORD>" Then
+        ' The password comes from the setting AdminPassword; the login is the one the dialog offers.
+        If txtLogin.Text = "Administrator" And txtPassword.Text = My.Settings.AdminPassword Then
             Me.DialogResult = DialogResult.OK
         Else
             ' A wrong password returns Cancel, like the cancel button; callers cannot tell the two

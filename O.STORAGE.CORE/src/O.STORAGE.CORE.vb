@@ -18,7 +18,7 @@ Public Class connect
 	Private Shared provider As String = "Microsoft.Jet.OLEDB.4.0"
 	Private Shared data As String = "DATA\\IJAV.mdb"
 	Private Shared dataCiselnik As String = "DATA\\cMain.mdb"
-	Private Shared password As String = "<password>"
+	Private Shared password As String = My.MySettings.Default.DatabasePassword
 	Private Shared user As String = "Admin"
 	''' <summary>
 	''' One command object is shared by every caller, so text and parameters set by one caller
@@ -28,11 +28,7 @@ Public Class connect
 	Private Shared pprikazCiselnik As New OleDbCommand
 	Private Shared pOdbcPrikaz As New OdbcCommand
 
-	Private Shared _MyConString As String = "DRIVER={MySQL ODBC 3.51 Driver};SERVER=localhost;" & _
-					  "DATABASE=istrofinal;" & _
-					  "UID=root;" & _
-					  "PASSWORD=<password>;" & _
-					  "OPTION=3"
+	Private Shared _MyConString As String = My.MySettings.Default.MyConString
 
 	''' <summary>
 	''' Minus one marks that no user has been set yet. This is a separate field from

@@ -111,6 +111,19 @@ Public Class LicenceTests
     End Sub
 
     <Fact>
+    Public Sub LoginTakesOnlyTheAdministratorWithThePassword()
+        For Each login As String In {"Administrator", "Bob"}
+            Using f As New MAIN.SECURE.frmLogin
+                f.Show()
+                Ctl(f, "txtLogin").Text = login
+                Ctl(f, "txtPassword").Text = "<ADMIN_PASSWORD>"
+                Click(f, "btnOK_Click")
+                Assert.Equal(If(login = "Bob", DialogResult.Cancel, DialogResult.OK), f.DialogResult)
+            End Using
+        Next
+    End Sub
+
+    <Fact>
     Public Sub OptionsSaveAndLoad()
         Isolated(Sub(dir)
                      Dim f As New frmOptionXMLTransmitter

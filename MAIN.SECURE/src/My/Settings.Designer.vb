@@ -21,6 +21,15 @@ Namespace My
                 Return CType(Me("RegistrationServer"), String)
             End Get
         End Property
+
+        ''' <summary>Password of the login dialog (frmLogin); the program's config file may set another.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("<ADMIN_PASSWORD>")> _
+        Public ReadOnly Property AdminPassword() As String
+            Get
+                Return CType(Me("AdminPassword"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

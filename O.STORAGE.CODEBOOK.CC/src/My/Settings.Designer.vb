@@ -43,6 +43,24 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        ''' <summary>Password of the local data files; the program's config file may set another.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("<password>")> _
+        Public ReadOnly Property DatabasePassword() As String
+            Get
+                Return CType(Me("DatabasePassword"), String)
+            End Get
+        End Property
+
+        ''' <summary>ODBC connection string of the server (connect.OpenODBC); the program's config file may set another.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("DRIVER={MySQL ODBC 3.51 Driver};SERVER=localhost;DATABASE=dorvotor;UID=root;PASSWORD=<password>;OPTION=3")> _
+        Public ReadOnly Property MyConString() As String
+            Get
+                Return CType(Me("MyConString"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

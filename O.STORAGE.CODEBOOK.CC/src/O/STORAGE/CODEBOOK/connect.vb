@@ -16,12 +16,12 @@ Namespace Global.O.STORAGE.CODEBOOK
         Private Shared provider As String = "Microsoft.Jet.OLEDB.4.0"
         Private Shared data As String = "DATA\\IJAV.mdb"
         Private Shared dataCiselnik As String = "DATA\\cMain.mdb"
-        Private Shared password As String = "<password>"
+        Private Shared password As String = My.Settings.DatabasePassword
         Private Shared user As String = "Admin"
         Private Shared pprikaz As New OleDbCommand
         Private Shared pprikazCiselnik As New OleDbCommand
         Private Shared pOdbcPrikaz As New OdbcCommand
-        Private Shared _MyConString As String = "DRIVER={MySQL ODBC 3.51 Driver};SERVER=localhost;DATABASE=dorvotor;UID=root;PASSWORD=<password>;OPTION=3"
+        Private Shared _MyConString As String = My.Settings.MyConString
         ''' <summary>
         ''' Stays -1 until a caller sets UserID.
         ''' </summary>
