@@ -169,10 +169,10 @@ Public Class myOLEDB
             For idx = 0 To CmdLocal.Parameters.Count - 1
                 CmdServer.Parameters.Add(CmdLocal.Parameters(idx).ParameterName, MapingParametersType(CmdLocal.Parameters(idx)))
                 CmdServer.Parameters(idx).Value = CmdLocal.Parameters(idx).Value
-                ' With UseHtmlEncoding on, text values are encoded; numbers, dates, booleans and
-                ' byte arrays reach the server as they are, so ticks keep every digit. The local
-                ' command keeps the unencoded values.
-                If (Not CmdServer.Parameters(idx).Value Is Nothing) AndAlso (CmdServer.Parameters(idx).Value IsNot DBNull.Value) AndAlso TypeOf CmdServer.Parameters(idx).Value Is String AndAlso SharedVariables.UseHtmlEncoding Then
+                ' With UseHtmlEncoding on, every non-null value but a byte array (binary data)
+                ' passes through CStr before encoding, so numbers, dates and booleans reach the
+                ' server as strings. The local command keeps the unencoded values.
+                If (Not CmdServer.Parameters(idx).Value Is Nothing) AndAlso (CmdServer.Parameters(idx).Value IsNot DBNull.Value) AndAlso Not TypeOf CmdServer.Parameters(idx).Value Is Byte() AndAlso SharedVariables.UseHtmlEncoding Then
                     CmdServer.Parameters(idx).Value = html.ConvertToHTML_(CStr(CmdServer.Parameters(idx).Value))
                 End If
             Next
