@@ -113,7 +113,7 @@ Public Class DatabaseSynchron
         For i = 0 To dtrsTables.Rows.Count - 1
             vsl.Add(dtrsTables.Rows(i)(0))
         Next
-        p = "SELECT DISTINCT UPPER(TABLE_NAME)as TABLE_NAME,UPPER(COLUMN_NAME) as COLUMN_NAME, UPPER(DATA_TYPE) as DATA_TYPE,UPPER(CHARACTER_MAXIMUM_LENGTH) as CHARACTER_MAXIMUM_LENGTH"
+        p = "SELECT DISTINCT UPPER(TABLE_NAME)as TABLE_NAME,UPPER(COLUMN_NAME) as COLUMN_NAME, UPPER(DATA_TYPE) as DATA_TYPE,UPPER(CHARACTER_MAXIMUM_LENGTH) as CHARACTER_MAXIMUM_LENGTH, ORDINAL_POSITION"
         p = p & " FROM information_schema.columns a"
         p = p & " WHERE UPPER(table_schema) = '" & prikaz.ConnectionServer.Database.ToUpper.Replace("'", "''") & "'"
         ' Sorting keeps each table's list in column order, because the filter loop below copies

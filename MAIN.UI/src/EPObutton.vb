@@ -48,7 +48,12 @@ Public Class EPObutton
         ' InitializeComponent has just set Name to "EPObutton", so that is the caption until
         ' Caption is assigned.
         Caption = Me.Name
+        AddHandler ClassSharedVariables.onChangeResolutionCons, AddressOf Me.onChangeResolutionCons
+        AddHandler Me.Disposed, AddressOf Me.releaseResolutionHandler
+    End Sub
 
+    Private Sub releaseResolutionHandler(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler ClassSharedVariables.onChangeResolutionCons, AddressOf Me.onChangeResolutionCons
     End Sub
 
     Public Property TextAling() As System.Drawing.ContentAlignment

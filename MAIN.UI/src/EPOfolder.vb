@@ -548,10 +548,11 @@ Public Class EPOfolder
         Get
             Dim a As New ArrayList
             Dim n As TreeNode
+            ' aD is rebuilt on each call, so aRoot holds only the folders checked now.
+            aD.Clear()
             For Each n In TreeView1.Nodes
                 If n.Checked Then
                     a.Add(n.Tag)
-                    ' aD is never cleared here, so it keeps growing across calls to CheckedNodes.
                     aD.Add(n.Tag)
                 End If
                 findCheckedNodes(n, a)

@@ -1018,9 +1018,9 @@ Public Class EPOrichtextBoxXML2
 
         If txtXSLT.TextLength > 0 Then
 
-            Dim file = New System.IO.StreamReader(txtXSLT.Text, True)
             Dim line As String = Nothing
             Try
+                Dim file = New System.IO.StreamReader(txtXSLT.Text, True)
                 line = file.ReadToEnd()
                 file.Close()
 
@@ -1313,6 +1313,6 @@ Public Class EPOrichtextBoxXML2
     End Sub
 
     Private Sub ToolStripMenuItem10_Click_1(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem10.Click
-        LoadSTREAM1(pFileName1)
+        If pFileName1 IsNot Nothing Then LoadSTREAM1(pFileName1)
     End Sub
 End Class

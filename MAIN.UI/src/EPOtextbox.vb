@@ -27,6 +27,12 @@ Public Class EPOtextbox
         MyBase.New()
         InitializeComponent()
         Me.BackColor = EPOcolors.backColorControls
+        AddHandler ClassSharedVariables.onChangeResolutionCons, AddressOf Me.onChangeResolutionCons
+        AddHandler Me.Disposed, AddressOf Me.releaseResolutionHandler
+    End Sub
+
+    Private Sub releaseResolutionHandler(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler ClassSharedVariables.onChangeResolutionCons, AddressOf Me.onChangeResolutionCons
     End Sub
 
     ''' <summary>

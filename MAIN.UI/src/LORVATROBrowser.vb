@@ -627,8 +627,7 @@ Public Class LORVATROBrowser
             If node.Checked = True Then
                 a.Add(node.Tag)
                 ' aD gets a checked path only when neither the path nor its parent's path is in it
-                ' yet. Because it is never cleared, it keeps growing across calls to CheckedNodes
-                ' and is exposed through aRoot.
+                ' yet. CheckedNodes clears it first; it is exposed through aRoot.
                 If aD.IndexOf(node.Parent.Tag) = -1 And aD.IndexOf(node.Tag) = -1 Then aD.Add(node.Tag)
             End If
             findCheckedNodes(node, a)
@@ -672,6 +671,7 @@ Public Class LORVATROBrowser
         Get
             Dim aList As New ArrayList
             Dim node As TreeNode
+            aD.Clear()
             For Each node In TreeView1.Nodes
                 If node.Checked = True Then
                     aList.Add(node.Tag)

@@ -76,14 +76,15 @@ Public Class LORVATROElypse
     End Property
     ''' <summary>
     ''' Top corners and the top band use ColorStart, bottom corners and the bottom band use
-    ''' ColorStop, and the middle band is a vertical gradient between the two.
+    ''' ColorStop, and the middle band is a vertical gradient between the two. The outline pass
+    ''' (depression 0) is drawn all in myColor.
     ''' </summary>
     Private Sub DrawElipse(ByVal myColor As Color, Optional ByVal ratio As Byte = 90, Optional ByVal depression As Byte = 0)
         Dim ptr As New IntPtr
         Dim mbr As LinearGradientBrush = Nothing
         Dim myRectangle As Rectangle
-        Dim wc As SolidBrush = New SolidBrush(pColorStart)
-        Dim bc As SolidBrush = New SolidBrush(pColorStop)
+        Dim wc As SolidBrush = New SolidBrush(If(depression = 0, myColor, pColorStart))
+        Dim bc As SolidBrush = New SolidBrush(If(depression = 0, myColor, pColorStop))
 
         ' Corner diameter is a percentage of height, rounded by CInt. For example, Height 40 with
         ' ratio 10 gives 4 px circles. ratio is a Byte, so passing a Ratio outside 0 to 255 throws
@@ -113,7 +114,7 @@ Public Class LORVATROElypse
             '  Right rectangle
             myRectangle = New Rectangle(offset + 0, ratio1 / 2 + offset, hr + ratio1 - (2 * offset), hv - (2 * offset))
             ' The brush spans the middle band, so the gradient runs top to bottom across it.
-            mbr = New LinearGradientBrush(myRectangle, pColorStart, pColorStop, LinearGradientMode.Vertical)
+            mbr = New LinearGradientBrush(myRectangle, wc.Color, bc.Color, LinearGradientMode.Vertical)
             g.FillRectangle(mbr, myRectangle)
             '  Top Rectangle
             myRectangle = New Rectangle(ratio1 / 2 + offset, 0 + offset, hr - (2 * offset), (ratio1 / 2))

@@ -416,6 +416,7 @@ Public Class Utils
         returnTable = New DataTable
 
         OdbcAdapter.Fill(returnTable)
+        SpojenieClon.Close()
 
 
         For i = 0 To returnTable.Rows.Count - 1
@@ -450,6 +451,7 @@ Public Class Utils
         returnTable = New DataTable
 
         OdbcAdapter.Fill(returnTable)
+        SpojenieClon.Close()
 
 
         html.ConvertTableHTML_back(returnTable, True)
@@ -562,6 +564,7 @@ Public Class Utils
 
         Catch
         End Try
+        SpojenieClon.Close()
 
     End Function
 
@@ -765,11 +768,11 @@ Public Class Utils
         If InputTable.Rows.Count > 0 Then
 
             For i As Integer = 0 To PocetPrazdnych - 1
-                xRow = InputTable.Rows(0)
+                xRow = xTable.NewRow()
                 For j As Integer = 0 To InputTable.Columns.Count - 1 'Stlpce
                     xRow(j) = DBNull.Value
                 Next
-                xTable.ImportRow(xRow)
+                xTable.Rows.Add(xRow)
             Next
             Return xTable
         Else

@@ -158,8 +158,14 @@ Public Class myOLEDB
         Private Sub ExecuteNonQueryThreadProcServer()
             ' Marked background so the thread does not keep the process alive on exit.
             Threading.Thread.CurrentThread.IsBackground = True
-            MapingParameters()
-            CmdServer.ExecuteNonQuery()
+            Try
+                MapingParameters()
+                CmdServer.ExecuteNonQuery()
+            Catch
+                ' An exception left on this thread would end the process, so it is only logged.
+                Debug.WriteLine("(ExecuteNonQueryThreadServer) ERROR - " + CmdServer.CommandText)
+                Debug.WriteLine(Err.Description)
+            End Try
         End Sub
         '------------------------------------------------------
         Private Sub MapingParameters()
@@ -205,6 +211,16 @@ Public Class myOLEDB
                 MapingParametersType = Odbc.OdbcType.VarChar
             ElseIf inParameter.OleDbType = OleDb.OleDbType.VarWChar Then
                 MapingParametersType = Odbc.OdbcType.Text
+            ElseIf inParameter.OleDbType = OleDb.OleDbType.SmallInt Then
+                MapingParametersType = Odbc.OdbcType.SmallInt
+            ElseIf inParameter.OleDbType = OleDb.OleDbType.TinyInt Or inParameter.OleDbType = OleDb.OleDbType.UnsignedTinyInt Then
+                MapingParametersType = Odbc.OdbcType.TinyInt
+            ElseIf inParameter.OleDbType = OleDb.OleDbType.Single Then
+                MapingParametersType = Odbc.OdbcType.Real
+            ElseIf inParameter.OleDbType = OleDb.OleDbType.WChar Then
+                MapingParametersType = Odbc.OdbcType.NChar
+            ElseIf inParameter.OleDbType = OleDb.OleDbType.LongVarWChar Then
+                MapingParametersType = Odbc.OdbcType.NText
             End If
         End Function
         '------------------------------------------------------
@@ -424,13 +440,13 @@ Public Class myOLEDB
             DaServer = New Odbc.OdbcDataAdapter(MySelectCommand.CommandServer)
         End Sub
         ''' <summary>
-        ''' SelectCommand and the server adapter stay Nothing here. Fill(DataTable), Fill(DataSet)
-        ''' and the command setters read SelectCommand and fail; overloads that use only the local
-        ''' adapter work.
+        ''' The select command is built from the text and connection; the server adapter gets its
+        ''' server half, bound to Connect.ConnectionServer.
         ''' </summary>
         Public Sub New(ByVal SelectCommandText As String, ByVal SelectConnection As OleDb.OleDbConnection)
-            Dim Cmd As Command = New Command(SelectCommandText, SelectConnection)
+            MySelectCommand = New Command(SelectCommandText, SelectConnection)
             DaLocal = New OleDb.OleDbDataAdapter(SelectCommandText, SelectConnection)
+            DaServer = New Odbc.OdbcDataAdapter(MySelectCommand.CommandServer)
         End Sub
         '-----------------------------------------------------------
         Public Property SelectCommand() As Command

@@ -10,7 +10,8 @@ namespace Office.Utils
         public static string DoplnDo(string input, int count, Boolean left)
         {
             string ret;
-            // A positive len pads the text and a negative len shortens it with "..." appended.
+            // A positive len pads the text and a negative len shortens it to count characters, the
+            // last three being "..." (only "..." when count is below four).
             // Equal length returns the input unchanged. Passing left=true puts the spaces after
             // the text.
             int len = count - input.Length;
@@ -26,7 +27,7 @@ namespace Office.Utils
             else
                 if (len < 0)
                 {
-                    ret = ret.Substring(0,count-4);
+                    ret = ret.Substring(0, Math.Max(count - 3, 0));
                     ret = ret + "...";
                 }
             return ret;

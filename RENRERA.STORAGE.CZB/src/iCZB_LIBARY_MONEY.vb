@@ -107,7 +107,7 @@ Public Class iCZB_LIBARY_MONEY
         strSQL &= " WHERE  ID_MONEY =" & IdMoney.ToString
         prikaz.CommandText = strSQL
         prikaz.Parameters.Clear()
-        Dim oledbParam As New System.Data.OleDb.OleDbParameter("@DATA", OleDbType.Binary, mydata.Length - 1)
+        Dim oledbParam As New System.Data.OleDb.OleDbParameter("@DATA", OleDbType.Binary, mydata.Length)
         '--- Sets the image bytes as the parameter value 
         oledbParam.Value = mydata
         '--- Adds the parameter to the command

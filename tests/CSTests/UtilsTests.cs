@@ -33,7 +33,8 @@ public class UtilsTests
         Assert.Equal("ab   ", Dopl.DoplnDo("ab", 5, true));
         Assert.Equal("   ab", Dopl.DoplnDo("ab", 5, false));
         Assert.Equal("abcd", Dopl.DoplnDo("abcd", 4, true));
-        Assert.Equal("abc...", Dopl.DoplnDo("abcdefghij", 7, true));
+        Assert.Equal("abcd...", Dopl.DoplnDo("abcdefghij", 7, true));
+        Assert.Equal("...", Dopl.DoplnDo("abcdefghij", 2, true));
     }
 
     [Fact]

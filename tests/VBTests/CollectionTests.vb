@@ -109,6 +109,9 @@ Public Class CollectionTests
         Assert.Equal(New Size(7, 5), img.Size)
         Assert.Equal(Color.Red.ToArgb(), img.GetPixel(3, 2).ToArgb())
         Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(file & ".out"))
+        money.UpdateFile(img, id, "RESOURCE_FILE2") ' stored as BMP, to its last byte
+        money.DownloadFile(file & ".bmp", id, "RESOURCE_FILE2").Dispose()
+        Assert.Equal(money.ImageToByteArray(img), IO.File.ReadAllBytes(file & ".bmp"))
     End Sub
 
     ''' <summary>DELETE(id) deletes the row it is given and keeps the instance's own, also after FILL left a parameter on the command.</summary>

@@ -73,6 +73,9 @@ Public Class DataTests
             Assert.True(r.Read())
         End Using
         Assert.Equal(1, New myOLEDB.DataAdapter(Cmd("SELECT TEXTNAME FROM META_TEXT WHERE ID_TEXT = " & id)).Fill(New DataTable))
+        Assert.Equal(1, New myOLEDB.DataAdapter("SELECT TEXTNAME FROM META_TEXT WHERE ID_TEXT = " & id, Connect.ConnectionLocal).Fill(New DataTable))
+        ' Short, Single and Char values: types that the server parameters must map too
+        Assert.Equal(1L, Convert.ToInt64(Cmd("SELECT COUNT(*) FROM META_TEXT WHERE ID_TEXT = ? AND ? IS NOT NULL AND ? IS NOT NULL AND ? IS NOT NULL", id, CShort(2), 1.5F, "x"c).ExecuteScalarServer()))
         SharedVariables.Mode = eMode.Offline
         Assert.Null(Name(False))
     End Sub

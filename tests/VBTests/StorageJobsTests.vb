@@ -160,6 +160,9 @@ Public Class StorageJobsTests
         Assert.Equal(5, idOsoba)
         Assert.Contains("(%X2_SUMA%)", shown)
         Assert.Equal("{\rtf1 (%X1_MENO%) (%X1_PRIEZVISKO%), id (%X1_ID_OSOBA%), suma (%X2_SUMA%)\par}", File.ReadAllText(rtf))
+        Dim padded As DataTable = New O.PRINT.Utils(O.PRINT.Utils.eAction.RTF).PridajPrazdneZaznamy(osoby, 2)
+        Assert.Equal({"Peter", "Jana", "", ""}, padded.Rows.Cast(Of DataRow).Select(Function(r) r("MENO").ToString).ToArray())
+        Assert.Equal("Peter", osoby.Rows(0)("MENO")) ' the caller's table stays as it was
     End Sub
 
     Private Shared Sub AddColumn(ByVal form As String, ByVal col As String, ByVal order As Integer, ByVal caption As String, ByVal red As Object)

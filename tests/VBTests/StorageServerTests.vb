@@ -78,6 +78,7 @@ Public Class StorageServerTests
             Assert.Equal(enmFileAnswer.NewerFile, p.CompareFile(zip))
             File.SetLastWriteTime(zip, New Date(2023, 1, 1))
             Assert.Equal(enmFileAnswer.NewerDatabase, p.CompareFile(zip))
+            Assert.Equal(enmFileAnswer.None, p.CompareFile(src)) ' no row holds this name
 
             ' sync: a newer file on disk is uploaded ...
             Write(src, "{\rtf1 v2}", New Date(2024, 4, 1))
@@ -117,6 +118,7 @@ Public Class StorageServerTests
             Assert.Equal(enmFileAnswer.NewerFile, m.CompareFile(f))
             File.SetLastWriteTime(f, New Date(2023, 1, 1))
             Assert.Equal(enmFileAnswer.NewerDatabase, m.CompareFile(f))
+            Assert.Equal(enmFileAnswer.None, m.CompareFile(Path.Combine(dir, "down", "none.exe")))
         Finally
             Assert.True(New CMETA_OBJECT(CStr(id)).DELETE())
         End Try
@@ -149,6 +151,11 @@ Public Class StorageServerTests
             Assert.True(New iCMETA_OBJECT(False).SynchronizeDir(Path.Combine(dir, "app2"), "", Path.Combine(dir, "down"), New ArrayList({".ZIP"}), enmAction.Download, count, answer, ""))
             Assert.Contains(Path.Combine(dir, "down") & "\" & name & ".ZIP", answer.Cast(Of String))
             Assert.Equal("program 1", File.ReadAllText(Path.Combine(dir, "down", name & ".EXE")))
+            ' a program folder that holds no file yet lists every record to fetch
+            Dim none As New ArrayList, fetch As New ArrayList
+            Directory.CreateDirectory(Path.Combine(dir, "empty", "CR")) : Directory.CreateDirectory(Path.Combine(dir, "empty", "HELP"))
+            Assert.True(New iCMETA_OBJECT(False).CompareDir(none, fetch, Path.Combine(dir, "empty"), "", Nothing, enmAction.Download, New ArrayList))
+            Assert.Contains((Path.Combine(dir, "send") & "\" & name & ".ZIP").ToUpper, fetch.Cast(Of String))
         Finally
             Assert.True(New CMETA_OBJECT(CStr(id)).DELETE())
             Assert.True(New CMETA_OBJECT(CStr(id2)).DELETE())
@@ -194,6 +201,13 @@ Public Class StorageServerTests
         O.PRINT.Utils.ConnectionString = Server
         O.PRINT.Utils.Database = "OA"
         Dim db As New iCDBMS
+        Dim connections = Function()
+                              Using c As New Odbc.OdbcConnection(Server)
+                                  c.Open()
+                                  Return New Odbc.OdbcCommand("SELECT COUNT(*) FROM information_schema.PROCESSLIST", c).ExecuteScalar()
+                              End Using
+                          End Function
+        Dim open As Object = connections()
         Try
             Exec("INSERT INTO " & t & " VALUES (1, 'jeden', 100), (2, 'dva', 100)")
             O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
@@ -209,6 +223,7 @@ Public Class StorageServerTests
             O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
             Dim local As DataTable = db.LoadTable("SELECT ID, NAZOV FROM " & t & " ORDER BY ID", False)
             Assert.Equal({"1 prvy", "3 tri"}, local.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
+            Assert.Equal(open, connections()) ' each call closed its server connection
         Finally
             O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline
             db.Execute("DROP TABLE " & t)

@@ -84,12 +84,21 @@ Public Class UITests
         File.WriteAllText(xsl, String.Format(sheet, "A:"))
         Dim ed As New EPOrichtextBoxXML2 With {.Name = "rtxtXmlJob"}
         Using f As Form = Shown(ed)
+            Ctl(Of RichTextBox)(ed, "rtx").ContextMenuStrip.Items("ToolStripMenuItem10").PerformClick() ' Reload before any file
             ed.LoadSTREAM1(Path.Combine(d, "order.xml"))
             ed.XSLT = True
             ed.Saved(xsl)
             Dim outFile As String = Path.Combine(d, "order_map.xml")
             Assert.Contains("<r>A:pen</r>", File.ReadAllText(outFile))
             Assert.Contains("<r>A:pen</r>", ed.Caption)
+            ' Edit on a stylesheet that is gone shows the error and stays in the editor.
+            Ctl(Of TextBox)(ed, "txtXSLT").Text = xsl & ".gone"
+            Dim box As New Timer With {.Interval = 50}
+            AddHandler box.Tick, Sub() Application.OpenForms.OfType(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList.ForEach(Sub(x) x.Close())
+            box.Start()
+            Click(Ctl(Of Control)(ed, "btnEdit"))
+            box.Stop()
+            Ctl(Of TextBox)(ed, "txtXSLT").Text = xsl
             ' The stylesheet is edited in frmResult; its Save writes it and the editor transforms again.
             Click(Ctl(Of Control)(ed, "btnEdit"))
             Dim r As frmResult = Application.OpenForms.OfType(Of frmResult)().Single()
@@ -181,6 +190,11 @@ Public Class UITests
         Dim n As TreeNode = tree.Nodes.Add("root")
         n.Nodes.Add("a") : n.Nodes.Add("b") : n.Nodes.Add("c")
         tree.SelectedNode = n
+        n.Tag = "root" : n.Checked = True
+        Assert.Equal({"root"}, fo.CheckedNodes.ToArray())
+        n.Checked = False
+        Assert.Empty(fo.CheckedNodes)
+        Assert.Empty(fo.aRoot) ' the unchecked folder is no root any more
         fo.deleteSubNodes()
         Assert.Equal(0, n.Nodes.Count)
     End Sub
@@ -300,6 +314,11 @@ Public Class UITests
                 Assert.Equal("3145728", list.Items(1).SubItems(1).Text)
                 ' Deleting a selected file keeps the folder's node.
                 Dim n As TreeNode = Ctl(Of TreeView)(br, "TreeView1").SelectedNode
+                n.Checked = True
+                Assert.Equal({d}, br.CheckedNodes.ToArray())
+                n.Checked = False
+                Assert.Empty(br.CheckedNodes)
+                Assert.Empty(br.aRoot)
                 list.Items(0).Selected = True
                 Answer(Of msgboxLORVATRO)(Sub(m) Click(Ctl(Of Control)(m, "btnOK")))
                 br.ContextMenu.MenuItems(1).PerformClick()
@@ -320,6 +339,16 @@ Public Class UITests
             Raise(f, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, f.Width - 3, 150, 0))
             Raise(f, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 600, 150, 0))
             Assert.Equal(New Size(600, h), f.Size)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ButtonAndTextBoxScaleWhenTheResolutionChanges()
+        Using b As New EPObutton With {.useResolution = True, .Width = 200}, t As New EPOtextbox With {.useResolution = True, .Width = 200}
+            ClassSharedVariables.ResolutionConst = 2
+            ClassSharedVariables.ResolutionConst = 1
+            Assert.Equal(100, b.Width)
+            Assert.Equal(100, t.Width)
         End Using
     End Sub
 

@@ -295,9 +295,10 @@ Public Class iCMETA_OBJECT
                             ' Recorded so that Download places the file in this subfolder.
                             meta.META_SPECIAL_FOLDER = SpecialFolder
                             meta.ADD()
-                            meta.UpdateFile(LastID, SendFiles(i).ToString)
-                            intCount += 1
-                            aAnswer.Add(SendFiles(i).ToString)
+                            If meta.UpdateFile(LastID, SendFiles(i).ToString) Then
+                                intCount += 1
+                                aAnswer.Add(SendFiles(i).ToString)
+                            End If
                         End If
                     End If
                 Next i
@@ -332,6 +333,8 @@ Public Class iCMETA_OBJECT
         aCompareFiles.Clear()
         Dim data As DataTable
         data = SELECTDATA1()
+        ' In offline sync mode there is no list; SELECTDATA1 has shown why.
+        If data Is Nothing Then Return False
         If eAction = enmAction.Upload Then
             For Each strF As String In Directory.GetFiles(CompareFolder)
                 Dim strFile As String = strF
@@ -401,7 +404,7 @@ Public Class iCMETA_OBJECT
             For x = 0 To data.Rows.Count - 1
                 ' Matched by file name only, from METAFILEORIG against all local files.
                 Name = data.Rows(x).Item("METAFILEORIG").ToString.ToUpper
-
+                r = -1
                 For ss = 0 To aSendFiles.Count - 1
 
 
@@ -437,7 +440,7 @@ Public Class iCMETA_OBJECT
     End Function
     ''' <summary>
     ''' NewerFile means the local file is newer and NewerDatabase means the record is newer. Returns
-    ''' None when the lookup returns -1.
+    ''' None when the lookup finds no row (0) or fails (-1).
     ''' </summary>
     Public Function CompareFile(ByVal FileName As String) As enmFileAnswer
         Dim meta As CMETA_OBJECT
@@ -445,7 +448,7 @@ Public Class iCMETA_OBJECT
         Dim RecordTicks As Double
         Dim FileTicks As Double
         Dim IDMeta As Integer = GetIDbyFileName(FileName, True)
-        If IDMeta < 0 Then Return enmFileAnswer.None
+        If IDMeta <= 0 Then Return enmFileAnswer.None
         meta = New CMETA_OBJECT(CStr(IDMeta))
         meta.FLUSH = True
         RecordTicks = meta.METATICKS
@@ -513,7 +516,12 @@ Public Class iCMETA_OBJECT
         Catch ex As Exception
 
             MsgBox(Err.Description)
+            ' As above, a row without its file is not kept, so the next upload sends the file again.
+            UpdateCommand.CommandText = "DELETE FROM META_OBJECT WHERE ID_META=" & idMeta.ToString
+            UpdateCommand.ExecuteNonQuery()
+            Return False
         End Try
+        Return True
     End Function
 End Class
 End Namespace

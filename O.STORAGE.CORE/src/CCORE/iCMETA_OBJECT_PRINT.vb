@@ -300,7 +300,7 @@ Namespace CCORE
                     End If
                 Next
                 ' Returning Nothing from an Integer function gives 0, so a missing name yields 0
-                ' and an error yields -1; CompareFile treats only negatives as not found.
+                ' and an error yields -1; CompareFile treats both as not found.
                 Return Nothing
             Catch
                 Return -1
@@ -310,7 +310,7 @@ Namespace CCORE
         Public Function CompareFile(ByVal FileName As String) As enmFileAnswer
             Dim fi As New System.IO.FileInfo(FileName)
             Dim idFile As Integer = GetIDbyFileName(FileName)
-            If idFile < 0 Then
+            If idFile <= 0 Then
                 Return enmFileAnswer.None
             End If
             Dim x As New CMETA_OBJECT_PRINT(idFile)
@@ -360,9 +360,9 @@ Namespace CCORE
             ' Only METAFILE switches to the zip path. METAFILEORIG and METADIRORIG keep the
             ' original location for syncing.
             If UseZip = True Then myMetaOBJECT.METAFILE = filezip
-            myMetaOBJECT.UPDATE()
-            ' The blob is written in a separate statement after the metadata update. ODBC binds
-            ' "?" by position, so the parameter name has no effect.
+            ' The blob is written in a separate statement before the metadata update, so a failed
+            ' blob leaves the record as it was. ODBC binds "?" by position, so the parameter name
+            ' has no effect.
             strSQL = " UPDATE META_OBJECT_PRINT"
             strSQL = strSQL & " SET  METABLOB=?"
             strSQL = strSQL + " WHERE  ID_META =" & idMeta.ToString
@@ -388,6 +388,8 @@ Namespace CCORE
                 o.Parameters.Add(x)
                 Try
                     o.ExecuteNonQuery()
+                    myMetaOBJECT.UPDATE()
+                    Return True
                 Catch ex As Exception
                     MsgBox(Err.Description)
                 End Try
