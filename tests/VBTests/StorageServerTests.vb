@@ -156,6 +156,14 @@ Public Class StorageServerTests
             Directory.CreateDirectory(Path.Combine(dir, "empty", "CR")) : Directory.CreateDirectory(Path.Combine(dir, "empty", "HELP"))
             Assert.True(New iCMETA_OBJECT(False).CompareDir(none, fetch, Path.Combine(dir, "empty"), "", Nothing, enmAction.Download, New ArrayList))
             Assert.Contains((Path.Combine(dir, "send") & "\" & name & ".ZIP").ToUpper, fetch.Cast(Of String))
+            ' in the offline sync mode the list is refused with a message, and the compare stops
+            O.VAR.SharedVariables.Mode = O.VAR.eMode.Offline_MUT_Sync
+            Dim box As New System.Windows.Forms.Timer With {.Interval = 50}
+            AddHandler box.Tick, Sub() System.Windows.Forms.Application.OpenForms.OfType(Of System.Windows.Forms.Form).ToList.ForEach(Sub(x) x.Close())
+            box.Start()
+            Assert.False(New iCMETA_OBJECT(False).CompareDir(none, fetch, Path.Combine(dir, "empty"), "", Nothing, enmAction.Download, New ArrayList))
+            box.Stop()
+            O.VAR.SharedVariables.Mode = O.VAR.eMode.Online
         Finally
             Assert.True(New CMETA_OBJECT(CStr(id)).DELETE())
             Assert.True(New CMETA_OBJECT(CStr(id2)).DELETE())

@@ -352,6 +352,19 @@ Public Class UITests
         End Using
     End Sub
 
+    '''<summary>The highlight draws the rounded panel's outline in its own dark colour.</summary>
+    <Fact>
+    Public Sub RoundedPanelHighlightDrawsItsOutline()
+        EPOcolors.ColorSchema = EPOcolors.eColorSchema.EPOBLUE ' as the start sets it
+        Using e As New LORVATROElypse With {.Size = New Size(100, 40)}, f As Form = Shown(e), shot As New Bitmap(1, 1)
+            e.DrawRectangle(True)
+            Using g As Graphics = Graphics.FromImage(shot)
+                g.CopyFromScreen(e.PointToScreen(New Point(50, 0)), Point.Empty, shot.Size)
+            End Using
+            Assert.Equal(EPOcolors.backColorControlsDarkPlus.ToArgb(), shot.GetPixel(0, 0).ToArgb())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub MaskedBoxIsActiveWhileItHasTheFocus()
         Dim tel As New LORVATROMaskedTextBoxTel, tm As New LORVATROMaskedTime With {.Top = 40}
