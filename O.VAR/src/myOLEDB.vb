@@ -607,7 +607,7 @@ Public Class myOLEDB
             If SharedVariables.DesignMode Then Return -1
             Try
                 ' Always local, whatever Mode is. In Online mode the local adapter has a select
-                ' command only if this adapter was built with New(SelectCommand).
+                ' command only if this adapter was built with a command or a command text.
                 Return (DaLocal.Fill(DataSet, srcTable))
             Catch
                 Throw Err.GetException
