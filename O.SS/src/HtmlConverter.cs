@@ -20,7 +20,7 @@
                   text = text.Replace(Conversions.ToString(c), newc);
               }
           }
-          if (CheckEncrypt) if (SharedVariables.UseEncryption) text = EncryptEngine.ConvertToEncrypted(text);
+          if (CheckEncrypt && SharedVariables.UseEncryption) text = EncryptEngine.ConvertToEncrypted(text);
           return text;
       }
   
